@@ -288,7 +288,7 @@ Public Class frmFaturasHtml
         ' and attachments before filling them for each invoice.
         Dim myMail As New MailMessage
         Dim mySmtpClient As New SmtpClient(GetConfig("sistema.email.servidorSmtp", Nothing, False), GetConfig("sistema.email.portaSmtp", Nothing, False))
-        Dim myNetworkCredential As New Net.NetworkCredential(GetConfig("sistema.email.usuario", Nothing, False), GetConfig("sistema.email.senha", Nothing, False))
+        Dim myNetworkCredential As New System.Net.NetworkCredential(CStr(GetConfig("sistema.email.usuario", Nothing, False)), CStr(GetConfig("sistema.email.senha", Nothing, False)))
         mySmtpClient.Credentials = myNetworkCredential
         mySmtpClient.EnableSsl = GetConfig("sistema.email.enableSsl", False, False)
 
@@ -361,7 +361,7 @@ Public Class frmFaturasHtml
 
             Dim myMail As New MailMessage
             Dim mySmtpClient As New SmtpClient(GetConfig("sistema.email.servidorSmtp", Nothing, False), GetConfig("sistema.email.portaSmtp", Nothing, False))
-            Dim myNetworkCredential As New Net.NetworkCredential(GetConfig("sistema.email.usuario", Nothing, False), GetConfig("sistema.email.senha", Nothing, False))
+            Dim myNetworkCredential As New System.Net.NetworkCredential(CStr(GetConfig("sistema.email.usuario", Nothing, False)), CStr(GetConfig("sistema.email.senha", Nothing, False)))
             mySmtpClient.Credentials = myNetworkCredential
             mySmtpClient.EnableSsl = GetConfig("sistema.email.enableSsl", False, False)
 
@@ -531,7 +531,7 @@ Public Class frmFaturasHtml
         End If
 
         Dim mySmtpClient As New SmtpClient(GetConfig("sistema.email.servidorSmtp", Nothing, False), GetConfig("sistema.email.portaSmtp", Nothing, False))
-        Dim myNetworkCredential As New Net.NetworkCredential(GetConfig("sistema.email.usuario", Nothing, False), GetConfig("sistema.email.senha", Nothing, False))
+        Dim myNetworkCredential As New System.Net.NetworkCredential(CStr(GetConfig("sistema.email.usuario", Nothing, False)), CStr(GetConfig("sistema.email.senha", Nothing, False)))
         mySmtpClient.Credentials = myNetworkCredential
         mySmtpClient.EnableSsl = GetConfig("sistema.email.enableSsl", False, False)
 

@@ -23,10 +23,10 @@ Public Class frmMessenger
 
         'carrega as mensagens recebidas
         Sql = "SELECT `m`.`id`, `m`.`data`, `m`.`hora`, `m`.`assunto`, `m`.`status`, `u`.`nome` "
-        ' The users table is read from the fattceleo database, while `mensagens` comes from the
+        ' The users table is read from the prefix schema, while `mensagens` comes from the
         ' connection's current database. A message whose sender has no matching user row is left
         ' out of the list.
-        Sql = Sql & "FROM `mensagens` `m`, fattceleo.usuarios `u` "
+        Sql = Sql & "FROM `mensagens` `m`, `" & strPrefixoTabelas & "`.`usuarios` `u` "
         Sql = Sql & "WHERE `m`.`id_remetente` = `u`.`id` "
         Sql = Sql & "AND `id_destinatario` = " & usuario.id & " "
         Sql = Sql & "ORDER BY `data` DESC, `hora` DESC"

@@ -2287,6 +2287,13 @@ Module modPrincipal
 	End Function
 
 	''' <summary>
+	''' The content of a file as Base64 text.
+	''' </summary>
+	Function EncodeFile(ByVal pArquivo As String) As String
+		Return Convert.ToBase64String(File.ReadAllBytes(pArquivo))
+	End Function
+
+	''' <summary>
 	''' Lists every interface that is up and has a hardware address, each as "[00:1A:2B:3C:4D:5E] ".
 	''' Returns "" when none qualifies.
 	''' </summary>

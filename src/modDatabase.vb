@@ -1,0 +1,98 @@
+Imports MySqlConnector
+
+''' <summary>
+''' The program's one connection to the MySQL/MariaDB server. Its default database is the company
+''' database (strBancoDados); shared tables are qualified with strPrefixoTabelas.
+''' </summary>
+Module modDatabase
+
+	Public Enum status
+		Desconectado = ADODB.ObjectStateEnum.adStateClosed
+		Conectado = ADODB.ObjectStateEnum.adStateOpen
+	End Enum
+
+	Private conexao As MySqlConnection
+
+	''' <summary>
+	''' Fills the mySql* values from the registry, where the proxy settings live too. A value that is
+	''' missing points at this machine.
+	''' </summary>
+	Public Sub LerParametrosConexao()
+		Dim chave As String = "HKEY_CURRENT_USER\Software\CalvaBex\" & nomeSistema & "\Conexao"
+		mySqlHostName = If(My.Computer.Registry.GetValue(chave, "Servidor", Nothing), "127.0.0.1")
+		mySqlPort = If(My.Computer.Registry.GetValue(chave, "Porta", Nothing), "3306")
+		mySqlUserName = If(My.Computer.Registry.GetValue(chave, "Usuario", Nothing), "root")
+		mySqlPassWord = If(My.Computer.Registry.GetValue(chave, "Senha", Nothing), "")
+	End Sub
+
+	''' <summary>
+	''' Opens the connection with the mySql* values on pBancoDados. Returns "" or the error text.
+	''' </summary>
+	Public Function Conectar(ByVal pBancoDados As String) As String
+		Desconectar()
+		Try
+			Dim dados As New MySqlConnectionStringBuilder
+			dados.Server = mySqlHostName
+			dados.Port = CUInt(mySqlPort)
+			dados.UserID = mySqlUserName
+			dados.Password = mySqlPassWord
+			dados.Database = pBancoDados
+			dados.AllowUserVariables = True
+			dados.AllowZeroDateTime = True
+			dados.ConvertZeroDateTime = True
+			conexao = New MySqlConnection(dados.ConnectionString)
+			conexao.Open()
+			Return ""
+		Catch ex As Exception
+			conexao = Nothing
+			Return ex.Message
+		End Try
+	End Function
+
+	Public Sub Desconectar()
+		If conexao IsNot Nothing Then conexao.Close()
+		conexao = Nothing
+	End Sub
+
+	Public Function getEstadoConexao() As status
+		If conexao IsNot Nothing AndAlso conexao.State = ConnectionState.Open Then Return status.Conectado
+		Return status.Desconectado
+	End Function
+
+	Private Function NovoComando(ByVal sql As String, ByVal parametros() As Object) As MySqlCommand
+		Dim cmd As New MySqlCommand(sql, conexao)
+		For Each valor As Object In parametros
+			cmd.Parameters.Add(New MySqlParameter With {.Value = If(valor, DBNull.Value)})
+		Next
+		Return cmd
+	End Function
+
+	''' <summary>
+	''' Runs a query into rs. Returns "" when rows came back (rs on the first row), "-1" when none
+	''' (rs open and empty), otherwise the error text. Each "?" in sql takes the next value of
+	''' parametros.
+	''' </summary>
+	Public Function Consultar(ByVal sql As String, ByVal rs As ADODB.Recordset, ByVal ParamArray parametros() As Object) As String
+		Try
+			rs.Open(NovoComando(sql, parametros))
+			Return If(rs.RecordCount > 0, "", "-1")
+		Catch ex As Exception
+			Return ex.Message
+		End Try
+	End Function
+
+	''' <summary>
+	''' Runs one or more statements. Returns "" or the error text.
+	''' </summary>
+	Public Function Executar(ByVal sql As String, ByVal ParamArray parametros() As Object) As String
+		Try
+			Using cmd As MySqlCommand = NovoComando(sql, parametros)
+				cmd.ExecuteNonQuery()
+			End Using
+			Return ""
+		Catch ex As Exception
+			Return ex.Message
+		End Try
+	End Function
+
+End Module

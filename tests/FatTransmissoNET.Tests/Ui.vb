@@ -1,0 +1,122 @@
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program's forms on one UI thread with its own message loop, as the program does,
+''' answers the message boxes they open and logs in through frmLogin.
+''' </summary>
+Public Module Ui
+	Private ReadOnly pronto As New ManualResetEvent(False)
+	Private janela As Form
+	Private ReadOnly tipoCaixa As Type = GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic)
+
+	''' <summary>Texts of the message boxes shown since the last Limpar.</summary>
+	Public ReadOnly Mensagens As New List(Of String)
+	''' <summary>Answers for the next message boxes; when empty, OK or Yes.</summary>
+	Public ReadOnly Respostas As New Queue(Of DialogResult)
+	''' <summary>Called for any other modal window (file dialogs and the like) that opens.</summary>
+	Public AoAbrirDialogo As Action(Of Form)
+
+	''' <summary>Starts the UI thread on first use (not in the module's constructor, which that thread would wait for).</summary>
+	Private Sub Iniciar()
+		If janela IsNot Nothing Then Return
+		Dim t As New Thread(AddressOf Laco)
+		t.SetApartmentState(ApartmentState.STA)
+		t.IsBackground = True
+		t.Start()
+		pronto.WaitOne()
+	End Sub
+
+	Private Sub Laco()
+		Dim f As New Form With {.ShowInTaskbar = False}
+		Dim h = f.Handle
+		janela = f
+		Dim relogio As New System.Windows.Forms.Timer With {.Interval = 50}
+		AddHandler relogio.Tick, AddressOf ResponderCaixas
+		relogio.Start()
+		pronto.Set()
+		Application.Run()
+	End Sub
+
+	Private Sub ResponderCaixas(ByVal sender As Object, ByVal e As EventArgs)
+		For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+			If f.GetType() Is tipoCaixa AndAlso f.Visible Then
+				SyncLock Mensagens
+					Mensagens.Add(tipoCaixa.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+				End SyncLock
+				Dim botoes As MessageBoxButtons = tipoCaixa.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+				f.DialogResult = If(Respostas.Count > 0, Respostas.Dequeue(), If(botoes = MessageBoxButtons.YesNo Or botoes = MessageBoxButtons.YesNoCancel, DialogResult.Yes, DialogResult.OK))
+			ElseIf f.Modal AndAlso f.Visible AndAlso AoAbrirDialogo IsNot Nothing Then
+				AoAbrirDialogo(f)
+			End If
+		Next
+	End Sub
+
+	''' <summary>Runs acao on the UI thread and waits for it; its exception is thrown here.</summary>
+	Public Sub Rodar(ByVal acao As Action)
+		Dim erro As Exception = Nothing
+		Iniciar()
+		janela.Invoke(New Action(Sub()
+									 Try
+										 acao()
+									 Catch ex As Exception
+										 erro = ex
+									 End Try
+								 End Sub))
+		If erro IsNot Nothing Then Throw New Exception(erro.Message, erro)
+	End Sub
+
+	Public Function Rodar(Of T)(ByVal funcao As Func(Of T)) As T
+		Dim r As T
+		Rodar(Sub() r = funcao())
+		Return r
+	End Function
+
+	''' <summary>Lets the UI thread handle its pending messages and timers for a while.</summary>
+	Public Sub Esperar(Optional ByVal ms As Integer = 300)
+		Thread.Sleep(ms)
+		Rodar(Sub() Application.DoEvents())
+	End Sub
+
+	Public Sub Limpar()
+		SyncLock Mensagens
+			Mensagens.Clear()
+		End SyncLock
+		Respostas.Clear()
+		AoAbrirDialogo = Nothing
+	End Sub
+
+	''' <summary>The last open form of type T, or Nothing.</summary>
+	Public Function Aberto(Of T As Form)() As T
+		Return Rodar(Function() Application.OpenForms.OfType(Of T)().LastOrDefault())
+	End Function
+
+	''' <summary>
+	''' Reloads the databases from src/sql, then logs in as the seeded administrator through frmLogin,
+	''' which opens frmPrincipal. Closes every form left open by an earlier test first.
+	''' </summary>
+	Public Sub Entrar(Optional ByVal login As String = "admin", Optional ByVal senha As String = "admin")
+		FecharTudo()
+		Banco.Recriar()
+		Limpar()
+		Rodar(Sub()
+					 Dim f As frmLogin = Global.FatTransmissão.NET.My.MyProject.Forms.frmLogin
+					 f.Show()
+					 f.txtUsuario.Text = login
+					 f.txtSenha.Text = senha
+					 f.cbEmpresa.SelectedItem = Banco.Empresa
+					 f.btEntrar.PerformClick()
+				 End Sub)
+		Esperar()
+	End Sub
+
+	Public Sub FecharTudo()
+		Rodar(Sub()
+					 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+						 If f IsNot janela Then f.Close()
+					 Next
+				 End Sub)
+	End Sub
+End Module
