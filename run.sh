@@ -62,7 +62,9 @@ test)
 	# The runner sits beside the program so that My.Application.Info.DirectoryPath is the program's folder.
 	cp -n "$HOME"/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$BIN"/
 	cd "$BIN"
-	FATT_DB_PORT=$PORT FATT_SQL="$ROOT/src/sql" xvfb-run -a mono xunit.console.exe FatTransmissoNET.Tests.dll -noappdomain "${@:2}"
+	# A home of its own keeps the registry (~/.mono) that the tests write apart from the user's.
+	mkdir -p "$ROOT/.db/home"
+	HOME="$ROOT/.db/home" FATT_DB_PORT=$PORT FATT_SQL="$ROOT/src/sql" xvfb-run -a mono xunit.console.exe FatTransmissoNET.Tests.dll -noappdomain "${@:2}"
 	;;
 start)
 	"${MYSQL[@]}" -e "USE $EMPRESA" 2>/dev/null || carregar_banco
