@@ -13,7 +13,7 @@ Public Class frmCadastroBancos
 	End Sub
 
 	Private Sub frmCadastroBancos_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		Owner.BringToFront()
+		If Owner IsNot Nothing Then Owner.BringToFront()
 		Me.Dispose()
 	End Sub
 

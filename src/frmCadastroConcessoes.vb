@@ -13,7 +13,7 @@ Public Class frmCadastroConcessoes
 	End Sub
 
 	Private Sub frmCadastroConcessoes_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		Owner.BringToFront()
+		If Owner IsNot Nothing Then Owner.BringToFront()
 		Me.Dispose()
 	End Sub
 

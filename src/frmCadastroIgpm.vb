@@ -12,7 +12,7 @@ Public Class frmCadastroIgpm
 	End Sub
 
 	Private Sub frmCadastroIgpm_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		Owner.BringToFront()
+		If Owner IsNot Nothing Then Owner.BringToFront()
 		Me.Dispose()
 	End Sub
 

@@ -11,10 +11,10 @@ Public Class frmCadastroMensagemCct
     Private nfeDescricaoProdutoCctConfig As Boolean = GetConfig("sistema.nfe.descricaoProdutoCctConfig", True, True)
 
     ''' <summary>
-    ''' The form must be shown with an owner, because Owner is used here without a check.
+    ''' Under Mono the main window closes its owned forms after itself, when Owner is already Nothing.
     ''' </summary>
     Private Sub frmCadastroMensagemCct_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Owner.BringToFront()
+        If Owner IsNot Nothing Then Owner.BringToFront()
         Me.Dispose()
     End Sub
 

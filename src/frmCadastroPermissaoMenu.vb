@@ -123,8 +123,8 @@ Public Class frmCadastroPermissaoMenu
     End Sub
 
     Private Sub frmCadastroPermissaoMenu_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' Owner must be set, so this form has to be shown with an owner.
-        Me.Owner.BringToFront()
+        ' Under Mono the main window closes its owned forms after itself, when Owner is already Nothing.
+        If Me.Owner IsNot Nothing Then Me.Owner.BringToFront()
         Me.Dispose()
     End Sub
 
