@@ -62,6 +62,9 @@ test)
 	# The runner sits beside the program so that My.Application.Info.DirectoryPath is the program's folder.
 	cp -n "$HOME"/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$BIN"/
 	cd "$BIN"
+	# explorer.exe is found on the PATH, as on Windows.
+	chmod +x ./*.exe
+	export PATH="$BIN:$PATH"
 	# A home of its own keeps the registry (~/.mono) that the tests write apart from the user's.
 	mkdir -p "$ROOT/.db/home"
 	HOME="$ROOT/.db/home" FATT_DB_PORT=$PORT FATT_SQL="$ROOT/src/sql" xvfb-run -a mono xunit.console.exe FatTransmissoNET.Tests.dll -noappdomain "${@:2}"
@@ -70,6 +73,8 @@ start)
 	"${MYSQL[@]}" -e "USE $EMPRESA" 2>/dev/null || carregar_banco
 	dotnet build "$ROOT/src/FatTransmissoNET.vbproj" -nologo -v q -p:NoWarn=NU1603
 	cd "$ROOT/src/bin/Debug/net48"
+	chmod +x ./*.exe
+	export PATH="$PWD:$PATH"
 	if [ -n "${DISPLAY:-}" ]; then mono FatTransmissoNET.exe; else xvfb-run -a mono FatTransmissoNET.exe; fi
 	;;
 *) echo "usage: $0 test|start" >&2; exit 2 ;;

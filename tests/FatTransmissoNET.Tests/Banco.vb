@@ -29,12 +29,18 @@ Public Module Banco
 		Mysql(File.ReadAllText(Path.Combine(pasta, "seed.sql")), Empresa)
 	End Sub
 
-	''' <summary>First column of the first row of a query on the program's connection, or Nothing.</summary>
+	''' <summary>First column of the first row of a query on the company database, or Nothing. It uses a
+	''' connection of its own, so the program's connection is left as it is.</summary>
 	Public Function Valor(ByVal sql As String, ByVal ParamArray parametros() As Object) As Object
-		Dim rs As New ADODB.Recordset
-		Dim erro As String = Consultar(sql, rs, parametros)
-		If erro = "-1" Then Return Nothing
-		If erro <> "" Then Throw New Exception(erro)
-		Return rs.Fields(0).Value
+		Using conexao As New MySqlConnector.MySqlConnection("Server=127.0.0.1;Port=" & Porta & ";User ID=root;Database=" & Empresa)
+			conexao.Open()
+			Using cmd As New MySqlConnector.MySqlCommand(sql, conexao)
+				For Each p As Object In parametros
+					cmd.Parameters.Add(New MySqlConnector.MySqlParameter With {.Value = p})
+				Next
+				Dim r As Object = cmd.ExecuteScalar()
+				Return If(TypeOf r Is DBNull, Nothing, r)
+			End Using
+		End Using
 	End Function
 End Module

@@ -95,11 +95,13 @@ Public Module Ui
 
 	''' <summary>
 	''' Reloads the databases from src/sql, then logs in as the seeded administrator through frmLogin,
-	''' which opens frmPrincipal. Closes every form left open by an earlier test first.
+	''' which opens frmPrincipal. Closes every form left open by an earlier test first. sqlAntes runs in the
+	''' company database before the login (settings that frmPrincipal_Load reads).
 	''' </summary>
-	Public Sub Entrar(Optional ByVal login As String = "admin", Optional ByVal senha As String = "admin")
+	Public Sub Entrar(Optional ByVal login As String = "admin", Optional ByVal senha As String = "admin", Optional ByVal sqlAntes As String = "")
 		FecharTudo()
 		Banco.Recriar()
+		If sqlAntes <> "" Then Banco.Mysql(sqlAntes, Banco.Empresa)
 		Limpar()
 		Rodar(Sub()
 					 Dim f As frmLogin = Global.FatTransmissão.NET.My.MyProject.Forms.frmLogin

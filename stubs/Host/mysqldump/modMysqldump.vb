@@ -1,6 +1,7 @@
 ' Stand-in for mysqldump.exe, which the program runs from its own folder: hands the same arguments
 ' on to the system's mysqldump and returns its exit code. The output file (--result-file=... or a
 ' "> file" that no shell has interpreted) gets its backslashes turned into the system's separator.
+' A bare -p is the program's empty password, so no password is asked for.
 Imports System.IO
 
 Module modMysqldump
@@ -15,6 +16,7 @@ Module modMysqldump
 			ElseIf arg.StartsWith(">") Then
 				arg = "--result-file=" & arg.Substring(1)
 			End If
+			If arg = "-p" Then arg = "--password="
 			If arg.StartsWith("--result-file=") Then arg = arg.Replace("\"c, Path.DirectorySeparatorChar)
 			' Quoted for the runtime's command-line parsing: backslash escapes inside double quotes.
 			argumentos.Add("""" & arg.Replace("\", "\\").Replace("""", "\""") & """")
