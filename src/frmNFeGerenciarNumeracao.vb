@@ -209,4 +209,10 @@ Public Class frmNFeGerenciarNumeracao
         Label1.Enabled = sender.Checked
         dtpCompetencia.Enabled = sender.Checked
     End Sub
+
+    Private Sub cbContratoConcessao_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbContratoConcessao.SelectedIndexChanged
+        ' The concession filter of ListarNumeracao reads the id from the hidden txtCodigoConcessao.
+        Dim rs As New ADODB.Recordset
+        txtCodigoConcessao.Text = If(Consultar("SELECT `id` FROM `concessoes` WHERE `contrato` = ?", rs, cbContratoConcessao.Text) = "", rs("id").Value.ToString, "")
+    End Sub
 End Class
