@@ -1,5 +1,6 @@
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Threading
 Imports NPOI.HSSF.UserModel
 
 ''' <summary>
@@ -20,8 +21,8 @@ Public Class FaturasTests
 					"INSERT INTO `contatos` (`id`, `nome`, `email`) VALUES (1, 'Fulano', 'fulano@cliente.test');" &
 					"INSERT INTO `clientes_contatos` (`id_cliente`, `id_contato`, `tipo`, `enviar_fatura`) VALUES (1234, 1, 'DOC', 'Sim');" &
 					"INSERT INTO `aliquotas_pis_cofins` VALUES ('PIS', '01/2000', 1.65), ('COFINS', '01/2000', 7.6);" &
-					"INSERT INTO `modelo_fatura_html` VALUES ('fatura_end_entrega', '<html><body>[FATURA.TITULO] [CABECALHO.COD_FATURA, ''000000''] [CABECALHO.NOM_CLIENTE] [ITENS.VLR_FATURA1] [SISTEMA.MENSAGEM_HISTORICO_FATURAMENTO]</body></html>')," &
-					"('fatura_pis_cofins_end_entrega', '<html><body>[FATURA.TITULO] [CABECALHO.COD_FATURA, ''000000''] [CABECALHO.VLR_PIS] [SISTEMA.TOTAL_FATURA]</body></html>');" &
+					"INSERT INTO `modelo_fatura_html` VALUES ('fatura_end_entrega', '<html><body><img src=""[SISTEMA.EMPRESA_LOGO_WEB]"">[FATURA.TITULO] [CABECALHO.COD_FATURA, ''000000''] [CABECALHO.NOM_CLIENTE] [ITENS.VLR_FATURA1] [SISTEMA.MENSAGEM_HISTORICO_FATURAMENTO]</body></html>')," &
+					"('fatura_pis_cofins_end_entrega', '<html><body><img src=""[SISTEMA.EMPRESA_LOGO_WEB]"">[FATURA.TITULO] [CABECALHO.COD_FATURA, ''000000''] [CABECALHO.VLR_PIS] [SISTEMA.TOTAL_FATURA]</body></html>');" &
 					"INSERT INTO `configuracoes` (`nome`, `tipo`, `valor`) VALUES ('fatura.pisCofins.aliquotasFixas', 'Boolean', 'True'), ('boleto.criarLinkFaturas', 'Boolean', 'False')," &
 					"('fatura.juros.historicoFaturamento', 'String', 'JUROS SOBRE A FATURA [juros_id_fatura_ref] PARCELA [juros_id_parcela_ref]-[juros_id_sub_parcela_ref]');", Banco.Empresa)
 	End Sub
@@ -59,5 +60,130 @@ Public Class FaturasTests
 					End Sub)
 		Assert.Contains(Ui.Mensagens, Function(m) m.Contains("não pode sofrer alterações") AndAlso m.Contains("02-1 já foi quitada"))
 	End Sub
+
+	''' <summary>Invoice 1: an avulsa of client 1234 with one unpaid parcel and its boleto.</summary>
+	Private Sub FaturaComBoleto()
+		Dim pasta As String = Path.Combine(Path.GetTempPath(), "fatt-faturas")
+		If Directory.Exists(pasta) Then Directory.Delete(pasta, True)
+		Directory.CreateDirectory(pasta)
+		File.WriteAllBytes(Path.Combine(pasta, "logo.gif"), {71, 73, 70, 56, 57, 97})
+		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (1, 1234, 1, 11, 2026, 500, 500, '2026-12-01', 'avulsa');" &
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `nosso_numero`, `valor_parcela`, `data_vencimento`) VALUES (1, 1, 1, '123456', 500, '2026-12-25');" &
+					"INSERT INTO `boletos` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `status`) VALUES (1, 1, 1, 'Registrado');", Banco.Empresa)
+		Ui.Rodar(Sub()
+						SetConfig("fatura.urlLogotipo", "String", Path.Combine(pasta, "logo.gif"), "", "", 1)
+						SetConfig("sistema.email.embedLogoEmpresa", "Boolean", "True", "False", "", 1)
+						SetConfig("fatura.html.caminhoExportacao", "String", pasta, "", "", 1)
+						SetConfig("boleto.arquivoRpt", "String", "boleto.rpt", "", "", 1)
+						SetConfig("boleto.arquivoRptExportacao", "String", "boleto.rpt", "", "", 1)
+						For Each nome As String In {"fatura.gerarFaturaTxt", "sistema.nfe.ativa", "sistema.nfe.gerarNfeTxt", "sistema.email.anexarXmlNfe", "sistema.email.confirmacaoEntrega", "sistema.email.confirmacaoLeitura"}
+							SetConfig(nome, "Boolean", "False", "False", "", 1)
+						Next
+					End Sub)
+	End Sub
+
+	Private Function Localizar(ByVal idFatura As Integer) As frmFaturasHtml
+		Dim f = Abrir(Of frmFaturasHtml)(Principal.MenuFaturasVisualizarEnviarFaturas)
+		Ui.Rodar(Sub()
+						f.rbPorFatura.Checked = True
+						f.txtFatura.Text = idFatura
+						f.btLocalizar.PerformClick()
+						f.lvFaturas.Items(0).Selected = True
+					End Sub)
+		Return f
+	End Function
+
+	<Fact>
+	Public Sub FaturaVistaEmHtmlGeradaEmDiscoEComBoleto()
+		FaturaComBoleto()
+		Dim f = Localizar(1)
+		' Mono's WebBrowser has no HTML engine, so the preview pane stays empty there; the same
+		' GetFaturaHtml text is checked in the file that Gerar em disco writes:
+		' <export folder>\2026-11\<ons><MM><yyyy><id>.html
+		Ui.Rodar(Sub()
+						f.rbGerarDisco.Checked = True
+						f.btExecutar.PerformClick()
+						' The boleto of parcel 1 in the report window.
+						f.cbVisualizar.SelectedIndex = 1
+					End Sub)
+		Assert.Contains("Faturas exportadas com sucesso!", Ui.Mensagens)
+		Dim html As String = File.ReadAllText(Path.Combine(Path.GetTempPath(), "fatt-faturas", "2026-11", "1234112026000001.html"))
+		Assert.Contains("FATURA AVULSA 000001 Distribuidora Teste S.A. 500,00", html)
+		Assert.Contains("data:image/gif;base64,R0lGODlh", html)
+		Dim r = Ui.Aberto(Of frmRelatorio)()
+		Assert.Equal("Impressão de Boletos", Ui.Rodar(Function() r.Text))
+		Assert.Equal("123456", Ui.Rodar(Function() CType(r.crvRelatorio.Controls(0), ListView).Items(0).Text))
+	End Sub
+
+	<Fact>
+	Public Sub FaturaEnviadaPorEmailComOBoleto()
+		FaturaComBoleto()
+		Dim receptor As New ReceptorSmtp
+		Ui.Rodar(Sub()
+						SetConfig("sistema.email.servidorSmtp", "String", "127.0.0.1", "", "", 1)
+						SetConfig("sistema.email.portaSmtp", "String", receptor.Porta, "25", "", 1)
+						SetConfig("sistema.email.emailRemetente", "String", "faturamento@empresa.test", "", "", 1)
+						SetConfig("sistema.email.nomeRemetente", "String", "Faturamento", "", "", 1)
+						SetConfig("sistema.email.mensagemCorpo", "String", "Segue a fatura de [periodo].", "", "", 1)
+						SetConfig("sistema.email.anexarBoletos", "Boolean", "True", "False", "", 1)
+					End Sub)
+		Dim f = Localizar(1)
+		Ui.Rodar(Sub()
+						f.rbEnviarSelecionada.Checked = True
+						f.btExecutar.PerformClick()
+					End Sub)
+		Assert.Contains("Fatura enviada com sucesso!", Ui.Mensagens)
+		Assert.True(receptor.Recebida.WaitOne(5000))
+		Assert.Contains("RCPT TO:<fulano@cliente.test>", receptor.Comandos)
+		Assert.Contains("Subject: Fatura 000001", receptor.Mensagem)
+		Assert.Contains("1234112026000001.html", receptor.Mensagem)
+		Assert.Contains("12341120260000011.pdf", receptor.Mensagem)
+		Assert.Equal("S", Banco.Valor("SELECT `enviada` FROM `faturas` WHERE `id_fatura` = 1"))
+	End Sub
+
+	''' <summary>A one-message SMTP server on 127.0.0.1 that keeps the commands and the DATA it gets.</summary>
+	Private Class ReceptorSmtp
+		Public ReadOnly Porta As Integer
+		Public ReadOnly Comandos As New List(Of String)
+		Public Mensagem As String = ""
+		Public ReadOnly Recebida As New ManualResetEvent(False)
+		Private ReadOnly ouvinte As New TcpListener(IPAddress.Loopback, 0)
+
+		Public Sub New()
+			ouvinte.Start()
+			Porta = CType(ouvinte.LocalEndpoint, IPEndPoint).Port
+			Dim t As New Thread(AddressOf Atender) With {.IsBackground = True}
+			t.Start()
+		End Sub
+
+		Private Sub Atender()
+			Using cliente As TcpClient = ouvinte.AcceptTcpClient(), leitor As New StreamReader(cliente.GetStream()), escritor As New StreamWriter(cliente.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+				escritor.WriteLine("220 teste")
+				Do
+					Dim linha As String = leitor.ReadLine()
+					If linha Is Nothing Then Exit Do
+					Comandos.Add(linha)
+					If linha = "DATA" Then
+						escritor.WriteLine("354 fim com .")
+						Dim dados As New Text.StringBuilder
+						Do
+							linha = leitor.ReadLine()
+							If linha Is Nothing OrElse linha = "." Then Exit Do
+							dados.AppendLine(linha)
+						Loop
+						Mensagem = dados.ToString()
+						Recebida.Set()
+						escritor.WriteLine("250 ok")
+					ElseIf linha = "QUIT" Then
+						escritor.WriteLine("221 tchau")
+						Exit Do
+					Else
+						escritor.WriteLine("250 ok")
+					End If
+				Loop
+			End Using
+			ouvinte.Stop()
+		End Sub
+	End Class
 
 End Class
