@@ -61,6 +61,46 @@ Public Class FaturasTests
 		Assert.Contains(Ui.Mensagens, Function(m) m.Contains("não pode sofrer alterações") AndAlso m.Contains("02-1 já foi quitada"))
 	End Sub
 
+	<Fact>
+	Public Sub FaturaDeJurosGravadaEVencimentoAlterado()
+		' Parcel 01-1 of invoice 1, 1.000,00 due 25/01/2026 and paid on 10/03/2026.
+		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (1, 1234, 1, 12, 2025, 1000, 1000, '2025-12-20', 'avulsa');" &
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `valor_pago`, `data_vencimento`, `data_pagamento`) VALUES (1, 1, 1, 1000, 1000, '2026-01-25', '2026-03-10');" &
+					"INSERT INTO `igpm` VALUES ('01/2026', 0.5), ('02/2026', 1.0);", Banco.Empresa)
+		Dim f = Abrir(Of frmCadastroFaturasJurosV2)(Principal.MenuCadastrosFaturasJurosCadastrarAlterarFaturasJuros)
+		Ui.Rodar(Sub()
+						f.LocalizarParcela(1, 1, 1)
+						f.btCalcular.PerformClick()
+						' IGP-M 1,005 x 1,010 on 1.000,00; then 1 % a month over 44 days.
+						Assert.Equal("15,05", f.txtValorCorrecao.Text)
+						Assert.Equal("14,89", f.txtValorJuros.Text)
+						f.btSalvar.PerformClick()
+					End Sub)
+		Assert.Contains("Fatura gravada com sucesso!", Ui.Mensagens)
+		Assert.Equal("juros", Banco.Valor("SELECT `tipo_fatura` FROM `faturas` WHERE `id_fatura` = 2"))
+		Assert.Equal(29.94D, Banco.Valor("SELECT `valor_parcela` FROM `faturas_det` WHERE `id_fatura` = 2 AND `id_parcela` = 1 AND `id_sub_parcela` = 1"))
+		Assert.Contains("JUROS SOBRE A FATURA 1 PARCELA 1-1", Ui.Rodar(Function() GetFaturaHtml(2, "")))
+
+		Dim v = Abrir(Of frmCadastroFaturasJurosAlteracaoVencimento)(Principal.MenuCadastrosFaturasJurosAlterarDataVencimento)
+		Ui.Rodar(Sub()
+						v.LocalizarFatura(2)
+						v.dtpNovoVencimento.Value = New Date(2027, 2, 10)
+						v.btSalvar.PerformClick()
+					End Sub)
+		Assert.Equal(New Date(2027, 2, 10), Banco.Valor("SELECT `data_vencimento` FROM `faturas_det` WHERE `id_fatura` = 2"))
+
+		' Once its parcel is paid, neither screen lets the interest invoice change.
+		Banco.Mysql("UPDATE `faturas_det` SET `valor_pago` = 29.94 WHERE `id_fatura` = 2", Banco.Empresa)
+		Ui.Limpar()
+		Ui.Rodar(Sub()
+						v.LocalizarFatura(2)
+						Assert.False(v.btSalvar.Enabled)
+						f.LocalizarFatura(2)
+						Assert.False(f.btSalvar.Enabled)
+					End Sub)
+		Assert.Equal(2, Ui.Mensagens.Where(Function(m) m.Contains("já foi quitada ou contabilizada")).Count())
+	End Sub
+
 	''' <summary>Invoice 1: an avulsa of client 1234 with one unpaid parcel and its boleto.</summary>
 	Private Sub FaturaComBoleto()
 		Dim pasta As String = Path.Combine(Path.GetTempPath(), "fatt-faturas")
