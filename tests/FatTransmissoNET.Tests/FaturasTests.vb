@@ -101,6 +101,50 @@ Public Class FaturasTests
 		Assert.Equal(2, Ui.Mensagens.Where(Function(m) m.Contains("já foi quitada ou contabilizada")).Count())
 	End Sub
 
+	<Fact>
+	Public Sub PlanilhaDoAvcImportada()
+		' Header rows, then client 1234 (Total 800 in three parcels) and client 9999, who does not exist.
+		Dim arquivo As String = Path.Combine(Path.GetTempPath(), "fatt-avc.xls")
+		Dim livro As New HSSFWorkbook
+		Dim folha = livro.CreateSheet("AVC")
+		folha.CreateRow(0).CreateCell(0).SetCellValue("AVISO DE CRÉDITO")
+		folha.CreateRow(5).CreateCell(0).SetCellValue("Código")
+		Dim linhas As Object()() = {New Object() {1234, "DTE", "11.111.111/0001-11", 600, 100, 50, 20, 10, 20, 266.67, 266.67, 266.66, 800},
+									New Object() {9999, "XYZ", "", 100, 0, 0, 0, 0, 0, 50, 50, 0, 100}}
+		For i As Integer = 0 To 1
+			Dim r = folha.CreateRow(6 + i)
+			For c As Integer = 0 To 12
+				If TypeOf linhas(i)(c) Is String Then r.CreateCell(c).SetCellValue(CStr(linhas(i)(c))) Else r.CreateCell(c).SetCellValue(CDbl(linhas(i)(c)))
+			Next
+		Next
+		Using fs As New FileStream(arquivo, FileMode.Create)
+			livro.Write(fs)
+		End Using
+		Ui.Rodar(Sub() SetConfig("fatura.pisCofins", "Boolean", "True", "False", "", 0))
+
+		Dim f = Abrir(Of frmImportarAvc)(Principal.MenuFaturasImportarFaturasAvc)
+		Ui.Rodar(Sub()
+						f.txtArquivo.Text = arquivo
+						f.txtNumeroAvc.Text = "4711"
+						f.btAnalisar.PerformClick()
+						Assert.Equal(2, f.lvFaturas.Items.Count)
+						Assert.Equal("881,55", f.lvFaturas.Items(0).SubItems(2).Text)
+					End Sub)
+		Assert.Equal(0L, Banco.Valor("SELECT COUNT(*) FROM `faturas`"))
+		Ui.Rodar(Sub() f.btImportar.PerformClick())
+		Assert.Contains("Importação concluída!", Ui.Mensagens)
+		Assert.Contains(Ui.Rodar(Function() f.lbLog.Items.Cast(Of String)().ToList()), Function(l) l.EndsWith("O cliente 9999 não existe!"))
+		Assert.Equal(1L, Banco.Valor("SELECT COUNT(*) FROM `faturas` WHERE `tipo_fatura` = 'avc' AND `avc_numero` = 4711 AND `codigo_ons` = 1234"))
+		' PIS 14,55 and COFINS 67,00 grossed up on the Total of 800,00, spread over the three parcels.
+		Assert.Equal(14.55D, Banco.Valor("SELECT `valor_pis` FROM `faturas`"))
+		Assert.Equal(881.55D, Banco.Valor("SELECT `valor_total` FROM `faturas`"))
+		Assert.Equal(881.55D, Banco.Valor("SELECT SUM(`valor_parcela`) FROM `faturas_det`"))
+		Assert.Equal(3L, Banco.Valor("SELECT COUNT(*) FROM `faturas_det`"))
+		' The same AVC again leaves the client's invoice alone.
+		Ui.Rodar(Sub() f.btImportar.PerformClick())
+		Assert.Equal(1L, Banco.Valor("SELECT COUNT(*) FROM `faturas`"))
+	End Sub
+
 	''' <summary>Invoice 1: an avulsa of client 1234 with one unpaid parcel and its boleto.</summary>
 	Private Sub FaturaComBoleto()
 		Dim pasta As String = Path.Combine(Path.GetTempPath(), "fatt-faturas")
