@@ -60,15 +60,18 @@ Public Class frmCadastroFaturasJurosV2
 		txtIdParcelaRef.Text = "1"
 		txtIdSubParcelaRef.Text = "1"
 		LimparParcelaRef()
-		txtValorCorrecao.Text = "0,00"
-		txtValorJuros.Text = "0,00"
-		txtValorTotal.Text = "0,00"
 		btSalvar.Enabled = True
 		btCalcular.Enabled = True
 		txtIdFatura.Select()
 	End Sub
 
+	''' <summary>
+	''' The amounts belong to the parcel, so they are zeroed with it and Salvar waits for Calcular.
+	''' </summary>
 	Private Sub LimparParcelaRef()
+		txtValorCorrecao.Text = "0,00"
+		txtValorJuros.Text = "0,00"
+		txtValorTotal.Text = "0,00"
 		txtCodigoConcessao.Clear()
 		txtCodigoOns.Clear()
 		txtRazaoSocial.Clear()
