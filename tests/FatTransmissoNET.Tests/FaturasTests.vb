@@ -1,0 +1,273 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+Imports NPOI.HSSF.UserModel
+
+''' <summary>
+''' The Faturas jobs from the menu: avulsa and interest invoices, the AVC import, the invoice
+''' HTML and its e-mail.
+''' </summary>
+Public Class FaturasTests
+
+	Private ReadOnly Principal As frmPrincipal
+
+	Public Sub New()
+		Ui.Entrar()
+		Principal = Global.FatTransmissão.NET.My.MyProject.Forms.frmPrincipal
+		' One concession, a client with its billing contact, the PIS/COFINS rates, the templates
+		' GetFaturaHtml reads and the settings the invoice code reads without a default.
+		Banco.Mysql("INSERT INTO `concessoes` (`id`, `contrato`, `codigo_ons`, `descricao`) VALUES (1, '001/2001', 9000, 'Concessão');" &
+					"INSERT INTO `clientes` (`codigo_ons`, `razao_social`, `sigla`, `cnpj`) VALUES (1234, 'Distribuidora Teste S.A.', 'DTE', '11.111.111/0001-11');" &
+					"INSERT INTO `contatos` (`id`, `nome`, `email`) VALUES (1, 'Fulano', 'fulano@cliente.test');" &
+					"INSERT INTO `clientes_contatos` (`id_cliente`, `id_contato`, `tipo`, `enviar_fatura`) VALUES (1234, 1, 'DOC', 'Sim');" &
+					"INSERT INTO `aliquotas_pis_cofins` VALUES ('PIS', '01/2000', 1.65), ('COFINS', '01/2000', 7.6);" &
+					"INSERT INTO `modelo_fatura_html` VALUES ('fatura_end_entrega', '<html><body><img src=""[SISTEMA.EMPRESA_LOGO_WEB]"">[FATURA.TITULO] [CABECALHO.COD_FATURA, ''000000''] [CABECALHO.NOM_CLIENTE] [ITENS.VLR_FATURA1] [SISTEMA.MENSAGEM_HISTORICO_FATURAMENTO]</body></html>')," &
+					"('fatura_pis_cofins_end_entrega', '<html><body><img src=""[SISTEMA.EMPRESA_LOGO_WEB]"">[FATURA.TITULO] [CABECALHO.COD_FATURA, ''000000''] [CABECALHO.VLR_PIS] [SISTEMA.TOTAL_FATURA]</body></html>');" &
+					"INSERT INTO `configuracoes` (`nome`, `tipo`, `valor`) VALUES ('fatura.pisCofins.aliquotasFixas', 'Boolean', 'True'), ('boleto.criarLinkFaturas', 'Boolean', 'False')," &
+					"('fatura.juros.historicoFaturamento', 'String', 'JUROS SOBRE A FATURA [juros_id_fatura_ref] PARCELA [juros_id_parcela_ref]-[juros_id_sub_parcela_ref]');", Banco.Empresa)
+	End Sub
+
+	Private Function Abrir(Of T As Form)(ByVal menu As ToolStripMenuItem) As T
+		Ui.Rodar(Sub() menu.PerformClick())
+		Return Ui.Aberto(Of T)()
+	End Function
+
+	<Fact>
+	Public Sub FaturaAvulsaGravadaComParcelasEPisCofins()
+		Dim f = Abrir(Of frmCadastroFaturasAvulsasCct)(Principal.MenuCadastrosFaturasAvulsasCCT)
+		Ui.Rodar(Sub()
+						f.LocalizarCliente(1234)
+						f.txtValor.Text = "1000"
+						f.chkIncluirPisCofins.Checked = True
+						f.btCalcular.PerformClick()
+						f.btSalvar.PerformClick()
+					End Sub)
+		Assert.Contains("Fatura gravada com sucesso!", Ui.Mensagens)
+		Dim id As Integer = Banco.Valor("SELECT MAX(`id_fatura`) FROM `faturas`")
+		Assert.Equal("avulsa", Banco.Valor("SELECT `tipo_fatura` FROM `faturas` WHERE `id_fatura` = ?", id))
+		Assert.Equal(18.18D, Banco.Valor("SELECT `valor_pis` FROM `faturas` WHERE `id_fatura` = ?", id))
+		Assert.Equal(83.75D, Banco.Valor("SELECT `valor_cofins` FROM `faturas` WHERE `id_fatura` = ?", id))
+		Assert.Equal(1101.93D, Banco.Valor("SELECT `valor_total` FROM `faturas` WHERE `id_fatura` = ?", id))
+		Assert.Equal(3L, Banco.Valor("SELECT COUNT(*) FROM `faturas_det` WHERE `id_fatura` = ?", id))
+		Assert.Equal(1101.93D, Banco.Valor("SELECT SUM(`valor_parcela`) FROM `faturas_det` WHERE `id_fatura` = ?", id))
+
+		' A paid parcel blocks the invoice: it loads, but Salvar is turned off.
+		Banco.Mysql("UPDATE `faturas_det` SET `valor_pago` = 10 WHERE `id_parcela` = 2", Banco.Empresa)
+		Ui.Rodar(Sub()
+						f.btNova.PerformClick()
+						f.LocalizarFatura(id)
+						Assert.False(f.btSalvar.Enabled)
+					End Sub)
+		Assert.Contains(Ui.Mensagens, Function(m) m.Contains("não pode sofrer alterações") AndAlso m.Contains("02-1 já foi quitada"))
+	End Sub
+
+	<Fact>
+	Public Sub FaturaDeJurosGravadaEVencimentoAlterado()
+		' Parcel 01-1 of invoice 1, 1.000,00 due 25/01/2026 and paid on 10/03/2026.
+		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (1, 1234, 1, 12, 2025, 1000, 1000, '2025-12-20', 'avulsa');" &
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `valor_pago`, `data_vencimento`, `data_pagamento`) VALUES (1, 1, 1, 1000, 1000, '2026-01-25', '2026-03-10');" &
+					"INSERT INTO `igpm` VALUES ('01/2026', 0.5), ('02/2026', 1.0);", Banco.Empresa)
+		Dim f = Abrir(Of frmCadastroFaturasJurosV2)(Principal.MenuCadastrosFaturasJurosCadastrarAlterarFaturasJuros)
+		Ui.Rodar(Sub()
+						f.LocalizarParcela(1, 1, 1)
+						f.btCalcular.PerformClick()
+						' IGP-M 1,005 x 1,010 on 1.000,00; then 1 % a month over 44 days.
+						Assert.Equal("15,05", f.txtValorCorrecao.Text)
+						Assert.Equal("14,89", f.txtValorJuros.Text)
+						f.btSalvar.PerformClick()
+					End Sub)
+		Assert.Contains("Fatura gravada com sucesso!", Ui.Mensagens)
+		Assert.Equal("juros", Banco.Valor("SELECT `tipo_fatura` FROM `faturas` WHERE `id_fatura` = 2"))
+		Assert.Equal(29.94D, Banco.Valor("SELECT `valor_parcela` FROM `faturas_det` WHERE `id_fatura` = 2 AND `id_parcela` = 1 AND `id_sub_parcela` = 1"))
+		Assert.Contains("JUROS SOBRE A FATURA 1 PARCELA 1-1", Ui.Rodar(Function() GetFaturaHtml(2, "")))
+
+		Dim v = Abrir(Of frmCadastroFaturasJurosAlteracaoVencimento)(Principal.MenuCadastrosFaturasJurosAlterarDataVencimento)
+		Ui.Rodar(Sub()
+						v.LocalizarFatura(2)
+						v.dtpNovoVencimento.Value = New Date(2027, 2, 10)
+						v.btSalvar.PerformClick()
+					End Sub)
+		Assert.Equal(New Date(2027, 2, 10), Banco.Valor("SELECT `data_vencimento` FROM `faturas_det` WHERE `id_fatura` = 2"))
+
+		' Once its parcel is paid, neither screen lets the interest invoice change.
+		Banco.Mysql("UPDATE `faturas_det` SET `valor_pago` = 29.94 WHERE `id_fatura` = 2", Banco.Empresa)
+		Ui.Limpar()
+		Ui.Rodar(Sub()
+						v.LocalizarFatura(2)
+						Assert.False(v.btSalvar.Enabled)
+						f.LocalizarFatura(2)
+						Assert.False(f.btSalvar.Enabled)
+					End Sub)
+		Assert.Equal(2, Ui.Mensagens.Where(Function(m) m.Contains("já foi quitada ou contabilizada")).Count())
+	End Sub
+
+	<Fact>
+	Public Sub PlanilhaDoAvcImportada()
+		' Header rows, then client 1234 (Total 800 in three parcels) and client 9999, who does not exist.
+		Dim arquivo As String = Path.Combine(Path.GetTempPath(), "fatt-avc.xls")
+		Dim livro As New HSSFWorkbook
+		Dim folha = livro.CreateSheet("AVC")
+		folha.CreateRow(0).CreateCell(0).SetCellValue("AVISO DE CRÉDITO")
+		folha.CreateRow(5).CreateCell(0).SetCellValue("Código")
+		Dim linhas As Object()() = {New Object() {1234, "DTE", "11.111.111/0001-11", 600, 100, 50, 20, 10, 20, 266.67, 266.67, 266.66, 800},
+									New Object() {9999, "XYZ", "", 100, 0, 0, 0, 0, 0, 50, 50, 0, 100}}
+		For i As Integer = 0 To 1
+			Dim r = folha.CreateRow(6 + i)
+			For c As Integer = 0 To 12
+				If TypeOf linhas(i)(c) Is String Then r.CreateCell(c).SetCellValue(CStr(linhas(i)(c))) Else r.CreateCell(c).SetCellValue(CDbl(linhas(i)(c)))
+			Next
+		Next
+		Using fs As New FileStream(arquivo, FileMode.Create)
+			livro.Write(fs)
+		End Using
+		Ui.Rodar(Sub() SetConfig("fatura.pisCofins", "Boolean", "True", "False", "", 0))
+
+		Dim f = Abrir(Of frmImportarAvc)(Principal.MenuFaturasImportarFaturasAvc)
+		Ui.Rodar(Sub()
+						f.txtArquivo.Text = arquivo
+						f.txtNumeroAvc.Text = "4711"
+						f.btAnalisar.PerformClick()
+						Assert.Equal(2, f.lvFaturas.Items.Count)
+						Assert.Equal("881,55", f.lvFaturas.Items(0).SubItems(2).Text)
+					End Sub)
+		Assert.Equal(0L, Banco.Valor("SELECT COUNT(*) FROM `faturas`"))
+		Ui.Rodar(Sub() f.btImportar.PerformClick())
+		Assert.Contains("Importação concluída!", Ui.Mensagens)
+		Assert.Contains(Ui.Rodar(Function() f.lbLog.Items.Cast(Of String)().ToList()), Function(l) l.EndsWith("O cliente 9999 não existe!"))
+		Assert.Equal(1L, Banco.Valor("SELECT COUNT(*) FROM `faturas` WHERE `tipo_fatura` = 'avc' AND `avc_numero` = 4711 AND `codigo_ons` = 1234"))
+		' PIS 14,55 and COFINS 67,00 grossed up on the Total of 800,00, spread over the three parcels.
+		Assert.Equal(14.55D, Banco.Valor("SELECT `valor_pis` FROM `faturas`"))
+		Assert.Equal(881.55D, Banco.Valor("SELECT `valor_total` FROM `faturas`"))
+		Assert.Equal(881.55D, Banco.Valor("SELECT SUM(`valor_parcela`) FROM `faturas_det`"))
+		Assert.Equal(3L, Banco.Valor("SELECT COUNT(*) FROM `faturas_det`"))
+		' The same AVC again leaves the client's invoice alone.
+		Ui.Rodar(Sub() f.btImportar.PerformClick())
+		Assert.Equal(1L, Banco.Valor("SELECT COUNT(*) FROM `faturas`"))
+	End Sub
+
+	''' <summary>Invoice 1: an avulsa of client 1234 with one unpaid parcel and its boleto.</summary>
+	Private Sub FaturaComBoleto()
+		Dim pasta As String = Path.Combine(Path.GetTempPath(), "fatt-faturas")
+		If Directory.Exists(pasta) Then Directory.Delete(pasta, True)
+		Directory.CreateDirectory(pasta)
+		File.WriteAllBytes(Path.Combine(pasta, "logo.gif"), {71, 73, 70, 56, 57, 97})
+		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (1, 1234, 1, 11, 2026, 500, 500, '2026-12-01', 'avulsa');" &
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `nosso_numero`, `valor_parcela`, `data_vencimento`) VALUES (1, 1, 1, '123456', 500, '2026-12-25');" &
+					"INSERT INTO `boletos` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `status`) VALUES (1, 1, 1, 'Registrado');", Banco.Empresa)
+		Ui.Rodar(Sub()
+						SetConfig("fatura.urlLogotipo", "String", Path.Combine(pasta, "logo.gif"), "", "", 1)
+						SetConfig("sistema.email.embedLogoEmpresa", "Boolean", "True", "False", "", 1)
+						SetConfig("fatura.html.caminhoExportacao", "String", pasta, "", "", 1)
+						SetConfig("boleto.arquivoRpt", "String", "boleto.rpt", "", "", 1)
+						SetConfig("boleto.arquivoRptExportacao", "String", "boleto.rpt", "", "", 1)
+						For Each nome As String In {"fatura.gerarFaturaTxt", "sistema.nfe.ativa", "sistema.nfe.gerarNfeTxt", "sistema.email.anexarXmlNfe", "sistema.email.confirmacaoEntrega", "sistema.email.confirmacaoLeitura"}
+							SetConfig(nome, "Boolean", "False", "False", "", 1)
+						Next
+					End Sub)
+	End Sub
+
+	Private Function Localizar(ByVal idFatura As Integer) As frmFaturasHtml
+		Dim f = Abrir(Of frmFaturasHtml)(Principal.MenuFaturasVisualizarEnviarFaturas)
+		Ui.Rodar(Sub()
+						f.rbPorFatura.Checked = True
+						f.txtFatura.Text = idFatura
+						f.btLocalizar.PerformClick()
+						f.lvFaturas.Items(0).Selected = True
+					End Sub)
+		Return f
+	End Function
+
+	<Fact>
+	Public Sub FaturaVistaEmHtmlGeradaEmDiscoEComBoleto()
+		FaturaComBoleto()
+		Dim f = Localizar(1)
+		' Mono's WebBrowser has no HTML engine, so the preview pane stays empty there; the same
+		' GetFaturaHtml text is checked in the file that Gerar em disco writes:
+		' <export folder>\2026-11\<ons><MM><yyyy><id>.html
+		Ui.Rodar(Sub()
+						f.rbGerarDisco.Checked = True
+						f.btExecutar.PerformClick()
+						' The boleto of parcel 1 in the report window.
+						f.cbVisualizar.SelectedIndex = 1
+					End Sub)
+		Assert.Contains("Faturas exportadas com sucesso!", Ui.Mensagens)
+		Dim html As String = File.ReadAllText(Path.Combine(Path.GetTempPath(), "fatt-faturas", "2026-11", "1234112026000001.html"))
+		Assert.Contains("FATURA AVULSA 000001 Distribuidora Teste S.A. 500,00", html)
+		Assert.Contains("data:image/gif;base64,R0lGODlh", html)
+		Dim r = Ui.Aberto(Of frmRelatorio)()
+		Assert.Equal("Impressão de Boletos", Ui.Rodar(Function() r.Text))
+		Assert.Equal("123456", Ui.Rodar(Function() CType(r.crvRelatorio.Controls(0), ListView).Items(0).Text))
+	End Sub
+
+	<Fact>
+	Public Sub FaturaEnviadaPorEmailComOBoleto()
+		FaturaComBoleto()
+		Dim receptor As New ReceptorSmtp
+		Ui.Rodar(Sub()
+						SetConfig("sistema.email.servidorSmtp", "String", "127.0.0.1", "", "", 1)
+						SetConfig("sistema.email.portaSmtp", "String", receptor.Porta, "25", "", 1)
+						SetConfig("sistema.email.emailRemetente", "String", "faturamento@empresa.test", "", "", 1)
+						SetConfig("sistema.email.nomeRemetente", "String", "Faturamento", "", "", 1)
+						SetConfig("sistema.email.mensagemCorpo", "String", "Segue a fatura de [periodo].", "", "", 1)
+						SetConfig("sistema.email.anexarBoletos", "Boolean", "True", "False", "", 1)
+					End Sub)
+		Dim f = Localizar(1)
+		Ui.Rodar(Sub()
+						f.rbEnviarSelecionada.Checked = True
+						f.btExecutar.PerformClick()
+					End Sub)
+		Assert.Contains("Fatura enviada com sucesso!", Ui.Mensagens)
+		Assert.True(receptor.Recebida.WaitOne(5000))
+		Assert.Contains("RCPT TO:<fulano@cliente.test>", receptor.Comandos)
+		Assert.Contains("Subject: Fatura 000001", receptor.Mensagem)
+		Assert.Contains("1234112026000001.html", receptor.Mensagem)
+		Assert.Contains("12341120260000011.pdf", receptor.Mensagem)
+		Assert.Equal("S", Banco.Valor("SELECT `enviada` FROM `faturas` WHERE `id_fatura` = 1"))
+	End Sub
+
+	''' <summary>A one-message SMTP server on 127.0.0.1 that keeps the commands and the DATA it gets.</summary>
+	Private Class ReceptorSmtp
+		Public ReadOnly Porta As Integer
+		Public ReadOnly Comandos As New List(Of String)
+		Public Mensagem As String = ""
+		Public ReadOnly Recebida As New ManualResetEvent(False)
+		Private ReadOnly ouvinte As New TcpListener(IPAddress.Loopback, 0)
+
+		Public Sub New()
+			ouvinte.Start()
+			Porta = CType(ouvinte.LocalEndpoint, IPEndPoint).Port
+			Dim t As New Thread(AddressOf Atender) With {.IsBackground = True}
+			t.Start()
+		End Sub
+
+		Private Sub Atender()
+			Using cliente As TcpClient = ouvinte.AcceptTcpClient(), leitor As New StreamReader(cliente.GetStream()), escritor As New StreamWriter(cliente.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+				escritor.WriteLine("220 teste")
+				Do
+					Dim linha As String = leitor.ReadLine()
+					If linha Is Nothing Then Exit Do
+					Comandos.Add(linha)
+					If linha = "DATA" Then
+						escritor.WriteLine("354 fim com .")
+						Dim dados As New Text.StringBuilder
+						Do
+							linha = leitor.ReadLine()
+							If linha Is Nothing OrElse linha = "." Then Exit Do
+							dados.AppendLine(linha)
+						Loop
+						Mensagem = dados.ToString()
+						Recebida.Set()
+						escritor.WriteLine("250 ok")
+					ElseIf linha = "QUIT" Then
+						escritor.WriteLine("221 tchau")
+						Exit Do
+					Else
+						escritor.WriteLine("250 ok")
+					End If
+				Loop
+			End Using
+			ouvinte.Stop()
+		End Sub
+	End Class
+
+End Class
