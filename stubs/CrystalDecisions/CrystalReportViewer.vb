@@ -1,5 +1,5 @@
 ' Stand-in for the Crystal Reports viewer control (CrystalDecisions.Windows.Forms.CrystalReportViewer):
-' a list of the report's rows, one column per data source column.
+' the report's title above a list of its rows, one column per data source column.
 
 Namespace CrystalDecisions.Windows.Forms
 
@@ -7,6 +7,7 @@ Namespace CrystalDecisions.Windows.Forms
 		Inherits System.Windows.Forms.Control
 
 		Private ReadOnly lista As New System.Windows.Forms.ListView
+		Private ReadOnly titulo As New System.Windows.Forms.Label
 		Private relatorio As Object
 
 		Public Sub New()
@@ -15,6 +16,9 @@ Namespace CrystalDecisions.Windows.Forms
 			lista.FullRowSelect = True
 			lista.GridLines = True
 			Controls.Add(lista)
+			titulo.Dock = System.Windows.Forms.DockStyle.Top
+			titulo.Font = New System.Drawing.Font(titulo.Font, System.Drawing.FontStyle.Bold)
+			Controls.Add(titulo)
 		End Sub
 
 		''' <summary>The ReportDocument shown; setting it fills the list with its rows.</summary>
@@ -25,8 +29,10 @@ Namespace CrystalDecisions.Windows.Forms
 			Set(ByVal value As Object)
 				relatorio = value
 				lista.Clear()
+				titulo.Text = ""
 				Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(value, CrystalDecisions.CrystalReports.Engine.ReportDocument)
 				If rpt Is Nothing Then Exit Property
+				titulo.Text = rpt.SummaryInfo.ReportTitle
 				For Each coluna As String In rpt.Colunas
 					lista.Columns.Add(coluna, 120)
 				Next

@@ -1,6 +1,7 @@
 ' Stand-in for the Crystal Reports engine (CrystalDecisions.CrystalReports.Engine.ReportDocument and
-' CrystalDecisions.Shared.ExportFormatType): the .rpt layout is not rendered. The report is the title
-' (the .rpt file name) and one line per data source row, the column values separated by " | ".
+' CrystalDecisions.Shared.ExportFormatType and SummaryInfo): the .rpt layout is not rendered. The report is
+' the title (SummaryInfo.ReportTitle, at first the .rpt file name) and one line per data source row, the
+' column values separated by " | ".
 Imports System.IO
 Imports System.Text
 
@@ -9,6 +10,11 @@ Namespace CrystalDecisions.Shared
 	Public Enum ExportFormatType
 		PortableDocFormat = 5
 	End Enum
+
+	''' <summary>The report's document properties; the title heads the report.</summary>
+	Public Class SummaryInfo
+		Public Property ReportTitle As String = ""
+	End Class
 
 End Namespace
 
@@ -21,14 +27,14 @@ End Namespace
 Namespace CrystalDecisions.CrystalReports.Engine
 
 	Public Class ReportDocument
-		Friend Titulo As String = ""
+		Public ReadOnly Property SummaryInfo As New CrystalDecisions.Shared.SummaryInfo
 		Friend Colunas As New List(Of String)
 		Friend Linhas As New List(Of String())
 
 		''' <summary>Keeps the report's file name as its title. The file itself is not read and need not exist.</summary>
 		Public Sub Load(ByVal path As String)
 			Dim partes() As String = path.Split("\"c, "/"c)
-			Titulo = IO.Path.GetFileNameWithoutExtension(partes(partes.Length - 1))
+			SummaryInfo.ReportTitle = IO.Path.GetFileNameWithoutExtension(partes(partes.Length - 1))
 		End Sub
 
 		''' <summary>
@@ -61,7 +67,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
 		''' <summary>The report as text lines: the title first (when there is one), then one line per row.</summary>
 		Friend Function LinhasTexto() As List(Of String)
 			Dim texto As New List(Of String)
-			If Titulo <> "" Then texto.Add(Titulo)
+			If SummaryInfo.ReportTitle <> "" Then texto.Add(SummaryInfo.ReportTitle)
 			For Each linha As String() In Linhas
 				texto.Add(String.Join(" | ", linha))
 			Next
