@@ -4,7 +4,7 @@
 Public Class frmRelatorioContatos
 
 	Private Sub frmRelatorioContatos_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		Owner.BringToFront()
+		If Owner IsNot Nothing Then Owner.BringToFront()
 		Me.Dispose()
 	End Sub
 

@@ -5,7 +5,7 @@
 Public Class frmRelatorioParcelasPagas
 
 	Private Sub frmRelatorioParcelasPagas_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		Owner.BringToFront()
+		If Owner IsNot Nothing Then Owner.BringToFront()
 		Me.Dispose()
 	End Sub
 
