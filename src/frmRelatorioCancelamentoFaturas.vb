@@ -4,28 +4,6 @@
 ''' </summary>
 Public Class frmRelatorioCancelamentoFaturas
 
-	Private Sub frmRelatorioCancelamentoFaturas_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		If Owner IsNot Nothing Then Owner.BringToFront()
-		Me.Dispose()
-	End Sub
-
-	Private Sub frmRelatorioCancelamentoFaturas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-		If e.KeyCode = Keys.Escape Then e.SuppressKeyPress = True : btFechar.PerformClick()
-	End Sub
-
-	Private Sub frmRelatorioCancelamentoFaturas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-		Me.ShowInTaskbar = GetConfig("sistema.forms.showInTaskbar", True, False)
-		Me.BringToFront()
-
-		' The current month, from its first to its last day.
-		dtInicial.Value = DateSerial(Now.Year, Now.Month, 1)
-		dtFinal.Value = DateSerial(Now.Year, Now.Month, DateTime.DaysInMonth(Now.Year, Now.Month))
-	End Sub
-
-	Private Sub btFechar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btFechar.Click
-		Me.Close()
-	End Sub
-
 	Private Sub btVisualizar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btVisualizar.Click
 
 		Dim strSql As String
@@ -39,9 +17,7 @@ Public Class frmRelatorioCancelamentoFaturas
 		strSql &= "AND `x`.`data_cancelamento` BETWEEN ? AND ? "
 		strSql &= "ORDER BY `x`.`data_cancelamento`, `x`.`id_fatura` "
 
-		ExibirRelatorio(Me, "RelatorioCancelamentoFaturas.rpt", "Relatório de Faturas Canceladas", _
-										"Cancelamento de " & Format(dtInicial.Value, "dd/MM/yyyy") & " até " & Format(dtFinal.Value, "dd/MM/yyyy"), _
-										strSql, dtInicial.Value.Date, dtFinal.Value.Date)
+		ExibirRelatorioPeriodo("RelatorioCancelamentoFaturas.rpt", strSql)
 
 	End Sub
 

@@ -3,24 +3,6 @@
 ''' </summary>
 Public Class frmRelatorioContatos
 
-	Private Sub frmRelatorioContatos_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		If Owner IsNot Nothing Then Owner.BringToFront()
-		Me.Dispose()
-	End Sub
-
-	Private Sub frmRelatorioContatos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-		If e.KeyCode = Keys.Escape Then e.SuppressKeyPress = True : btFechar.PerformClick()
-	End Sub
-
-	Private Sub frmRelatorioContatos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-		Me.ShowInTaskbar = GetConfig("sistema.forms.showInTaskbar", True, False)
-		Me.BringToFront()
-	End Sub
-
-	Private Sub btFechar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btFechar.Click
-		Me.Close()
-	End Sub
-
 	Private Sub btVisualizar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btVisualizar.Click
 
 		Dim strSql As String
@@ -35,7 +17,7 @@ Public Class frmRelatorioContatos
 		strSql &= "GROUP BY `ct`.`id` "
 		strSql &= "ORDER BY `ct`.`nome` "
 
-		ExibirRelatorio(Me, "RelatorioContatos.rpt", "Listagem de Contatos", "", strSql)
+		ExibirRelatorio("RelatorioContatos.rpt", "", strSql)
 
 	End Sub
 

@@ -4,24 +4,6 @@
 ''' </summary>
 Public Class frmRelatorioEspelhoFaturas
 
-	Private Sub frmRelatorioEspelhoFaturas_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		If Owner IsNot Nothing Then Owner.BringToFront()
-		Me.Dispose()
-	End Sub
-
-	Private Sub frmRelatorioEspelhoFaturas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-		If e.KeyCode = Keys.Escape Then e.SuppressKeyPress = True : btFechar.PerformClick()
-	End Sub
-
-	Private Sub frmRelatorioEspelhoFaturas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-		Me.ShowInTaskbar = GetConfig("sistema.forms.showInTaskbar", True, False)
-		Me.BringToFront()
-	End Sub
-
-	Private Sub btFechar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btFechar.Click
-		Me.Close()
-	End Sub
-
 	Private Sub btVisualizar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btVisualizar.Click
 
 		Dim strSql As String
@@ -41,8 +23,7 @@ Public Class frmRelatorioEspelhoFaturas
 		strSql &= "AND (? = 0 OR `f`.`avc_numero` = ?) "
 		strSql &= "ORDER BY `f`.`codigo_ons`, `f`.`id_fatura` "
 
-		ExibirRelatorio(Me, "RelatorioEspelhoFaturas.rpt", "Espelho das Faturas Emitidas", strSubTitulo, strSql, _
-										dtpCompetencia.Value.Month, dtpCompetencia.Value.Year, Val(txtAvc.Text), Val(txtAvc.Text))
+		ExibirRelatorio("RelatorioEspelhoFaturas.rpt", strSubTitulo, strSql, dtpCompetencia.Value.Month, dtpCompetencia.Value.Year, Val(txtAvc.Text), Val(txtAvc.Text))
 
 	End Sub
 

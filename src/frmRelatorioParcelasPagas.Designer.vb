@@ -1,134 +1,17 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmRelatorioParcelasPagas
-	Inherits System.Windows.Forms.Form
-
-	'Form overrides dispose to clean up the component list.
-	<System.Diagnostics.DebuggerNonUserCode()> _
-	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-		Try
-			If disposing AndAlso components IsNot Nothing Then
-				components.Dispose()
-			End If
-		Finally
-			MyBase.Dispose(disposing)
-		End Try
-	End Sub
-
-	'Required by the Windows Form Designer
-	Private components As System.ComponentModel.IContainer
+	Inherits FatTransmissão.NET.frmRelatorioPeriodo
 
 	<System.Diagnostics.DebuggerStepThrough()> _
 	Private Sub InitializeComponent()
-		Me.tsMenuPrincipal = New FatTransmissão.NET.ToolStripEx()
-		Me.btVisualizar = New System.Windows.Forms.ToolStripButton()
-		Me.separador1 = New System.Windows.Forms.ToolStripSeparator()
-		Me.btFechar = New System.Windows.Forms.ToolStripButton()
-		Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-		Me.dtInicial = New System.Windows.Forms.DateTimePicker()
-		Me.lblAteh = New System.Windows.Forms.Label()
-		Me.dtFinal = New System.Windows.Forms.DateTimePicker()
-		Me.tsMenuPrincipal.SuspendLayout()
-		Me.GroupBox1.SuspendLayout()
 		Me.SuspendLayout()
-		'
-		'tsMenuPrincipal
-		'
-		Me.tsMenuPrincipal.ImageScalingSize = New System.Drawing.Size(32, 32)
-		Me.tsMenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btVisualizar, Me.separador1, Me.btFechar})
-		Me.tsMenuPrincipal.Location = New System.Drawing.Point(0, 0)
-		Me.tsMenuPrincipal.Name = "tsMenuPrincipal"
-		Me.tsMenuPrincipal.Size = New System.Drawing.Size(400, 54)
-		Me.tsMenuPrincipal.TabIndex = 1
-		'
-		'btVisualizar
-		'
-		Me.btVisualizar.Name = "btVisualizar"
-		Me.btVisualizar.Size = New System.Drawing.Size(61, 51)
-		Me.btVisualizar.Text = "Visualizar"
-		Me.btVisualizar.TextAlign = System.Drawing.ContentAlignment.BottomCenter
-		Me.btVisualizar.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-		'
-		'separador1
-		'
-		Me.separador1.Name = "separador1"
-		Me.separador1.Size = New System.Drawing.Size(6, 54)
-		'
-		'btFechar
-		'
-		Me.btFechar.Name = "btFechar"
-		Me.btFechar.Size = New System.Drawing.Size(46, 51)
-		Me.btFechar.Text = "Fechar"
-		Me.btFechar.TextAlign = System.Drawing.ContentAlignment.BottomCenter
-		Me.btFechar.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
-		'
-		'GroupBox1
-		'
-		Me.GroupBox1.Controls.Add(Me.dtInicial)
-		Me.GroupBox1.Controls.Add(Me.lblAteh)
-		Me.GroupBox1.Controls.Add(Me.dtFinal)
-		Me.GroupBox1.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		Me.GroupBox1.Location = New System.Drawing.Point(12, 57)
-		Me.GroupBox1.Name = "GroupBox1"
-		Me.GroupBox1.Size = New System.Drawing.Size(376, 55)
-		Me.GroupBox1.TabIndex = 0
-		Me.GroupBox1.TabStop = False
 		Me.GroupBox1.Text = "Pagamento"
-		'
-		'dtInicial
-		'
-		Me.dtInicial.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		Me.dtInicial.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-		Me.dtInicial.Location = New System.Drawing.Point(18, 22)
-		Me.dtInicial.Name = "dtInicial"
-		Me.dtInicial.Size = New System.Drawing.Size(95, 23)
-		Me.dtInicial.TabIndex = 0
-		'
-		'lblAteh
-		'
-		Me.lblAteh.AutoSize = True
-		Me.lblAteh.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		Me.lblAteh.Location = New System.Drawing.Point(127, 25)
-		Me.lblAteh.Name = "lblAteh"
-		Me.lblAteh.Size = New System.Drawing.Size(23, 15)
-		Me.lblAteh.TabIndex = 1
-		Me.lblAteh.Text = "até"
-		'
-		'dtFinal
-		'
-		Me.dtFinal.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		Me.dtFinal.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-		Me.dtFinal.Location = New System.Drawing.Point(164, 22)
-		Me.dtFinal.Name = "dtFinal"
-		Me.dtFinal.Size = New System.Drawing.Size(95, 23)
-		Me.dtFinal.TabIndex = 2
 		'
 		'frmRelatorioParcelasPagas
 		'
-		Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
-		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-		Me.ClientSize = New System.Drawing.Size(400, 124)
-		Me.Controls.Add(Me.GroupBox1)
-		Me.Controls.Add(Me.tsMenuPrincipal)
-		Me.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-		Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-		Me.KeyPreview = True
-		Me.MaximizeBox = False
 		Me.Name = "frmRelatorioParcelasPagas"
 		Me.Text = "Relatório de Parcelas Pagas"
-		Me.tsMenuPrincipal.ResumeLayout(False)
-		Me.tsMenuPrincipal.PerformLayout()
-		Me.GroupBox1.ResumeLayout(False)
-		Me.GroupBox1.PerformLayout()
 		Me.ResumeLayout(False)
-		Me.PerformLayout()
 
 	End Sub
-	Friend WithEvents tsMenuPrincipal As FatTransmissão.NET.ToolStripEx
-	Friend WithEvents btVisualizar As System.Windows.Forms.ToolStripButton
-	Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
-	Friend WithEvents btFechar As System.Windows.Forms.ToolStripButton
-	Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-	Friend WithEvents dtInicial As System.Windows.Forms.DateTimePicker
-	Friend WithEvents lblAteh As System.Windows.Forms.Label
-	Friend WithEvents dtFinal As System.Windows.Forms.DateTimePicker
 End Class

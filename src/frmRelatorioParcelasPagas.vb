@@ -4,28 +4,6 @@
 ''' </summary>
 Public Class frmRelatorioParcelasPagas
 
-	Private Sub frmRelatorioParcelasPagas_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		If Owner IsNot Nothing Then Owner.BringToFront()
-		Me.Dispose()
-	End Sub
-
-	Private Sub frmRelatorioParcelasPagas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-		If e.KeyCode = Keys.Escape Then e.SuppressKeyPress = True : btFechar.PerformClick()
-	End Sub
-
-	Private Sub frmRelatorioParcelasPagas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-		Me.ShowInTaskbar = GetConfig("sistema.forms.showInTaskbar", True, False)
-		Me.BringToFront()
-
-		' The current month, from its first to its last day.
-		dtInicial.Value = DateSerial(Now.Year, Now.Month, 1)
-		dtFinal.Value = DateSerial(Now.Year, Now.Month, DateTime.DaysInMonth(Now.Year, Now.Month))
-	End Sub
-
-	Private Sub btFechar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btFechar.Click
-		Me.Close()
-	End Sub
-
 	Private Sub btVisualizar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btVisualizar.Click
 
 		Dim strSql As String
@@ -41,9 +19,7 @@ Public Class frmRelatorioParcelasPagas
 		strSql &= "AND `p`.`data_pagamento` BETWEEN ? AND ? "
 		strSql &= "ORDER BY `p`.`data_pagamento`, `p`.`id_fatura`, `p`.`id_parcela`, `p`.`id_sub_parcela` "
 
-		ExibirRelatorio(Me, "RelatorioParcelasPagas.rpt", "Relatório de Parcelas Pagas", _
-										"Pagamento de " & Format(dtInicial.Value, "dd/MM/yyyy") & " até " & Format(dtFinal.Value, "dd/MM/yyyy"), _
-										strSql, dtInicial.Value.Date, dtFinal.Value.Date)
+		ExibirRelatorioPeriodo("RelatorioParcelasPagas.rpt", strSql)
 
 	End Sub
 
