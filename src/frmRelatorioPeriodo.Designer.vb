@@ -67,7 +67,6 @@ Partial Class frmRelatorioPeriodo
 		Me.dtFinal.Size = New System.Drawing.Size(95, 23)
 		Me.dtFinal.TabIndex = 2
 		'
-		'
 		'frmRelatorioPeriodo
 		'
 		Me.ClientSize = New System.Drawing.Size(400, 124)
