@@ -68,7 +68,7 @@ Public Class frmIntegracaoContabilidadeLancto
     ''' Sends the analysed entries to accounting. Analytic mode sends each checked row, and
     ''' synthetic mode sends each grouped row.
     ''' </summary>
-    Private Sub Exportar()
+    Protected Overridable Sub Exportar()
 
         ' // USO:         Utilizado na rotina de exportação de dados.
         ' // PARÂMETROS:  nenhum.
@@ -95,6 +95,17 @@ Public Class frmIntegracaoContabilidadeLancto
             Aguarde.Close()
             Exit Sub
         End Try
+
+        ' Every account must be in the accounting chart before any entry is sent. The RM file goes
+        ' to another system, which keeps its own chart.
+        If ArquivoRm Is Nothing Then
+            For Each contaTotal As ListViewItem In listTotaisPorConta.Items
+                If Not Verifica_Conta_Existe(Split(contaTotal.Text, " - ")(0)) Then
+                    Aguarde.Close()
+                    Exit Sub
+                End If
+            Next
+        End If
 
         ' Synthetic mode covers invoicing only. With the flag off and receipts selected, no
         ' entries are sent.

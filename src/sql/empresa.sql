@@ -145,7 +145,8 @@ CREATE TABLE IF NOT EXISTS `faturas` (
   PRIMARY KEY (`id_fatura`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
--- Instalments; conta_contabil holds the bank id (bancos.id) of the settlement.
+-- Instalments; conta_contabil holds the bank id (bancos.id) of the settlement;
+-- data_exportacao_financeiro marks a receipt sent to the RM Fluxus financial system.
 CREATE TABLE IF NOT EXISTS `faturas_det` (
   `id_fatura` int NOT NULL,
   `id_parcela` int NOT NULL,
@@ -160,6 +161,7 @@ CREATE TABLE IF NOT EXISTS `faturas_det` (
   `conta_contabil` varchar(20) DEFAULT NULL,
   `metodo_baixa` varchar(30) DEFAULT NULL,
   `data_exportacao_contabil` datetime DEFAULT NULL,
+  `data_exportacao_financeiro` datetime DEFAULT NULL,
   `id_usuario` int DEFAULT NULL,
   `data_hora_usuario` datetime DEFAULT NULL,
   PRIMARY KEY (`id_fatura`, `id_parcela`, `id_sub_parcela`)
