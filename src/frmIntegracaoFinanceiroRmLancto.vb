@@ -53,7 +53,7 @@ Public Class frmIntegracaoFinanceiroRmLancto
 		For Each item As ListViewItem In lvLanctos.CheckedItems
 			Consultar("SELECT * FROM `faturas_det` WHERE `id_fatura` = ? AND `id_parcela` = ? AND `id_sub_parcela` = ?", rs, _
 				CInt(item.SubItems(2).Text), CInt(item.SubItems(3).Text), CInt(item.SubItems(4).Text))
-			linhas.Append(Format(rs("id_fatura").Value, "000000") & Format(rs("id_parcela").Value, "00") & Right(rs("id_sub_parcela").Value, 1) & _
+			linhas.Append(Format(rs("id_fatura").Value, "000000") & Format(rs("id_parcela").Value, "00") & Strings.Right(rs("id_sub_parcela").Value, 1) & _
 				Campo(rs("nosso_numero").Value.ToString, 12) & Campo(contaCaixa, 38) & _
 				valor(rs("valor_parcela").Value) & valor(rs("valor_pago").Value) & valor(rs("valor_retido").Value) & _
 				data(rs("data_vencimento").Value) & data(rs("data_pagamento").Value) & data(rs("data_criacao").Value) & vbCrLf)
