@@ -106,7 +106,7 @@ Partial Class frmCadastroPisCofins
 		'
 		Me.cbTipo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		Me.cbTipo.Items.AddRange(New Object() {"PIS", "COFINS"})
-		Me.cbTipo.Location = New System.Drawing.Point(90, 25)
+		Me.cbTipo.Location = New System.Drawing.Point(100, 25)
 		Me.cbTipo.Name = "cbTipo"
 		Me.cbTipo.Size = New System.Drawing.Size(100, 23)
 		Me.cbTipo.TabIndex = 0
@@ -123,7 +123,7 @@ Partial Class frmCadastroPisCofins
 		Me.dtpMesAno.CustomFormat = "MM/yyyy"
 		Me.dtpMesAno.Format = System.Windows.Forms.DateTimePickerFormat.Custom
 		Me.dtpMesAno.ShowUpDown = True
-		Me.dtpMesAno.Location = New System.Drawing.Point(90, 54)
+		Me.dtpMesAno.Location = New System.Drawing.Point(100, 54)
 		Me.dtpMesAno.Name = "dtpMesAno"
 		Me.dtpMesAno.Size = New System.Drawing.Size(80, 23)
 		Me.dtpMesAno.TabIndex = 1
@@ -138,7 +138,7 @@ Partial Class frmCadastroPisCofins
 		'txtAliquota
 		'
 		Me.txtAliquota.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-		Me.txtAliquota.Location = New System.Drawing.Point(90, 83)
+		Me.txtAliquota.Location = New System.Drawing.Point(100, 83)
 		Me.txtAliquota.Name = "txtAliquota"
 		Me.txtAliquota.Size = New System.Drawing.Size(100, 23)
 		Me.txtAliquota.TabIndex = 2

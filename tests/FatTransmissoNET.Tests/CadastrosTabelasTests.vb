@@ -186,7 +186,7 @@ Public Class CadastrosTabelasTests
 		Assert.True(Banco.Valor("SELECT `habilitado` FROM `fatt`.`permissao_menu_det` WHERE `name` = 'MenuCadastrosBancos'"))
 
 		Ui.Rodar(Sub() f.btNovo.PerformClick())
-		Localizar(f, "Faturamento")
+		Localizar(f, "1")
 		Ui.Rodar(Sub()
 					 Assert.Equal("Faturamento", f.txtDescricao.Text)
 					 Assert.True(f.tvPermissoes.Nodes.Find("MenuCadastrosBancos", True)(0).Checked)
@@ -197,18 +197,7 @@ Public Class CadastrosTabelasTests
 
 	<Fact>
 	Public Sub PermissoesDeAcessoRecusadasAoUsuarioLimitado()
-		Ui.Entrar()
-		Banco.Mysql("INSERT INTO `fatt`.`usuarios` (`nome`, `login`, `senha`, `tipoAcesso`) VALUES ('Operador', 'operador', 'op', 'Limitado')")
-		Ui.FecharTudo()
-		Ui.Rodar(Sub()
-					 Dim l As frmLogin = Global.FatTransmissão.NET.My.MyProject.Forms.frmLogin
-					 l.Show()
-					 l.txtUsuario.Text = "operador"
-					 l.txtSenha.Text = "op"
-					 l.cbEmpresa.SelectedItem = Banco.Empresa
-					 l.btEntrar.PerformClick()
-				 End Sub)
-		Ui.Esperar()
+		Ui.Entrar("operador", "op", "INSERT INTO `fatt`.`usuarios` (`nome`, `login`, `senha`, `tipoAcesso`) VALUES ('Operador', 'operador', 'op', 'Limitado')")
 		Assert.Null(Abrir(Of frmCadastroPermissaoMenu)(Function(p) p.MenuCadastrosPermissoesAcesso))
 		Assert.Contains("Você não tem permissão para alterar as configurações de acesso ao sistema!", Ui.Mensagens)
 	End Sub
