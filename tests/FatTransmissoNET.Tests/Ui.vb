@@ -14,6 +14,8 @@ Public Module Ui
 
 	''' <summary>Texts of the message boxes shown since the last Limpar.</summary>
 	Public ReadOnly Mensagens As New List(Of String)
+	''' <summary>Exceptions thrown by handlers on the UI thread.</summary>
+	Public ReadOnly Erros As New List(Of Exception)
 	''' <summary>Answers for the next message boxes; when empty, OK or Yes.</summary>
 	Public ReadOnly Respostas As New Queue(Of DialogResult)
 	''' <summary>Called for any other modal window (file dialogs and the like) that opens.</summary>
@@ -30,6 +32,8 @@ Public Module Ui
 	End Sub
 
 	Private Sub Laco()
+		' An exception in a handler is kept here instead of opening Mono's error dialog, which would wait for a click.
+		AddHandler Application.ThreadException, Sub(s, e) Erros.Add(e.Exception)
 		Dim f As New Form With {.ShowInTaskbar = False}
 		Dim h = f.Handle
 		janela = f
@@ -85,6 +89,7 @@ Public Module Ui
 			Mensagens.Clear()
 		End SyncLock
 		Respostas.Clear()
+		Erros.Clear()
 		AoAbrirDialogo = Nothing
 	End Sub
 
@@ -116,8 +121,9 @@ Public Module Ui
 
 	Public Sub FecharTudo()
 		Rodar(Sub()
-					 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-						 If f IsNot janela Then f.Close()
+					 ' The newest first, so owned windows close before their owner.
+					 For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+						 If f IsNot janela AndAlso Not f.IsDisposed Then f.Close()
 					 Next
 				 End Sub)
 	End Sub
