@@ -1,14 +1,14 @@
 Public Class frmBoletosCancelamento
 
-    Private Sub btAnalisar_ButtonClick()
+    Private Sub btAnalisar_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAnalisar.Click
         MsgBox("Em construção!", MsgBoxStyle.Information)
     End Sub
 
-    Private Sub btCancelar_ButtonClick()
+    Private Sub btCancelar_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCancelar.Click
         MsgBox("Em construção!", MsgBoxStyle.Information)
     End Sub
 
-    Private Sub btFechar_ButtonClick()
+    Private Sub btFechar_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btFechar.Click
         Me.Close()
     End Sub
 

@@ -184,11 +184,17 @@ CREATE TABLE IF NOT EXISTS `bancos` (
   PRIMARY KEY (`id`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
+-- One slip per instalment, written by the remittance screen; status holds the last occurrence text.
 CREATE TABLE IF NOT EXISTS `boletos` (
   `id_fatura` int NOT NULL,
   `id_parcela` int NOT NULL,
   `id_sub_parcela` int NOT NULL,
-  `status` varchar(30) NOT NULL DEFAULT '',
+  `data_vencimento` date DEFAULT NULL,
+  `valor_documento` decimal(15,2) NOT NULL DEFAULT 0,
+  `fator_vencimento` int NOT NULL DEFAULT 0,
+  `codigo_barras` varchar(44) NOT NULL DEFAULT '',
+  `linha_digitavel` varchar(60) NOT NULL DEFAULT '',
+  `status` varchar(100) NOT NULL DEFAULT '',
   PRIMARY KEY (`id_fatura`, `id_parcela`, `id_sub_parcela`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
