@@ -63,7 +63,7 @@ Module modBoletoBancoDoNordeste
       strLinha = strLinha & Space(4)
       ' Example: invoice 123, installment 4, sub-installment 1 give "000123041" after codigo_ons.
       ' PadRight does not cut, so a longer value shifts every later field.
-      strLinha = strLinha & String.Concat(rstCliente.Fields("codigo_ons").Value, Format(rst.Fields("id_fatura").Value, "000000"), Format(rst.Fields("id_parcela").Value, "00"), rst.Fields("id_sub_parcela").Value).PadRight(25, " ")
+      strLinha = strLinha & (rstCliente.Fields("codigo_ons").Value & Format(rst.Fields("id_fatura").Value, "000000") & Format(rst.Fields("id_parcela").Value, "00") & rst.Fields("id_sub_parcela").Value).PadRight(25, " ")
       ' nosso_numero must be eight characters, seven digits plus the DAC, as GetNossoNumero
       ' returns.
       strLinha = strLinha & Left(rst.Fields("nosso_numero").Value, 7) 'Posições 117 até 123
