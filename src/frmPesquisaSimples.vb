@@ -18,7 +18,7 @@ Public Class frmPesquisaSimples
 	Public p9RetornarResultado As Boolean = True
 
 	Private Sub frmPesquisaSimples_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-		Owner.BringToFront()
+		If Owner IsNot Nothing Then Owner.BringToFront()
 		Me.Dispose()
 	End Sub
 
