@@ -325,7 +325,7 @@ Partial Class frmCadastroContatos
 		'
 		Me.txtRazaoSocial.Location = New System.Drawing.Point(188, 24)
 		Me.txtRazaoSocial.Name = "txtRazaoSocial"
-		Me.txtRazaoSocial.Size = New System.Drawing.Size(200, 23)
+		Me.txtRazaoSocial.Size = New System.Drawing.Size(170, 23)
 		Me.txtRazaoSocial.TabIndex = 2
 		Me.txtRazaoSocial.ReadOnly = True
 		Me.txtRazaoSocial.TabStop = False
@@ -333,13 +333,13 @@ Partial Class frmCadastroContatos
 		'Label12
 		'
 		Me.Label12.AutoSize = True
-		Me.Label12.Location = New System.Drawing.Point(395, 27)
+		Me.Label12.Location = New System.Drawing.Point(365, 27)
 		Me.Label12.Name = "Label12"
 		Me.Label12.Text = "Tipo:"
 		'
 		'cbTipo
 		'
-		Me.cbTipo.Location = New System.Drawing.Point(430, 24)
+		Me.cbTipo.Location = New System.Drawing.Point(400, 24)
 		Me.cbTipo.Name = "cbTipo"
 		Me.cbTipo.Size = New System.Drawing.Size(60, 23)
 		Me.cbTipo.TabIndex = 3
@@ -348,15 +348,15 @@ Partial Class frmCadastroContatos
 		'Label13
 		'
 		Me.Label13.AutoSize = True
-		Me.Label13.Location = New System.Drawing.Point(497, 27)
+		Me.Label13.Location = New System.Drawing.Point(467, 27)
 		Me.Label13.Name = "Label13"
 		Me.Label13.Text = "Enviar fatura:"
 		'
 		'cbEnviarFatura
 		'
-		Me.cbEnviarFatura.Location = New System.Drawing.Point(580, 24)
+		Me.cbEnviarFatura.Location = New System.Drawing.Point(550, 24)
 		Me.cbEnviarFatura.Name = "cbEnviarFatura"
-		Me.cbEnviarFatura.Size = New System.Drawing.Size(50, 23)
+		Me.cbEnviarFatura.Size = New System.Drawing.Size(55, 23)
 		Me.cbEnviarFatura.TabIndex = 4
 		Me.cbEnviarFatura.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
 		'
