@@ -37,7 +37,7 @@ Public Class frmCadastroUsuarios
 
 		Me.ShowInTaskbar = GetConfig("sistema.forms.showInTaskbar", True, False)
 
-		Me.cbTipoAcesso.Items.AddRange({"Administrador", "Normal", "Limitado"})
+		Me.cbTipoAcesso.Items.AddRange({"Administrador", "Limitado"})
 
 		' Each profile shows as "id - descricao"; Val reads the id back.
 		Me.cbPerfilMenu.Items.Add("0 - Nenhum (todos os menus)")

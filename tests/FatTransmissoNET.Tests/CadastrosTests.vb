@@ -132,17 +132,17 @@ Public Class CadastrosTests
 					 f.txtSenha.Text = "s3nha"
 					 f.btSalvar.PerformClick()
 					 f.txtLogin.Text = "joana"
-					 f.cbTipoAcesso.SelectedItem = "Normal"
+					 f.cbTipoAcesso.SelectedItem = "Limitado"
 					 f.cbPerfilMenu.SelectedIndex = 1
 					 f.btSalvar.PerformClick()
 				 End Sub)
 		Assert.Equal({"Por favor, informe o login do usuário!", "Usuário gravado com sucesso!"}, Ui.Mensagens)
-		Assert.Equal("Joana Lima|s3nha|Normal|3", Banco.Valor("SELECT CONCAT_WS('|', `nome`, `senha`, `tipoAcesso`, `perfil_menu`) FROM `fatt`.`usuarios` WHERE `login` = 'joana'"))
+		Assert.Equal("Joana Lima|s3nha|Limitado|3", Banco.Valor("SELECT CONCAT_WS('|', `nome`, `senha`, `tipoAcesso`, `perfil_menu`) FROM `fatt`.`usuarios` WHERE `login` = 'joana'"))
 
 		Ui.Rodar(Sub() f.btNovo.PerformClick())
 		Escolher(Sub() f.btLocalizar.PerformClick(), "joana")
 		Ui.Rodar(Sub()
-					 Assert.Equal({"Joana Lima", "Normal", "3 - Faturamento"}, {f.txtNome.Text, f.cbTipoAcesso.Text, f.cbPerfilMenu.Text})
+					 Assert.Equal({"Joana Lima", "Limitado", "3 - Faturamento"}, {f.txtNome.Text, f.cbTipoAcesso.Text, f.cbPerfilMenu.Text})
 					 f.btExcluir.PerformClick()
 				 End Sub)
 		Assert.Null(Banco.Valor("SELECT `id` FROM `fatt`.`usuarios` WHERE `login` = 'joana'"))
