@@ -661,10 +661,10 @@ Public Class frmSamp
         Limpar()
         ' Gives the list the Explorer visual style.
         SetWindowTheme(lvSamp.Handle, "explorer", Nothing)
-        ' Registry value names are case-insensitive, so this reads the value that
-        ' btPesquisarArquivo writes under the UCase name. If the key itself is absent, GetValue
-        ' returns Nothing and the box stays empty.
-        txtCaminhoArq.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\New Service System\" & nomeSistema, "caminhoArquivoSamp" & strNomeEmpresa, "")
+        ' Reads the value that btPesquisarArquivo writes under the UCase name (value names are
+        ' case-sensitive under Mono). If the key itself is absent, GetValue returns Nothing and the
+        ' box stays empty.
+        txtCaminhoArq.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\New Service System\" & nomeSistema, "caminhoArquivoSamp" & UCase(strNomeEmpresa), "")
         ' Defaults to the previous month, since month 0 rolls back a year; in January 2024 this
         ' gives 12/2023. The tracking fields were set to today, so the December rule in
         ' ValueChanged runs here but leaves the value unchanged.

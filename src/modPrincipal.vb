@@ -1257,8 +1257,9 @@ Module modPrincipal
 
 	Function GetProxyPass() As String
 
-		Return My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\CalvaBex\" & nomeSistema & _
-																				 "\Proxy", "ProxyPassword", "")
+		' SetProxyPass stores the password through Crypt, which also turns it back.
+		Return Crypt(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\CalvaBex\" & nomeSistema & _
+																				 "\Proxy", "ProxyPassword", ""))
 
 	End Function
 
