@@ -72,7 +72,7 @@ Public Class InicioTests
 		Ui.Entrar("oper", "x", UsuarioComum &
 				  "INSERT INTO `configuracoes` (`nome`, `tipo`, `valor`) VALUES ('sistema.backup.backupAutomatico', 'Boolean', 'True'), ('sistema.backup.caminho', 'String', '" & pasta & "');" &
 				  "INSERT INTO `fatt`.`permissao_menu_det` SELECT 9, `seq`, REPEAT('x', 90), REPEAT('y', 90), -1, 1 FROM `seq_1_to_200`;" &
-				  "UPDATE `empresa` SET `logotipo` = REPEAT('z', 150000);")
+				  "INSERT INTO `rastreamento` (`cod_usuario`, `login_usuario`, `descricao`, `data`) SELECT 0, 'x', REPEAT('d', 250), NOW() FROM `seq_1_to_600`;")
 		Assert.Equal(2L, CLng(Banco.Valor("SELECT COUNT(*) FROM `fatt`.`backup` WHERE `data` = CURDATE() AND `login_usuario` = 'oper'")))
 		Assert.Equal(2, Directory.GetFiles(pasta, "*.sql").Length)
 		Assert.Contains(Directory.GetFiles(pasta), Function(f) Path.GetFileName(f).StartsWith("FATT_EMPRESA "))

@@ -90,7 +90,7 @@ Public Class NFeTests
 					 g.CancelarNúmeroDeNFeToolStripMenuItem.PerformClick()
 					 Assert.Equal("2", g.lvNroNFeCancelada.Items(0).Text)
 				 End Sub)
-		Assert.True(IsDBNull(Banco.Valor("SELECT `id_nfe` FROM `faturas` WHERE `id_fatura` = 2")))
+		Assert.Null(Banco.Valor("SELECT `id_nfe` FROM `faturas` WHERE `id_fatura` = 2"))
 		' 1 and 3 are in use and 2 is cancelled.
 		Assert.Equal(4, GetFirstAvailableIdNFe())
 		Ui.Rodar(Sub()
