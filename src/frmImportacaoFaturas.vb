@@ -149,7 +149,7 @@ Public Class frmImportacaoFaturas
                     ' "S" when either tax value is positive.
                     strSQL += "`flag_pis_cofins` = '" & IIf(dblValorPisMeses > 0 Or dblValorCofinsMeses > 0, "S", "N") & "', "
 
-                    strSQL += "`flag_cancelada` = '" & Replace(strExecutadaTAN, "'", "''") & "' "
+                    strSQL += "`flag_cancelada` = '" & Replace(strCancelada, "'", "''") & "' "
 
                     Dim strMsg As String = ""
 

@@ -1,4 +1,74 @@
-' SHELL: to be replaced by the real form.
+Imports System.IO
+
 Public Class frmMySqlRestore
-	Inherits System.Windows.Forms.Form
+
+	''' <summary>
+	''' The form must be shown with an owner, because Owner is used here without a check.
+	''' </summary>
+	Private Sub frmMySqlRestore_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+		Owner.BringToFront()
+		Me.Dispose()
+	End Sub
+
+	Private Sub frmMySqlRestore_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+		If Not e.Control And e.KeyCode = Keys.Escape Then
+			e.SuppressKeyPress = True
+			btFechar.PerformClick()
+		End If
+	End Sub
+
+	Private Sub frmMySqlRestore_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+		ShowInTaskbar = GetConfig("sistema.forms.showInTaskbar", True, False)
+		Listar()
+		Me.BringToFront()
+	End Sub
+
+	''' <summary>
+	''' Lists the recorded backups, newest first; each item's Tag is the dump file's path.
+	''' </summary>
+	Private Sub Listar()
+		Dim rstBackups As New ADODB.Recordset
+		lvBackups.Items.Clear()
+		If Consultar("SELECT `data`, `hora`, `database`, `caminho`, `arquivo`, `nome_usuario` FROM `" & strPrefixoTabelas & "`.`backup` ORDER BY `data` DESC, `hora` DESC, `id` DESC", rstBackups) <> "" Then Exit Sub
+		Do While Not rstBackups.EOF
+			Dim item As ListViewItem = lvBackups.Items.Add(Format(rstBackups("data").Value, "dd/MM/yyyy"))
+			item.SubItems.Add(rstBackups("hora").Value.ToString)
+			item.SubItems.Add(rstBackups("database").Value & "")
+			item.SubItems.Add(rstBackups("arquivo").Value & "")
+			item.SubItems.Add(rstBackups("nome_usuario").Value & "")
+			item.Tag = rstBackups("caminho").Value & "\" & rstBackups("arquivo").Value
+			rstBackups.MoveNext()
+		Loop
+	End Sub
+
+	''' <summary>
+	''' Loads the chosen dump through mysql.exe beside the program, called as the backup calls
+	''' mysqldump.exe. The dump holds CREATE DATABASE and USE, so it goes back into the database it
+	''' came from, replacing its tables.
+	''' </summary>
+	Private Sub btRestaurar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btRestaurar.Click
+		If lvBackups.SelectedItems.Count = 0 Then
+			MsgBox("Selecione o back-up a restaurar!", MsgBoxStyle.Exclamation)
+			Exit Sub
+		End If
+		Dim item As ListViewItem = lvBackups.SelectedItems(0)
+		If Not File.Exists(item.Tag) Then
+			MsgBox("O arquivo " & item.Tag & " não foi encontrado!", MsgBoxStyle.Exclamation)
+			Exit Sub
+		End If
+		If MsgBox("Os dados atuais do banco de dados " & item.SubItems(2).Text & " serão substituídos pelos do back-up de " & item.Text & " " & item.SubItems(1).Text & "." & vbCrLf & vbCrLf & "Deseja continuar?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
+
+		Me.Cursor = Cursors.WaitCursor
+		' The password must follow -p with no space; the last argument waits for mysql to exit.
+		Shell("""" & My.Application.Info.DirectoryPath & "\mysql.exe" & """ -h " & mySqlHostName & " -P " & mySqlPort & " -u " & _
+		mySqlUserName & " -p" & mySqlPassWord & " < """ & item.Tag & """", vbHide, True)
+		Me.Cursor = Cursors.Default
+		Listar()
+		MsgBox("Back-up restaurado!", MsgBoxStyle.Information)
+	End Sub
+
+	Private Sub btFechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btFechar.Click
+		Me.Close()
+	End Sub
+
 End Class

@@ -343,6 +343,27 @@ Module modPrincipal
 	End Function
 
 	''' <summary>
+	''' Dumps one database with mysqldump.exe into pCaminho and records it in the backup table when the
+	''' file is larger than pTamanhoMinimo bytes. Returns the file name when recorded, else "".
+	''' </summary>
+	Function FazerBackup(ByVal pDatabase As String, ByVal pCaminho As String, ByVal pTamanhoMinimo As Long) As String
+		' The name is the schema in upper case with "|" removed, then a yyyyMMdd
+		' HHmmss timestamp, so "fat|x" gives "FATX <timestamp>.sql".
+		Dim nomeArquivoBackup As String = UCase(Replace(pDatabase, "|", "")) & " " & Format(Now, "yyyyMMdd HHmmss") & ".sql"
+		' -R also dumps stored routines, and --databases adds CREATE DATABASE/USE to
+		' the file. The password must follow -p with no space. The last argument waits for
+		' mysqldump to exit, so the size check below reads the finished file.
+		Shell("""" & My.Application.Info.DirectoryPath & "\mysqldump.exe" & """ -h " & mySqlHostName & " -P " & mySqlPort & " -u " & _
+		mySqlUserName & " -p" & mySqlPassWord & " -R " & pDatabase & " --skip-lock-tables --databases " & pDatabase & " --result-file=""" & pCaminho & "\" & nomeArquivoBackup & """", vbHide, True)
+		' A row is only written when the dump exceeds the minimum size, so a failed or
+		' truncated dump is not recorded as the day's backup.
+		If GetFileSize(pCaminho & "\" & nomeArquivoBackup) <= pTamanhoMinimo Then Return ""
+		Executar("INSERT INTO `" & strPrefixoTabelas & "`.`backup` SET `database` = ?, `data` = ?, `hora` = ?, `caminho` = ?, `arquivo` = ?, `id_usuario` = ?, `login_usuario` = ?, `nome_usuario` = ?", _
+		pDatabase, Format(Now, "yyyy-MM-dd"), Format(Now, "HH:mm:ss"), pCaminho, nomeArquivoBackup, usuario.id, usuario.login, usuario.nome)
+		Return nomeArquivoBackup
+	End Function
+
+	''' <summary>
 	''' Records payment of one sub-instalment. If less came in than the instalment value (paid plus
 	''' withheld) and pAceitaNovaParcela is set, the shortfall becomes the next sub-instalment. The
 	''' settled row is then updated and, when taxes were withheld, one faturas_impostos row is
