@@ -830,6 +830,8 @@ Partial Public Class frmPrincipal
 
             'Verifica se já foi feito o backup hoje
             Dim caminhoBackups As String = GetConfig("sistema.backup.caminho", "", True)
+            Dim nomeArquivoBackup As String = ""
+            Dim comando As String = ""
             ' An empty setting falls back to a backup folder beside the executable. If creating it
             ' fails, the Exists check below skips the whole backup.
             If Trim(caminhoBackups) = "" Then
@@ -845,9 +847,53 @@ Partial Public Class frmPrincipal
 
                 ' The prefix schema and the main database are checked and dumped independently.
                 ' One can be skipped while the other still runs.
-                If BackupExiste(strPrefixoTabelas, Now) = False Then FazerBackup(strPrefixoTabelas, caminhoBackups, 15000)
-                ' The main database has a larger minimum size.
-                If BackupExiste(strBancoDados, Now) = False Then FazerBackup(strBancoDados, caminhoBackups, 100000)
+                If BackupExiste(strPrefixoTabelas, Now) = False Then
+                    ' The name is the schema in upper case with "|" removed, then a yyyyMMdd
+                    ' HHmmss timestamp, so "fat|x" gives "FATX <timestamp>.sql".
+                    nomeArquivoBackup = UCase(Replace(strPrefixoTabelas, "|", "")) & " " & Format(Now, "yyyyMMdd HHmmss") & ".sql"
+                    ' -R also dumps stored routines, and --databases adds CREATE DATABASE/USE to
+                    ' the file. The password must follow -p with no space.
+                    comando = """" & My.Application.Info.DirectoryPath & "\mysqldump.exe" & """ -h " & mySqlHostName & " -P " & mySqlPort & " -u " & _
+                    mySqlUserName & " -p" & mySqlPassWord & " -R " & strPrefixoTabelas & " --skip-lock-tables --databases " & strPrefixoTabelas & " --result-file=""" & caminhoBackups & "\" & nomeArquivoBackup & """"
+                    ' The last argument waits for mysqldump to exit, so the size check below reads
+                    ' the finished file.
+                    Shell(comando, vbHide, True)
+                    ' A row is only written when the dump exceeds this size, so a failed or
+                    ' truncated dump is not recorded as the day's backup.
+                    If GetFileSize(caminhoBackups & "\" & nomeArquivoBackup) > 15000 Then
+                        strSQL = "INSERT INTO `" & strPrefixoTabelas & "`.`backup` SET "
+                        strSQL &= "`database` = '" & EscaparTextoSql(strPrefixoTabelas) & "', "
+                        strSQL &= "`data` = '" & Format(Now, "yyyy-MM-dd") & "', "
+                        strSQL &= "`hora` = '" & Format(Now, "HH:mm:ss") & "', "
+                        strSQL &= "`caminho` = '" & EscaparTextoSql(caminhoBackups) & "', "
+                        strSQL &= "`arquivo` = '" & EscaparTextoSql(nomeArquivoBackup) & "', "
+                        strSQL &= "`id_usuario` = " & usuario.id & ", "
+                        strSQL &= "`login_usuario` = '" & EscaparTextoSql(usuario.login) & "', "
+                        strSQL &= "`nome_usuario` = '" & EscaparTextoSql(usuario.nome) & "' "
+                        Executar(strSQL)
+                    End If
+                End If
+
+                If BackupExiste(strBancoDados, Now) = False Then
+                    nomeArquivoBackup = UCase(Replace(strBancoDados, "|", "")) & " " & Format(Now, "yyyyMMdd HHmmss") & ".sql"
+                    comando = """" & My.Application.Info.DirectoryPath & "\mysqldump.exe" & """ -h " & mySqlHostName & " -P " & mySqlPort & " -u " & _
+                    mySqlUserName & " -p" & mySqlPassWord & " -R " & strBancoDados & " --skip-lock-tables --databases " & strBancoDados & " --result-file=""" & caminhoBackups & "\" & nomeArquivoBackup & """"
+                    Shell(comando, vbHide, True)
+                    ' Same rule as the prefix dump, with a larger minimum size for the main
+                    ' database.
+                    If GetFileSize(caminhoBackups & "\" & nomeArquivoBackup) > 100000 Then
+                        strSQL = "INSERT INTO `" & strPrefixoTabelas & "`.`backup` SET "
+                        strSQL &= "`database` = '" & EscaparTextoSql(strBancoDados) & "', "
+                        strSQL &= "`data` = '" & Format(Now, "yyyy-MM-dd") & "', "
+                        strSQL &= "`hora` = '" & Format(Now, "HH:mm:ss") & "', "
+                        strSQL &= "`caminho` = '" & EscaparTextoSql(caminhoBackups) & "', "
+                        strSQL &= "`arquivo` = '" & EscaparTextoSql(nomeArquivoBackup) & "', "
+                        strSQL &= "`id_usuario` = '" & usuario.id & "', "
+                        strSQL &= "`login_usuario` = '" & EscaparTextoSql(usuario.login) & "', "
+                        strSQL &= "`nome_usuario` = '" & EscaparTextoSql(usuario.nome) & "' "
+                        Executar(strSQL)
+                    End If
+                End If
 
                 ' The wait window is only shown and closed when the backup folder exists.
                 frm.Close()
