@@ -38,7 +38,6 @@ Module modDatabase
 			dados.Password = mySqlPassWord
 			dados.Database = pBancoDados
 			dados.AllowUserVariables = True
-			dados.AllowZeroDateTime = True
 			dados.ConvertZeroDateTime = True
 			conexao = New MySqlConnection(dados.ConnectionString)
 			conexao.Open()

@@ -112,7 +112,7 @@ Namespace GemBox.Spreadsheet
 				Dim c1 As Integer = IIf(n > 0, first, row.LastCellNum - 1)
 				For c As Integer = c0 To c1 Step IIf(n > 0, -1, 1)
 					Dim cell As ICell = row.GetCell(c)
-					If cell IsNot Nothing Then row.MoveCell(cell, c + n)
+					If cell IsNot Nothing Then MoveCell(row, cell, c + n)
 				Next
 			Next
 			Dim maxCol As Integer = SpreadsheetVersion.EXCEL97.LastColumnIndex
@@ -130,6 +130,8 @@ Namespace GemBox.Spreadsheet
 			End If
 
 			' References to the moved columns follow them; those to deleted columns become #REF!.
+			' Deleting the last column moves nothing.
+			If first > maxCol Then Return
 			Dim wb As HSSFWorkbook = File.Workbook
 			Dim sheetIndex As Integer = wb.GetSheetIndex(Sheet)
 			Dim shifter As FormulaShifter = FormulaShifter.CreateForColumnShift(0, Sheet.SheetName, first, maxCol, n, SpreadsheetVersion.EXCEL97)
@@ -140,6 +142,21 @@ Namespace GemBox.Spreadsheet
 					If shifter.AdjustFormula(ptgs, 0) Then cell.CellFormula = HSSFFormulaParser.ToFormulaString(wb, ptgs)
 				Next
 			Next
+		End Sub
+
+		' A copy and not HSSFRow.MoveCell, which leaves the sheet's cell records under the old
+		' column, so that setting a formula on the moved cell fails with "cell column is out of range".
+		Private Shared Sub MoveCell(ByVal row As IRow, ByVal cell As ICell, ByVal column As Integer)
+			Dim copy As ICell = row.CreateCell(column, cell.CellType)
+			copy.CellStyle = cell.CellStyle
+			Select Case cell.CellType
+				Case CellType.Formula : copy.SetCellFormula(cell.CellFormula)
+				Case CellType.Numeric : copy.SetCellValue(cell.NumericCellValue)
+				Case CellType.String : copy.SetCellValue(cell.RichStringCellValue)
+				Case CellType.Boolean : copy.SetCellValue(cell.BooleanCellValue)
+				Case CellType.Error : copy.SetCellErrorValue(cell.ErrorCellValue)
+			End Select
+			row.RemoveCell(cell)
 		End Sub
 	End Class
 
