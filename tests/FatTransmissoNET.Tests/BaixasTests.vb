@@ -5,19 +5,6 @@ Imports NPOI.HSSF.UserModel
 ''' the Faturas and Ferramentas menus.
 ''' </summary>
 Public Class BaixasTests
-	Implements IDisposable
-
-	''' <summary>
-	''' Closes the screens a test opened, newest first, before the next login closes the main
-	''' window: closed with their owner, their FormClosed would run a second time without one.
-	''' </summary>
-	Public Sub Dispose() Implements IDisposable.Dispose
-		Ui.Rodar(Sub()
-					 For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Owner IsNot Nothing).Reverse().ToList()
-						 f.Close()
-					 Next
-				 End Sub)
-	End Sub
 
 	Private ReadOnly Property Principal As frmPrincipal
 		Get
@@ -88,6 +75,7 @@ Public Class BaixasTests
 		Assert.Equal(Parcela("data_vencimento", 1, 1), Parcela("data_vencimento", 1, 1, 2))
 		Assert.Equal(58.5D, CDec(Banco.Valor("SELECT SUM(valor) FROM faturas_impostos WHERE id_fatura = 1 AND id_parcela = 1")))
 		Assert.Equal(12D, CDec(Banco.Valor("SELECT valor FROM faturas_impostos WHERE tipo = 'IRRF' AND conta_contabil = '2.1.IRRF'")))
+		Assert.Empty(Ui.Erros)
 	End Sub
 
 	<Fact>
@@ -161,6 +149,7 @@ Public Class BaixasTests
 		Assert.Equal(New Date(2024, 2, 25), Parcela("data_pagamento", 2, 2))
 		Assert.Equal(0D, CDec(Parcela("valor_pago", 2, 3)))
 		Assert.Contains("parcela 3: recusada, o banco '999' não está cadastrado.", log)
+		Assert.Empty(Ui.Erros)
 	End Sub
 
 	<Fact>
@@ -198,7 +187,8 @@ Public Class BaixasTests
 					 cb.btCancelar.PerformClick()
 				 End Sub)
 		Assert.Equal(0D, CDec(Parcela("valor_pago", 1, 1)))
-		Assert.IsType(Of DBNull)(Parcela("data_pagamento", 1, 1))
+		Assert.Equal(1000D, CDec(Parcela("valor_parcela", 1, 1)))
+		Assert.Null(Parcela("data_pagamento", 1, 1))
 		Assert.Null(Parcela("valor_parcela", 1, 1, 2))
 		Assert.Equal(0L, Banco.Valor("SELECT COUNT(*) FROM faturas_impostos"))
 		Assert.Equal(900D, CDec(Banco.Valor("SELECT valor_pago FROM cancelamentos WHERE flag_tipo = 'P' AND id_fatura = 1 AND id_parcela = 1 AND id_sub_parcela = 1 AND codigo_ons = 101")))
@@ -208,6 +198,7 @@ Public Class BaixasTests
 		Assert.Equal(941.5D, CDec(Parcela("valor_pago", 1, 1)))
 		Assert.Null(Parcela("valor_parcela", 1, 1, 2))
 		Assert.Equal(4L, Banco.Valor("SELECT COUNT(*) FROM faturas_impostos WHERE id_fatura = 1 AND id_parcela = 1"))
+		Assert.Empty(Ui.Erros)
 	End Sub
 
 	<Fact>
@@ -242,6 +233,7 @@ Public Class BaixasTests
 		Assert.Contains("Por favor, informe o motivo do cancelamento!", Ui.Mensagens)
 		Assert.Equal("N", Banco.Valor("SELECT flag_cancelada FROM faturas WHERE id_fatura = 1"))
 		Assert.Equal(0L, Banco.Valor("SELECT COUNT(*) FROM cancelamentos"))
+		Assert.Empty(Ui.Erros)
 	End Sub
 
 End Class
