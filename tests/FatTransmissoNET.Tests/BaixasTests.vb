@@ -31,7 +31,7 @@ Public Class BaixasTests
 					"SELECT id_fatura, n, 1, 1000, DATE_ADD('2024-02-05', INTERVAL n * 10 DAY) FROM faturas, (SELECT 1 n UNION SELECT 2 UNION SELECT 3) x;", Banco.Empresa)
 	End Sub
 
-	''' <summary>Settles a parcel on frmBaixaManual, picked as frmPesquisaSimples would pick it, and closes it.</summary>
+	''' <summary>Settles a parcel on frmBaixaManual, picked through the callback frmPesquisaSimples calls, and closes it.</summary>
 	Private Sub BaixarManual(ByVal chave As String, Optional ByVal pago As String = Nothing)
 		Ui.Rodar(Sub() Principal.MenuFaturasBaixasManual.PerformClick())
 		Dim f As frmBaixaManual = Ui.Aberto(Of frmBaixaManual)()
@@ -53,8 +53,14 @@ Public Class BaixasTests
 		Preparar()
 		Ui.Rodar(Sub() Principal.MenuFaturasBaixasManual.PerformClick())
 		Dim f As frmBaixaManual = Ui.Aberto(Of frmBaixaManual)()
+		Ui.Rodar(Sub() f.btLocalizar.PerformClick())
+		Dim p As frmPesquisaSimples = Ui.Aberto(Of frmPesquisaSimples)()
 		Ui.Rodar(Sub()
-					 f.LocalizarParcela("000001-01-1")
+					 ' Open parcels only; the first column is the key the search hands back.
+					 Assert.Equal(6, p.ListView1.Items.Count)
+					 p.txtPesquisa.Text = "000001-01"
+					 Assert.Equal("000001-01-1", p.ListView1.Items(0).Text)
+					 p.btSelecionar.PerformClick()
 					 ' 3 + 1 + 1,2 + 0,65 percent of 1000,00 are withheld.
 					 Assert.Equal("5,85", f.txtAliquotaRetencao.Text)
 					 Assert.Equal("58,50", f.txtValorRetido.Text)
