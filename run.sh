@@ -8,6 +8,7 @@ ROOT=$(cd "$(dirname "$0")" && pwd)
 PORT=${FATT_DB_PORT:-3306}
 EMPRESA=fatt_empresa
 export LANG=pt_BR.UTF-8 LC_ALL=pt_BR.UTF-8 MONO_IOMAP=all
+export PATH="$PATH:/usr/sbin:/sbin"
 MYSQL=(mysql -h127.0.0.1 -P"$PORT" -uroot)
 
 instalar() {
