@@ -186,6 +186,7 @@ Public Class FaturasTests
 		' <export folder>\2026-11\<ons><MM><yyyy><id>.html
 		Ui.Rodar(Sub()
 						f.rbGerarDisco.Checked = True
+						f.chkIncluirBoletos.Checked = True
 						f.btExecutar.PerformClick()
 						' The boleto of parcel 1 in the report window.
 						f.cbVisualizar.SelectedIndex = 1
@@ -194,6 +195,10 @@ Public Class FaturasTests
 		Dim html As String = File.ReadAllText(Path.Combine(Path.GetTempPath(), "fatt-faturas", "2026-11", "1234112026000001.html"))
 		Assert.Contains("FATURA AVULSA 000001 Distribuidora Teste S.A. 500,00", html)
 		Assert.Contains("data:image/gif;base64,R0lGODlh", html)
+		' ExportaBoletoPdf wrote the boleto beside it, from the rows in MariaDB.
+		Dim pdf As String = File.ReadAllText(Path.Combine(Path.GetTempPath(), "fatt-faturas", "2026-11", "12341120260000011.pdf"))
+		Assert.StartsWith("%PDF", pdf)
+		Assert.Contains("123456", pdf)
 		Dim r = Ui.Aberto(Of frmRelatorio)()
 		Assert.Equal("Impressão de Boletos", Ui.Rodar(Function() r.Text))
 		Assert.Equal("123456", Ui.Rodar(Function() CType(r.crvRelatorio.Controls(0), ListView).Items(0).Text))
