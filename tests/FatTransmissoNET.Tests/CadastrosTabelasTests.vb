@@ -14,18 +14,19 @@ Public Class CadastrosTabelasTests
 	End Sub
 
 	''' <summary>
-	''' Clicks Localizar and chooses, in the search window it opens, the row whose first column
-	''' matches filtro, passing that column's value back as the window does.
+	''' Clicks Localizar, types filtro in the search window it opens and chooses the row found, which
+	''' calls the screen back with that row's first column.
 	''' </summary>
 	Private Sub Localizar(ByVal f As Form, ByVal filtro As String)
 		Clicar(f, "btLocalizar")
 		Dim p As frmPesquisaSimples = Ui.Aberto(Of frmPesquisaSimples)()
 		Ui.Rodar(Sub()
 					 Assert.Same(f, p.p1FormOrigem)
-					 Dim valor = Banco.Valor("SELECT " & p.p7ColunasLista(0) & " FROM " & p.p3Tabela & " WHERE " & p.p8ColunasFiltro(0) & " LIKE ?", "%" & filtro & "%")
-					 CallByName(p.p1FormOrigem, p.p2MetodoOrigem, CallType.Method, valor.ToString())
-					 p.Close()
+					 p.txtPesquisa.Text = filtro
+					 Assert.Equal(1, p.ListView1.Items.Count)
+					 p.btSelecionar.PerformClick()
 				 End Sub)
+		Assert.Null(Ui.Aberto(Of frmPesquisaSimples)())
 	End Sub
 
 	<Fact>
@@ -186,7 +187,7 @@ Public Class CadastrosTabelasTests
 		Assert.True(Banco.Valor("SELECT `habilitado` FROM `fatt`.`permissao_menu_det` WHERE `name` = 'MenuCadastrosBancos'"))
 
 		Ui.Rodar(Sub() f.btNovo.PerformClick())
-		Localizar(f, "1")
+		Localizar(f, "Faturamento")
 		Ui.Rodar(Sub()
 					 Assert.Equal("Faturamento", f.txtDescricao.Text)
 					 Assert.True(f.tvPermissoes.Nodes.Find("MenuCadastrosBancos", True)(0).Checked)
