@@ -6,12 +6,6 @@ Imports NPOI.HSSF.UserModel
 ''' </summary>
 Public Class BaixasTests
 
-	Private ReadOnly Property Principal As frmPrincipal
-		Get
-			Return Global.FatTransmissão.NET.My.MyProject.Forms.frmPrincipal
-		End Get
-	End Property
-
 	''' <summary>
 	''' Logs in, then writes the retention settings and AVC 55: client 101 withholds taxes (rate
 	''' 5.85), client 102 does not; invoices 1 (client 101) and 2 (client 102) have three parcels of

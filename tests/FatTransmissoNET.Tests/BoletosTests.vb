@@ -31,10 +31,6 @@ Public Class BoletosTests
 		Ui.Rodar(Sub() Assert.True(Principal().MenuBoletos.Visible))
 	End Sub
 
-	Private Function Principal() As frmPrincipal
-		Return Global.FatTransmissão.NET.My.MyProject.Forms.frmPrincipal
-	End Function
-
 	<Fact>
 	Public Sub RemessaDasParcelasEmAbertoComNossoNumeroValorEBoletos()
 		Ui.Rodar(Sub() Principal().MenuBoletosGerarBoletosArquivoRemessa.PerformClick())

@@ -4,11 +4,6 @@
 ''' </summary>
 Public Class CadastrosTabelasTests
 
-	Private Function Abrir(Of T As Form)(ByVal item As Func(Of frmPrincipal, ToolStripMenuItem)) As T
-		Ui.Rodar(Sub() item(Global.FatTransmissão.NET.My.MyProject.Forms.frmPrincipal).PerformClick())
-		Return Ui.Aberto(Of T)()
-	End Function
-
 	Private Sub Clicar(ByVal f As Form, ByVal botao As String)
 		Ui.Rodar(Sub() f.Controls.OfType(Of ToolStrip)().First().Items(botao).PerformClick())
 	End Sub
@@ -18,15 +13,7 @@ Public Class CadastrosTabelasTests
 	''' calls the screen back with that row's first column.
 	''' </summary>
 	Private Sub Localizar(ByVal f As Form, ByVal filtro As String)
-		Clicar(f, "btLocalizar")
-		Dim p As frmPesquisaSimples = Ui.Aberto(Of frmPesquisaSimples)()
-		Ui.Rodar(Sub()
-					 Assert.Same(f, p.p1FormOrigem)
-					 p.txtPesquisa.Text = filtro
-					 Assert.Equal(1, p.ListView1.Items.Count)
-					 p.btSelecionar.PerformClick()
-				 End Sub)
-		Assert.Null(Ui.Aberto(Of frmPesquisaSimples)())
+		Escolher(Sub() Clicar(f, "btLocalizar"), filtro)
 	End Sub
 
 	<Fact>

@@ -5,27 +5,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class CadastrosTests
 
-	Private Function Principal() As frmPrincipal
-		Return Global.FatTransmissão.NET.My.MyProject.Forms.frmPrincipal
-	End Function
-
-	Private Function Abrir(Of T As Form)(ByVal menu As Func(Of frmPrincipal, ToolStripMenuItem)) As T
-		Ui.Rodar(Sub() menu(Principal()).PerformClick())
-		Return Ui.Aberto(Of T)()
-	End Function
-
-	''' <summary>Opens the search window, types texto and chooses the one row it lists.</summary>
-	Private Sub Escolher(ByVal abrirPesquisa As Action, ByVal texto As String)
-		Ui.Rodar(abrirPesquisa)
-		Dim p As frmPesquisaSimples = Ui.Aberto(Of frmPesquisaSimples)()
-		Ui.Rodar(Sub()
-					 p.txtPesquisa.Text = texto
-					 Assert.Equal(1, p.ListView1.Items.Count)
-					 p.btSelecionar.PerformClick()
-				 End Sub)
-		Assert.Null(Ui.Aberto(Of frmPesquisaSimples)())
-	End Sub
-
 	<Fact>
 	Public Sub ClienteGravadoLocalizadoEExcluido()
 		Ui.Entrar()

@@ -9,11 +9,8 @@ Imports NPOI.HSSF.UserModel
 ''' </summary>
 Public Class FaturasTests
 
-	Private ReadOnly Principal As frmPrincipal
-
 	Public Sub New()
 		Ui.Entrar()
-		Principal = Global.FatTransmissão.NET.My.MyProject.Forms.frmPrincipal
 		' One concession, a client with its billing contact, the PIS/COFINS rates, the templates
 		' GetFaturaHtml reads and the settings the invoice code reads without a default.
 		Banco.Mysql("INSERT INTO `concessoes` (`id`, `contrato`, `codigo_ons`, `descricao`) VALUES (1, '001/2001', 9000, 'Concessão');" &
@@ -27,14 +24,9 @@ Public Class FaturasTests
 					"('fatura.juros.historicoFaturamento', 'String', 'JUROS SOBRE A FATURA [juros_id_fatura_ref] PARCELA [juros_id_parcela_ref]-[juros_id_sub_parcela_ref]');", Banco.Empresa)
 	End Sub
 
-	Private Function Abrir(Of T As Form)(ByVal menu As ToolStripMenuItem) As T
-		Ui.Rodar(Sub() menu.PerformClick())
-		Return Ui.Aberto(Of T)()
-	End Function
-
 	<Fact>
 	Public Sub FaturaAvulsaGravadaComParcelasEPisCofins()
-		Dim f = Abrir(Of frmCadastroFaturasAvulsasCct)(Principal.MenuCadastrosFaturasAvulsasCCT)
+		Dim f = Abrir(Of frmCadastroFaturasAvulsasCct)(Function(p) p.MenuCadastrosFaturasAvulsasCCT)
 		Ui.Rodar(Sub()
 						f.LocalizarCliente(1234)
 						f.txtValor.Text = "1000"
@@ -67,7 +59,7 @@ Public Class FaturasTests
 		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (1, 1234, 1, 12, 2025, 1000, 1000, '2025-12-20', 'avulsa');" &
 					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `valor_pago`, `data_vencimento`, `data_pagamento`) VALUES (1, 1, 1, 1000, 1000, '2026-01-25', '2026-03-10');" &
 					"INSERT INTO `igpm` VALUES ('01/2026', 0.5), ('02/2026', 1.0);", Banco.Empresa)
-		Dim f = Abrir(Of frmCadastroFaturasJurosV2)(Principal.MenuCadastrosFaturasJurosCadastrarAlterarFaturasJuros)
+		Dim f = Abrir(Of frmCadastroFaturasJurosV2)(Function(p) p.MenuCadastrosFaturasJurosCadastrarAlterarFaturasJuros)
 		Ui.Rodar(Sub()
 						f.LocalizarParcela(1, 1, 1)
 						f.btCalcular.PerformClick()
@@ -81,7 +73,7 @@ Public Class FaturasTests
 		Assert.Equal(29.94D, Banco.Valor("SELECT `valor_parcela` FROM `faturas_det` WHERE `id_fatura` = 2 AND `id_parcela` = 1 AND `id_sub_parcela` = 1"))
 		Assert.Contains("JUROS SOBRE A FATURA 1 PARCELA 1-1", Ui.Rodar(Function() GetFaturaHtml(2, "")))
 
-		Dim v = Abrir(Of frmCadastroFaturasJurosAlteracaoVencimento)(Principal.MenuCadastrosFaturasJurosAlterarDataVencimento)
+		Dim v = Abrir(Of frmCadastroFaturasJurosAlteracaoVencimento)(Function(p) p.MenuCadastrosFaturasJurosAlterarDataVencimento)
 		Ui.Rodar(Sub()
 						v.LocalizarFatura(2)
 						v.dtpNovoVencimento.Value = New Date(2027, 2, 10)
@@ -122,7 +114,7 @@ Public Class FaturasTests
 		End Using
 		Ui.Rodar(Sub() SetConfig("fatura.pisCofins", "Boolean", "True", "False", "", 0))
 
-		Dim f = Abrir(Of frmImportarAvc)(Principal.MenuFaturasImportarFaturasAvc)
+		Dim f = Abrir(Of frmImportarAvc)(Function(p) p.MenuFaturasImportarFaturasAvc)
 		Ui.Rodar(Sub()
 						f.txtArquivo.Text = arquivo
 						f.txtNumeroAvc.Text = "4711"
@@ -167,7 +159,7 @@ Public Class FaturasTests
 	End Sub
 
 	Private Function Localizar(ByVal idFatura As Integer) As frmFaturasHtml
-		Dim f = Abrir(Of frmFaturasHtml)(Principal.MenuFaturasVisualizarEnviarFaturas)
+		Dim f = Abrir(Of frmFaturasHtml)(Function(p) p.MenuFaturasVisualizarEnviarFaturas)
 		Ui.Rodar(Sub()
 						f.rbPorFatura.Checked = True
 						f.txtFatura.Text = idFatura

@@ -8,10 +8,6 @@ Public Class FerramentasTests
 		Ui.Entrar()
 	End Sub
 
-	Private Function Principal() As frmPrincipal
-		Return Global.FatTransmissão.NET.My.MyProject.Forms.frmPrincipal
-	End Function
-
 	Private Function Configuracao(ByVal nome As String, ByVal coluna As String) As Object
 		Return Banco.Valor("SELECT `" & coluna & "` FROM `configuracoes` WHERE `nome` = ?", nome)
 	End Function

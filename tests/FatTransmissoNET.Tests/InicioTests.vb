@@ -2,12 +2,6 @@ Imports System.Threading
 
 Public Class InicioTests
 
-	Private ReadOnly Property Principal As frmPrincipal
-		Get
-			Return Ui.Aberto(Of frmPrincipal)()
-		End Get
-	End Property
-
 	Private Const UsuarioComum As String = "INSERT INTO `fatt`.`usuarios` (`id`, `nome`, `login`, `senha`, `tipoAcesso`, `perfil_menu`) VALUES (5, 'Operador', 'oper', 'x', 'Limitado', 0);"
 
 	<Fact>

@@ -93,6 +93,32 @@ Public Module Ui
 		AoAbrirDialogo = Nothing
 	End Sub
 
+	''' <summary>The main window, or Nothing when it is closed.</summary>
+	Public ReadOnly Property Principal As frmPrincipal
+		Get
+			Return Aberto(Of frmPrincipal)()
+		End Get
+	End Property
+
+	''' <summary>Clicks an item of the main menu and returns the form it opened.</summary>
+	Public Function Abrir(Of T As Form)(ByVal item As Func(Of frmPrincipal, ToolStripMenuItem)) As T
+		Rodar(Sub() item(Principal).PerformClick())
+		Return Aberto(Of T)()
+	End Function
+
+	''' <summary>Opens the search window through abrirPesquisa, types texto and chooses the one row it lists,
+	''' which calls its caller back with that row's first column.</summary>
+	Public Sub Escolher(ByVal abrirPesquisa As Action, ByVal texto As String)
+		Rodar(abrirPesquisa)
+		Dim p As frmPesquisaSimples = Aberto(Of frmPesquisaSimples)()
+		Rodar(Sub()
+				  p.txtPesquisa.Text = texto
+				  Assert.Equal(1, p.ListView1.Items.Count)
+				  p.btSelecionar.PerformClick()
+			  End Sub)
+		Assert.Null(Aberto(Of frmPesquisaSimples)())
+	End Sub
+
 	''' <summary>The last open form of type T, or Nothing.</summary>
 	Public Function Aberto(Of T As Form)() As T
 		Return Rodar(Function() Application.OpenForms.OfType(Of T)().LastOrDefault())
