@@ -208,11 +208,15 @@ Public Class frmCadastroFaturasJurosV2
 		sql &= "`valor_rede_basica` = ?, `valor_total` = ?, `qtde_parcelas` = 1, `data_emissao` = ?, `tipo_fatura` = 'juros', "
 		sql &= "`flag_pis_cofins` = 'N', `flag_cancelada` = 'N', `juros_id_fatura_ref` = ?, `juros_id_parcela_ref` = ?, "
 		sql &= "`juros_id_sub_parcela_ref` = ?, `id_usuario` = ?, `data_hora_usuario` = ? "
-		If txtId.Text <> "" Then sql &= "WHERE `id_fatura` = " & CInt(txtId.Text)
+		Dim valores As New List(Of Object) From {CInt(txtCodigoConcessao.Text), CInt(txtCodigoOns.Text), dtpDataEmissao.Value.Date,
+												 dtpCompetencia.Value.Month, dtpCompetencia.Value.Year, valorTotal, valorTotal, dtpDataEmissao.Value.Date,
+												 CInt(txtIdFaturaRef.Text), CInt(txtIdParcelaRef.Text), CInt(txtIdSubParcelaRef.Text), usuario.id, Now}
+		If txtId.Text <> "" Then
+			sql &= "WHERE `id_fatura` = ?"
+			valores.Add(CInt(txtId.Text))
+		End If
 
-		Dim strErro As String = Executar(sql, CInt(txtCodigoConcessao.Text), CInt(txtCodigoOns.Text), dtpDataEmissao.Value.Date,
-										 dtpCompetencia.Value.Month, dtpCompetencia.Value.Year, valorTotal, valorTotal, dtpDataEmissao.Value.Date,
-										 CInt(txtIdFaturaRef.Text), CInt(txtIdParcelaRef.Text), CInt(txtIdSubParcelaRef.Text), usuario.id, Now)
+		Dim strErro As String = Executar(sql, valores.ToArray())
 		If strErro <> "" Then
 			MsgBox("Ocorreu um erro ao gravar os dados da fatura!" & vbCrLf & vbCrLf & strErro, MsgBoxStyle.Exclamation)
 			Exit Sub
