@@ -49,6 +49,7 @@ carregar_banco() {
 	"${MYSQL[@]}" -e "DROP DATABASE IF EXISTS fatt; DROP DATABASE IF EXISTS $EMPRESA; CREATE DATABASE $EMPRESA"
 	"${MYSQL[@]}" < "$ROOT/src/sql/fatt.sql"
 	"${MYSQL[@]}" "$EMPRESA" < "$ROOT/src/sql/empresa.sql"
+	"${MYSQL[@]}" "$EMPRESA" < "$ROOT/src/sql/municipios.sql"
 	"${MYSQL[@]}" "$EMPRESA" < "$ROOT/src/sql/seed.sql"
 	"${MYSQL[@]}" < "$ROOT/stubs/Contabilidade/contab.sql"
 }

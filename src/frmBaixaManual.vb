@@ -104,6 +104,8 @@ Public Class frmBaixaManual
 							"WHERE `c`.`codigo_ons` = `f`.`codigo_ons` AND `f`.`id_fatura` = `p`.`id_fatura` " & _
 							"AND `p`.`id_fatura` = ? AND `p`.`id_parcela` = ? AND `p`.`id_sub_parcela` = ?", _
 							rs, CInt(Val(partes(0))), CInt(Val(partes(1))), CInt(Val(partes(2))))
+		' A failed lookup leaves no sub-instalment located, so Salvar refuses.
+		idFatura = 0
 		Select Case strErro
 			Case "-1"
 				MsgBox("A parcela especificada não foi encontrada!", MsgBoxStyle.Exclamation)

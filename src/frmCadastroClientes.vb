@@ -82,11 +82,16 @@ Public Class frmCadastroClientes
 		End If
 
 		' Both return "-1" or an error text when the city or state is not in cod_uf_municipio. The
-		' code is then left blank, which the NFe client validator points out.
-		codCidade = GetCodMunicipio(Me.txtCidade.Text, Me.txtUf.Text)
-		If codCidade.StartsWith("-") Or Not IsNumeric(codCidade) Then codCidade = ""
-		codUf = GetCodUf(Me.txtUf.Text)
-		If codUf.StartsWith("-") Or Not IsNumeric(codUf) Then codUf = ""
+		' code is then left blank, which the NFe client validator points out. Without a city there
+		' is nothing to look up.
+		codCidade = ""
+		codUf = ""
+		If Me.txtCidade.Text.Trim <> "" Then
+			codCidade = GetCodMunicipio(Me.txtCidade.Text, Me.txtUf.Text)
+			If codCidade.StartsWith("-") Or Not IsNumeric(codCidade) Then codCidade = ""
+			codUf = GetCodUf(Me.txtUf.Text)
+			If codUf.StartsWith("-") Or Not IsNumeric(codUf) Then codUf = ""
+		End If
 
 		strErro = Consultar("SELECT `codigo_ons` FROM " & strTabelaClientes & " WHERE `codigo_ons` = ?", recLocal, Me.txtCodigoOns.Text)
 		If strErro <> "" And strErro <> "-1" Then
@@ -109,10 +114,10 @@ Public Class frmCadastroClientes
 			strSQL = "UPDATE " & strTabelaClientes & " SET " & strSQL & "WHERE `codigo_ons` = ?"
 		End If
 
-		' Val reads the rate with either decimal mark; an empty codigo_samp is stored as NULL.
+		' Val reads the rate with either decimal mark; an empty codigo_samp is stored as "", which frmSamp reads as text.
 		strErro = Executar(strSQL, Me.txtRazaoSocial.Text.Trim, Me.txtSigla.Text, Me.txtCnpj.Text, Me.txtInscricaoEstadual.Text, Me.txtInscricaoMunicipal.Text,
 						   Me.txtEndereco.Text, Me.txtNumero.Text, Me.txtComplemento.Text, Me.txtCep.Text, Me.txtBairro.Text, Me.txtCidade.Text, Me.txtUf.Text,
-						   codCidade, codUf, Val(Replace(Me.txtAliquotaRetencao.Text, ",", ".")), If(Me.txtCodigoSamp.Text = "", Nothing, Me.txtCodigoSamp.Text), Me.txtCust.Text,
+						   codCidade, codUf, Val(Replace(Me.txtAliquotaRetencao.Text, ",", ".")), Me.txtCodigoSamp.Text, Me.txtCust.Text,
 						   Me.txtCodigoOns.Text)
 		If strErro <> "" Then
 			MsgBox("Ocorreu um erro ao gravar o cliente!" & vbCrLf & vbCrLf & strErro, MsgBoxStyle.Exclamation)

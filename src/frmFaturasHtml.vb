@@ -707,14 +707,14 @@ Public Class frmFaturasHtml
         strSql = strSql & "AND `enviar_fatura` = 'Sim' "
         strSql = strSql & "AND `id_fatura` = " & pIdFatura & " "
         strSql = strSql & "ORDER BY `tipo` "
+        myMail.To.Clear()
+        myMail.CC.Clear()
         Err = Consultar(strSql, RsTemp)
         If Err <> "" Then
             If Err <> "-1" Then
             Else
             End If
         Else
-            myMail.To.Clear()
-            myMail.CC.Clear()
             While Not RsTemp.EOF
                 ' LIMPANDO OS EMAILS SEPARADOS POR ;
                 myEmails = Split(RsTemp.Fields("email").Value.ToString, ";")

@@ -37,7 +37,7 @@ Public Class frmLogin
 			Exit Sub
 		End If
 
-		strErro = Consultar("SELECT `id`, `nome`, `login`, `tipoAcesso`, `perfil_menu` FROM `" & strPrefixoTabelas & "`.`usuarios` WHERE `login` = ? AND `senha` = ?", rs, Trim(txtUsuario.Text), txtSenha.Text)
+		strErro = Consultar("SELECT `id`, `nome`, `login`, `tipoAcesso`, `perfil_menu` FROM `" & strPrefixoTabelas & "`.`usuarios` WHERE `login` = ? AND BINARY `senha` = ?", rs, Trim(txtUsuario.Text), txtSenha.Text)
 		If strErro <> "" Then
 			Desconectar()
 			MsgBox(IIf(strErro = "-1", "Usuário ou senha inválidos!", strErro), MsgBoxStyle.Exclamation, nomeSistema)

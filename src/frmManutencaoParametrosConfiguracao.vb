@@ -128,9 +128,9 @@ Public Class frmManutencaoParametrosConfiguracao
         SplitAndAddParam("contabilizacao.arrecadacao.mensagemFaturaJuros", "String", "Parcela [id_parcela]-[id_sub_parcela] da fatura de acréscimo moratório nro. [id_fatura], recebido no banco [nome] em [data_pagamento]. Cliente: [razao_social]", "", 0)
         SplitAndAddParam("contabilizacao.contabilizarPisCofins", "Boolean", "True", "Indica se os valores de PIS e COFINS sobre a receita devem ser contabilizados.", 0)
         SplitAndAddParam("contabilizacao.faturamento.mensagemFaturaAvc", "String", "Fatura nro. [id_fatura] referente receita rede básica conforme aviso de crédito do ONS, AVC [avc_numero] de [avc_data]. Cliente: [codigo_ons_usuaria] - [razao_social_usuaria]", "", 0)
-        SplitAndAddParam("contabilizacao.faturamento.mensagemFaturaAvulsa", "String", "Fatura nro. [id_fatura] referente ao pagamento da taxa de conservação do Contrato de Conexão ao Sistema de Transmissão (CCT). Cliente: [codigo_ons_usuaria] - [razao_social_usuaria]", "", 0)
-        SplitAndAddParam("contabilizacao.faturamento.mensagemFaturaCct", "String", "Fatura nro. [id_fatura] referente acréscimo moratório sobre a fatura nro. [juros_id_fatura_ref]-[juros_id_parcela_ref]-[juros_id_sub_parcela_ref]. Cliente: [codigo_ons_usuaria] - [razao_social_usuaria]", "", 0)
-        SplitAndAddParam("contabilizacao.faturamento.mensagemFaturaJuros", "String", "Fatura nro. [id_fatura] referente faturamento avulso. Cliente: [codigo_ons_usuaria] - [razao_social_usuaria]", "", 0)
+        SplitAndAddParam("contabilizacao.faturamento.mensagemFaturaAvulsa", "String", "Fatura nro. [id_fatura] referente faturamento avulso. Cliente: [codigo_ons_usuaria] - [razao_social_usuaria]", "", 0)
+        SplitAndAddParam("contabilizacao.faturamento.mensagemFaturaCct", "String", "Fatura nro. [id_fatura] referente ao pagamento da taxa de conservação do Contrato de Conexão ao Sistema de Transmissão (CCT). Cliente: [codigo_ons_usuaria] - [razao_social_usuaria]", "", 0)
+        SplitAndAddParam("contabilizacao.faturamento.mensagemFaturaJuros", "String", "Fatura nro. [id_fatura] referente acréscimo moratório sobre a fatura nro. [juros_id_fatura_ref]-[juros_id_parcela_ref]-[juros_id_sub_parcela_ref]. Cliente: [codigo_ons_usuaria] - [razao_social_usuaria]", "", 0)
         SplitAndAddParam("contabilizacao.faturamento.mensagemImpostoCofins", "String", "Valor de COFINS sobre o valor da receita da fatura [id_fatura]", "", 0)
         SplitAndAddParam("contabilizacao.faturamento.mensagemImpostoPis", "String", "Valor de PIS sobre o valor da receita da fatura [id_fatura]", "", 0)
 
@@ -262,8 +262,7 @@ Public Class frmManutencaoParametrosConfiguracao
         SplitAndAddParam("sistema.nfe.identificacaoAmbiente", "Número Inteiro", "1", "Identificação do ambiente (1 produção / 2 homologação)", 0)
         SplitAndAddParam("sistema.nfe.mensagemIcmsDentroEstado", "String", "ICMS a ser lançado e pago pelo substituto tributário nos termos do disposto no artigo 425 e nos artigos 5º e 6º do Anexo XVIII, todos do RICMS - Emitida nos termos do artigo 8º da Portaria CAT-61/2010 - mês de referência [mes_fatura]/[ano_fatura].", "", 1)
         SplitAndAddParam("sistema.nfe.mensagemIcmsForaEstado", "String", "ICMS a ser lançado e pago pelo substituto tributário nos termos da legislação do Estado de destino - Emitida nos termos do artigo 8º da Portaria CAT-61/2010 - mês de referência [mes_fatura]/[ano_fatura].", "", 1)
-        ' Tipo is written to the database exactly as typed here, including letter case.
-        SplitAndAddParam("sistema.nfe.regimeTributario", "Número inteiro", "3", "Regime tributário do emitente", 1)
+        SplitAndAddParam("sistema.nfe.regimeTributario", "Número Inteiro", "3", "Regime tributário do emitente", 1)
         SplitAndAddParam("sistema.nfe.serieDocumentoFiscal", "Número Inteiro", "1", "Série do documento fiscal.", 1)
         SplitAndAddParam("sistema.nfe.versao", "String", "0.00", "Versão da  NF-e.", 0)
         SplitAndAddParam("sistema.nfe.versaoEmissor", "String", "0.0.0", "Versão do Emissor de Nota Fiscal Eletrônica.", 0)

@@ -32,7 +32,7 @@ Public Class frmMySqlRestore
 		If Consultar("SELECT `data`, `hora`, `database`, `caminho`, `arquivo`, `nome_usuario` FROM `" & strPrefixoTabelas & "`.`backup` ORDER BY `data` DESC, `hora` DESC, `id` DESC", rstBackups) <> "" Then Exit Sub
 		Do While Not rstBackups.EOF
 			Dim item As ListViewItem = lvBackups.Items.Add(Format(rstBackups("data").Value, "dd/MM/yyyy"))
-			item.SubItems.Add(rstBackups("hora").Value.ToString)
+			item.SubItems.Add(Format(rstBackups("hora").Value, "HH:mm:ss"))
 			item.SubItems.Add(rstBackups("database").Value & "")
 			item.SubItems.Add(rstBackups("arquivo").Value & "")
 			item.SubItems.Add(rstBackups("nome_usuario").Value & "")
@@ -59,12 +59,20 @@ Public Class frmMySqlRestore
 		If MsgBox("Os dados atuais do banco de dados " & item.SubItems(2).Text & " serão substituídos pelos do back-up de " & item.Text & " " & item.SubItems(1).Text & "." & vbCrLf & vbCrLf & "Deseja continuar?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
 
 		Me.Cursor = Cursors.WaitCursor
-		' The password must follow -p with no space; the last argument waits for mysql to exit.
-		Shell("""" & My.Application.Info.DirectoryPath & "\mysql.exe" & """ -h " & mySqlHostName & " -P " & mySqlPort & " -u " & _
-		mySqlUserName & " -p" & mySqlPassWord & " < """ & item.Tag & """", vbHide, True)
+		' The password must follow -p with no space. mysql's exit code and error text tell whether the
+		' dump was loaded.
+		Dim info As New ProcessStartInfo(Path.Combine(My.Application.Info.DirectoryPath, "mysql.exe"), "-h " & mySqlHostName & " -P " & mySqlPort & " -u " & _
+		mySqlUserName & " -p" & mySqlPassWord & " < """ & item.Tag & """") With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardError = True}
+		Dim processo As Process = Process.Start(info)
+		Dim erro As String = processo.StandardError.ReadToEnd()
+		processo.WaitForExit()
 		Me.Cursor = Cursors.Default
 		Listar()
-		MsgBox("Back-up restaurado!", MsgBoxStyle.Information)
+		If processo.ExitCode <> 0 Then
+			MsgBox("Ocorreu um erro ao restaurar o back-up!" & vbCrLf & vbCrLf & erro, MsgBoxStyle.Exclamation)
+		Else
+			MsgBox("Back-up restaurado!", MsgBoxStyle.Information)
+		End If
 	End Sub
 
 	Private Sub btFechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btFechar.Click

@@ -147,7 +147,7 @@ Public Class frmNFeExportarArquivoTexto
 			ElseIf tipo = "cct" And Not cctConfig AndAlso Consultar("SELECT `mensagem` FROM `mensagens_cct` WHERE `codigo_ons` = ?", rsAux, rs("codigo_ons").Value) = "" Then
 				descricao = Microsoft.VisualBasic.Left(RemoveSpecialChar(Replace(rsAux("mensagem").Value, "[periodo]", competencia), True, True), 120)
 			Else
-				descricao = GetConfig("fatura." & tipo & ".historicoFaturamento", "", False)
+				descricao = LocalizaCampoDescricao(GetConfig("fatura." & tipo & ".historicoFaturamento", "", False), rs)
 			End If
 
 			linhas.Add(Linha("A", GetConfig("sistema.nfe.versao", "0.00", False), GetConfig("sistema.nfe.versaoEmissor", "0.0.0", False), GetConfig("sistema.nfe.identificacaoAmbiente", 1, False)))
@@ -160,7 +160,7 @@ Public Class frmNFeExportarArquivoTexto
 			linhas.Add(Linha("W", Valor(rs("valor_total").Value), Valor(rs("aliquota_pis").Value), Valor(rs("valor_pis").Value), Valor(rs("aliquota_cofins").Value), Valor(rs("valor_cofins").Value)))
 
 			Dim textoParcelas As New List(Of String)
-			If Consultar("SELECT `id_parcela`, `id_sub_parcela`, `data_vencimento`, `valor_parcela` FROM `faturas_det` WHERE `id_fatura` = ? ORDER BY `id_parcela`, `id_sub_parcela`", rsAux, rs("id_fatura").Value) = "" Then
+			If Consultar("SELECT `id_parcela`, `id_sub_parcela`, `data_vencimento`, `valor_parcela` FROM `faturas_det` WHERE `id_fatura` = ? AND `id_sub_parcela` = 1 ORDER BY `id_parcela`", rsAux, rs("id_fatura").Value) = "" Then
 				Do While Not rsAux.EOF
 					If exportarParcelas Then linhas.Add(Linha("Y", rsAux("id_parcela").Value, rsAux("id_sub_parcela").Value, Data(rsAux("data_vencimento").Value), Valor(rsAux("valor_parcela").Value)))
 					textoParcelas.Add(rsAux("id_parcela").Value & " - venc. " & Format(rsAux("data_vencimento").Value, "dd/MM/yyyy") & " - R$ " & Format(rsAux("valor_parcela").Value, "#,##0.00"))

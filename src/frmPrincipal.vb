@@ -1120,6 +1120,15 @@ Partial Public Class frmPrincipal
             MsgBox("Não conectado...", MsgBoxStyle.Exclamation)
         End If
     End Sub
+    Private Sub MenuFerramentasBancoDadosParametrosConexao_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFerramentasBancoDadosParametrosConexao.Click
+        If getEstadoConexao() = ADODB.ObjectStateEnum.adStateOpen Then
+            Dim frmParametrosConexao As New frmParametrosConexao()
+            frmParametrosConexao.Show(Me)
+        Else
+            MsgBox("Não conectado...", MsgBoxStyle.Exclamation)
+        End If
+    End Sub
+
     Private Sub MenuFerramentasConfiguracoesProxy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFerramentasConfiguracoesProxy.Click
         If getEstadoConexao() = ADODB.ObjectStateEnum.adStateOpen Then
             Dim frmConfiguracoesProxy As New frmConfiguracoesProxy()

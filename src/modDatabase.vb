@@ -14,15 +14,38 @@ Module modDatabase
 	Private conexao As MySqlConnection
 
 	''' <summary>
-	''' Fills the mySql* values from the registry, where the proxy settings live too. A value that is
-	''' missing points at this machine.
+	''' The server, port, user and password saved in the registry, where the proxy settings live
+	''' too. A value that is missing points at this machine. The password is kept through Crypt, as
+	''' the proxy password is.
+	''' </summary>
+	Public Function GetParametrosConexao() As String()
+		Dim chave As String = "HKEY_CURRENT_USER\Software\CalvaBex\" & nomeSistema & "\Conexao"
+		Return {CStr(If(My.Computer.Registry.GetValue(chave, "Servidor", Nothing), "127.0.0.1")),
+				CStr(If(My.Computer.Registry.GetValue(chave, "Porta", Nothing), "3306")),
+				CStr(If(My.Computer.Registry.GetValue(chave, "Usuario", Nothing), "root")),
+				Crypt(If(My.Computer.Registry.GetValue(chave, "Senha", Nothing), ""))}
+	End Function
+
+	''' <summary>
+	''' Saves what GetParametrosConexao reads (frmParametrosConexao); the next login connects with it.
+	''' </summary>
+	Public Sub SetParametrosConexao(ByVal pServidor As String, ByVal pPorta As String, ByVal pUsuario As String, ByVal pSenha As String)
+		Dim chave As String = "HKEY_CURRENT_USER\Software\CalvaBex\" & nomeSistema & "\Conexao"
+		My.Computer.Registry.SetValue(chave, "Servidor", pServidor)
+		My.Computer.Registry.SetValue(chave, "Porta", pPorta)
+		My.Computer.Registry.SetValue(chave, "Usuario", pUsuario)
+		My.Computer.Registry.SetValue(chave, "Senha", Crypt(pSenha))
+	End Sub
+
+	''' <summary>
+	''' Fills the mySql* values from GetParametrosConexao.
 	''' </summary>
 	Public Sub LerParametrosConexao()
-		Dim chave As String = "HKEY_CURRENT_USER\Software\CalvaBex\" & nomeSistema & "\Conexao"
-		mySqlHostName = If(My.Computer.Registry.GetValue(chave, "Servidor", Nothing), "127.0.0.1")
-		mySqlPort = If(My.Computer.Registry.GetValue(chave, "Porta", Nothing), "3306")
-		mySqlUserName = If(My.Computer.Registry.GetValue(chave, "Usuario", Nothing), "root")
-		mySqlPassWord = If(My.Computer.Registry.GetValue(chave, "Senha", Nothing), "")
+		Dim valores() As String = GetParametrosConexao()
+		mySqlHostName = valores(0)
+		mySqlPort = valores(1)
+		mySqlUserName = valores(2)
+		mySqlPassWord = valores(3)
 	End Sub
 
 	''' <summary>

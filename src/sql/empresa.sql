@@ -290,3 +290,53 @@ CREATE TABLE IF NOT EXISTS `rastreamento` (
   `data` datetime DEFAULT NULL,
   PRIMARY KEY (`id`)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
+
+-- The two invoice templates that GetFaturaHtml reads: fatura_end_entrega, and
+-- fatura_pis_cofins_end_entrega for invoices with flag_pis_cofins = 'S'.
+INSERT IGNORE INTO `modelo_fatura_html` (`modelo`, `conteudo`) VALUES
+('fatura_end_entrega', '<html><head><meta charset="utf-8"><title>Fatura [CABECALHO.COD_FATURA, ''000000'']</title></head>
+<body style="font-family: Arial, sans-serif; font-size: 12px">
+<table width="100%" border="1" cellspacing="0" cellpadding="4">
+<tr><td><img src="[SISTEMA.EMPRESA_LOGO_WEB]"></td>
+<td><b>[EMPRESA.RAZAO_SOCIAL]</b><br>[EMPRESA.ENDERECO], [EMPRESA.NUMERO] [EMPRESA.COMPLEMENTO] - [EMPRESA.BAIRRO]<br>[EMPRESA.CEP] - [EMPRESA.CIDADE]/[EMPRESA.UF] - Fone: [EMPRESA.TELEFONE] Fax: [EMPRESA.FAX]<br>CNPJ: [EMPRESA.CNPJ] - IE: [EMPRESA.IE] - IM: [EMPRESA.IM]</td>
+<td align="center"><b>FATURA Nº<br>[CABECALHO.COD_FATURA, ''000000'']</b><br>Emissão: [CABECALHO.DAT_EMISSAO]<br>Referência: [CABECALHO.MESANO]</td></tr>
+<tr><td colspan="3" align="center"><b>[FATURA.TITULO]</b></td></tr>
+<tr><td colspan="3">Cliente: [CABECALHO.COD_CLIENTE] - <b>[CABECALHO.NOM_CLIENTE]</b><br>CNPJ: [CABECALHO.CNPJ_CLIENTE] - IE: [CABECALHO.IE_CLIENTE]<br>[CABECALHO.END_FATURA], [CABECALHO.NUM_FATURA] [CABECALHO.COM_FATURA] - [CABECALHO.BAI_FATURA] - [CABECALHO.CEP_FATURA] - [CABECALHO.CID_FATURA]/[CABECALHO.UF_FATURA]</td></tr>
+<tr><td colspan="3">Endereço de entrega: [CABECALHO.NOM_CONTATO]<br>[CABECALHO.END_CONTATO], [CABECALHO.NUMERO] [CABECALHO.COMPLEMENTO] - [CABECALHO.BAI_CONTATO] - [CABECALHO.CEP_CONTATO] - [CABECALHO.CID_CONTATO]/[CABECALHO.UF_CONTATO]</td></tr>
+</table>
+<table width="100%" border="1" cellspacing="0" cellpadding="4">
+<tr><th>Parcela</th><th>Vencimento</th><th>Valor (R$)</th></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA1]</td><td align="center">[ITENS.DAT_VENCTO1]</td><td align="right">[ITENS.VLR_FATURA1]</td></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA2]</td><td align="center">[ITENS.DAT_VENCTO2]</td><td align="right">[ITENS.VLR_FATURA2]</td></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA3]</td><td align="center">[ITENS.DAT_VENCTO3]</td><td align="right">[ITENS.VLR_FATURA3]</td></tr>
+<tr><td colspan="2" align="right"><b>Total</b></td><td align="right"><b>[SISTEMA.TOTAL_FATURA]</b></td></tr>
+<tr><td colspan="3">Valor por extenso: [SISTEMA.VALOR_EXTENSO]</td></tr>
+<tr><td colspan="3">Histórico: [SISTEMA.MENSAGEM_HISTORICO_FATURAMENTO]</td></tr>
+<tr><td colspan="3">Dados para pagamento:<br>[SISTEMA.MENSAGEM_DADOS_PAGAMENTO]</td></tr>
+</table>
+</body></html>'),
+('fatura_pis_cofins_end_entrega', '<html><head><meta charset="utf-8"><title>Fatura [CABECALHO.COD_FATURA, ''000000'']</title></head>
+<body style="font-family: Arial, sans-serif; font-size: 12px">
+<table width="100%" border="1" cellspacing="0" cellpadding="4">
+<tr><td><img src="[SISTEMA.EMPRESA_LOGO_WEB]"></td>
+<td><b>[EMPRESA.RAZAO_SOCIAL]</b><br>[EMPRESA.ENDERECO], [EMPRESA.NUMERO] [EMPRESA.COMPLEMENTO] - [EMPRESA.BAIRRO]<br>[EMPRESA.CEP] - [EMPRESA.CIDADE]/[EMPRESA.UF] - Fone: [EMPRESA.TELEFONE] Fax: [EMPRESA.FAX]<br>CNPJ: [EMPRESA.CNPJ] - IE: [EMPRESA.IE] - IM: [EMPRESA.IM]</td>
+<td align="center"><b>FATURA Nº<br>[CABECALHO.COD_FATURA, ''000000'']</b><br>Emissão: [CABECALHO.DAT_EMISSAO]<br>Referência: [CABECALHO.MESANO]</td></tr>
+<tr><td colspan="3" align="center"><b>[FATURA.TITULO]</b></td></tr>
+<tr><td colspan="3">Cliente: [CABECALHO.COD_CLIENTE] - <b>[CABECALHO.NOM_CLIENTE]</b><br>CNPJ: [CABECALHO.CNPJ_CLIENTE] - IE: [CABECALHO.IE_CLIENTE]<br>[CABECALHO.END_FATURA], [CABECALHO.NUM_FATURA] [CABECALHO.COM_FATURA] - [CABECALHO.BAI_FATURA] - [CABECALHO.CEP_FATURA] - [CABECALHO.CID_FATURA]/[CABECALHO.UF_FATURA]</td></tr>
+<tr><td colspan="3">Endereço de entrega: [CABECALHO.NOM_CONTATO]<br>[CABECALHO.END_CONTATO], [CABECALHO.NUMERO] [CABECALHO.COMPLEMENTO] - [CABECALHO.BAI_CONTATO] - [CABECALHO.CEP_CONTATO] - [CABECALHO.CID_CONTATO]/[CABECALHO.UF_CONTATO]</td></tr>
+</table>
+<table width="100%" border="1" cellspacing="0" cellpadding="4">
+<tr><th>Receita (R$)</th><th>Alíquota PIS (%)</th><th>PIS (R$)</th><th>Alíquota COFINS (%)</th><th>COFINS (R$)</th></tr>
+<tr><td align="right">[SISTEMA.VLR_RECEITA]</td><td align="right">[SISTEMA.ALIQ_PIS]</td><td align="right">[CABECALHO.VLR_PIS]</td><td align="right">[SISTEMA.ALIQ_COF]</td><td align="right">[CABECALHO.VLR_COFINS]</td></tr>
+</table>
+<table width="100%" border="1" cellspacing="0" cellpadding="4">
+<tr><th>Parcela</th><th>Vencimento</th><th>Valor (R$)</th></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA1]</td><td align="center">[ITENS.DAT_VENCTO1]</td><td align="right">[ITENS.VLR_FATURA1]</td></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA2]</td><td align="center">[ITENS.DAT_VENCTO2]</td><td align="right">[ITENS.VLR_FATURA2]</td></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA3]</td><td align="center">[ITENS.DAT_VENCTO3]</td><td align="right">[ITENS.VLR_FATURA3]</td></tr>
+<tr><td colspan="2" align="right"><b>Total</b></td><td align="right"><b>[SISTEMA.TOTAL_FATURA]</b></td></tr>
+<tr><td colspan="3">Valor por extenso: [SISTEMA.VALOR_EXTENSO]</td></tr>
+<tr><td colspan="3">Histórico: [SISTEMA.MENSAGEM_HISTORICO_FATURAMENTO]</td></tr>
+<tr><td colspan="3">Dados para pagamento:<br>[SISTEMA.MENSAGEM_DADOS_PAGAMENTO]</td></tr>
+</table>
+</body></html>');

@@ -210,6 +210,16 @@ Public Class BaixasTests
 		Assert.Contains(Ui.Mensagens, Function(m) m.Contains("não pode ser baixada") And m.Contains("A parcela 02-1 já foi contabilizada."))
 		BaixarManual("000002-01-1")
 		Assert.Contains("A fatura 000002 está cancelada e não pode ser baixada!", Ui.Mensagens)
+		' A key that is not found leaves no parcel to settle, not the one found before it.
+		Dim f As frmBaixaManual = Abrir(Of frmBaixaManual)(Function(p) p.MenuFaturasBaixasManual)
+		Ui.Rodar(Sub()
+					 f.LocalizarParcela("000001-03-1")
+					 f.LocalizarParcela("000009-01-1")
+					 f.btSalvar.PerformClick()
+					 f.Close()
+				 End Sub)
+		Assert.Contains("A parcela especificada não foi encontrada!", Ui.Mensagens)
+		Assert.Contains("Por favor, localize a parcela que será baixada!", Ui.Mensagens)
 		Assert.Equal(0L, Banco.Valor("SELECT COUNT(*) FROM faturas_det WHERE valor_pago > 0"))
 
 		Ui.Rodar(Sub() Principal.MenuFaturasCancelamentosFaturasLote.PerformClick())

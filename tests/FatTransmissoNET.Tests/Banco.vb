@@ -26,6 +26,7 @@ Public Module Banco
 		Mysql("DROP DATABASE IF EXISTS fatt; DROP DATABASE IF EXISTS " & Empresa & "; CREATE DATABASE " & Empresa & ";")
 		Mysql(File.ReadAllText(Path.Combine(pasta, "fatt.sql")))
 		Mysql(File.ReadAllText(Path.Combine(pasta, "empresa.sql")), Empresa)
+		Mysql(File.ReadAllText(Path.Combine(pasta, "municipios.sql")), Empresa)
 		Mysql(File.ReadAllText(Path.Combine(pasta, "seed.sql")), Empresa)
 	End Sub
 

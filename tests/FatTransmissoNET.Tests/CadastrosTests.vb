@@ -8,7 +8,6 @@ Public Class CadastrosTests
 	<Fact>
 	Public Sub ClienteGravadoLocalizadoEExcluido()
 		Ui.Entrar()
-		Banco.Mysql("INSERT INTO `cod_uf_municipio` VALUES ('2611606', 'Recife', 'PE', '26');", Banco.Empresa)
 		Dim f As frmCadastroClientes = Abrir(Of frmCadastroClientes)(Function(p) p.MenuCadastrosClientes)
 		Ui.Rodar(Sub()
 					 f.txtCodigoOns.Text = "4321"
@@ -16,18 +15,18 @@ Public Class CadastrosTests
 					 f.txtCnpj.Text = "11.222.333/0001-00"
 					 f.btSalvar.PerformClick()
 					 f.txtCnpj.Text = "11.222.333/0001-81"
-					 f.txtCidade.Text = "Recife"
-					 f.txtUf.Text = "PE"
+					 f.txtCidade.Text = "Manaus"
+					 f.txtUf.Text = "AM"
 					 f.txtAliquotaRetencao.Text = "5,85"
 					 f.btSalvar.PerformClick()
 				 End Sub)
 		Assert.Equal({"O CNPJ informado é inválido!", "Cliente gravado com sucesso!"}, Ui.Mensagens)
-		Assert.Equal("2611606|26|5.8500", Banco.Valor("SELECT CONCAT_WS('|', `cod_cidade`, `cod_uf`, `aliquota_retencao`) FROM `clientes` WHERE `codigo_ons` = 4321"))
+		Assert.Equal("1302603|13|5.8500", Banco.Valor("SELECT CONCAT_WS('|', `cod_cidade`, `cod_uf`, `aliquota_retencao`) FROM `clientes` WHERE `codigo_ons` = 4321"))
 
 		Ui.Rodar(Sub() f.btNovo.PerformClick())
 		Escolher(Sub() f.btLocalizar.PerformClick(), "Cliente Teste")
 		Ui.Rodar(Sub()
-					 Assert.Equal({"4321", "11.222.333/0001-81", "5,85", "2611606"}, {f.txtCodigoOns.Text, f.txtCnpj.Text, f.txtAliquotaRetencao.Text, f.txtCodCidade.Text})
+					 Assert.Equal({"4321", "11.222.333/0001-81", "5,85", "1302603"}, {f.txtCodigoOns.Text, f.txtCnpj.Text, f.txtAliquotaRetencao.Text, f.txtCodCidade.Text})
 					 f.btExcluir.PerformClick()
 				 End Sub)
 		Assert.Null(Banco.Valor("SELECT `codigo_ons` FROM `clientes` WHERE `codigo_ons` = 4321"))

@@ -11,15 +11,13 @@ Public Class FaturasTests
 
 	Public Sub New()
 		Ui.Entrar()
-		' One concession, a client with its billing contact, the PIS/COFINS rates, the templates
-		' GetFaturaHtml reads and the settings the invoice code reads without a default.
+		' One concession, a client with its billing contact, the PIS/COFINS rates and the settings
+		' the invoice code reads without a default.
 		Banco.Mysql("INSERT INTO `concessoes` (`id`, `contrato`, `codigo_ons`, `descricao`) VALUES (1, '001/2001', 9000, 'Concessão');" &
 					"INSERT INTO `clientes` (`codigo_ons`, `razao_social`, `sigla`, `cnpj`) VALUES (1234, 'Distribuidora Teste S.A.', 'DTE', '11.111.111/0001-11');" &
 					"INSERT INTO `contatos` (`id`, `nome`, `email`) VALUES (1, 'Fulano', 'fulano@cliente.test');" &
 					"INSERT INTO `clientes_contatos` (`id_cliente`, `id_contato`, `tipo`, `enviar_fatura`) VALUES (1234, 1, 'DOC', 'Sim');" &
 					"INSERT INTO `aliquotas_pis_cofins` VALUES ('PIS', '01/2000', 1.65), ('COFINS', '01/2000', 7.6);" &
-					"INSERT INTO `modelo_fatura_html` VALUES ('fatura_end_entrega', '<html><body><img src=""[SISTEMA.EMPRESA_LOGO_WEB]"">[FATURA.TITULO] [CABECALHO.COD_FATURA, ''000000''] [CABECALHO.NOM_CLIENTE] [ITENS.VLR_FATURA1] [SISTEMA.MENSAGEM_HISTORICO_FATURAMENTO]</body></html>')," &
-					"('fatura_pis_cofins_end_entrega', '<html><body><img src=""[SISTEMA.EMPRESA_LOGO_WEB]"">[FATURA.TITULO] [CABECALHO.COD_FATURA, ''000000''] [CABECALHO.VLR_PIS] [SISTEMA.TOTAL_FATURA]</body></html>');" &
 					"INSERT INTO `configuracoes` (`nome`, `tipo`, `valor`) VALUES ('fatura.pisCofins.aliquotasFixas', 'Boolean', 'True'), ('boleto.criarLinkFaturas', 'Boolean', 'False')," &
 					"('fatura.juros.historicoFaturamento', 'String', 'JUROS SOBRE A FATURA [juros_id_fatura_ref] PARCELA [juros_id_parcela_ref]-[juros_id_sub_parcela_ref]');", Banco.Empresa)
 	End Sub
@@ -185,7 +183,11 @@ Public Class FaturasTests
 					End Sub)
 		Assert.Contains("Faturas exportadas com sucesso!", Ui.Mensagens)
 		Dim html As String = File.ReadAllText(Path.Combine(Path.GetTempPath(), "fatt-faturas", "2026-11", "1234112026000001.html"))
-		Assert.Contains("FATURA AVULSA 000001 Distribuidora Teste S.A. 500,00", html)
+		' The shipped template, fatura_end_entrega.
+		Assert.Contains("<b>FATURA AVULSA</b>", html)
+		Assert.Contains("<b>FATURA Nº<br>000001</b>", html)
+		Assert.Contains("<b>Distribuidora Teste S.A.</b>", html)
+		Assert.Contains("<td align=""right"">500,00</td>", html)
 		Assert.Contains("data:image/gif;base64,R0lGODlh", html)
 		' ExportaBoletoPdf wrote the boleto beside it, from the rows in MariaDB.
 		Dim pdf As String = File.ReadAllText(Path.Combine(Path.GetTempPath(), "fatt-faturas", "2026-11", "12341120260000011.pdf"))
@@ -220,13 +222,34 @@ Public Class FaturasTests
 		Assert.Contains("1234112026000001.html", receptor.Mensagem)
 		Assert.Contains("12341120260000011.pdf", receptor.Mensagem)
 		Assert.Equal("S", Banco.Valor("SELECT `enviada` FROM `faturas` WHERE `id_fatura` = 1"))
+
+		' Enviar todas on one message: invoice 2's client has no contact to send invoices to, so it gets
+		' no mail (not the previous client's) and is not flagged as sent.
+		Banco.Mysql("INSERT INTO `clientes` (`codigo_ons`, `razao_social`, `sigla`, `cnpj`) VALUES (5678, 'Sem Contato S.A.', 'SCO', '11.222.333/0001-81');" &
+					"INSERT INTO `contatos` (`id`, `nome`, `email`) VALUES (2, 'Beltrano', 'beltrano@cliente.test');" &
+					"INSERT INTO `clientes_contatos` (`id_cliente`, `id_contato`, `tipo`, `enviar_fatura`) VALUES (5678, 2, 'DOC', 'Não');" &
+					"INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (2, 5678, 1, 11, 2026, 300, 300, '2026-12-01', 'avulsa');" &
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `data_vencimento`) VALUES (2, 1, 1, 300, '2026-12-25');", Banco.Empresa)
+		Dim todas = Abrir(Of frmFaturasHtml)(Function(p) p.MenuFaturasVisualizarEnviarFaturas)
+		Ui.Rodar(Sub()
+						todas.rbPorFaixaFatura.Checked = True
+						todas.txtFaixaInicial.Text = "1"
+						todas.txtFaixaFinal.Text = "2"
+						todas.chkListarFaturasEnviadas.Checked = True
+						todas.btLocalizar.PerformClick()
+						todas.rbEnviarTodas.Checked = True
+						todas.btExecutar.PerformClick()
+					End Sub)
+		Assert.Equal(2, receptor.Recebidas)
+		Assert.Equal("N", Banco.Valor("SELECT `enviada` FROM `faturas` WHERE `id_fatura` = 2"))
 	End Sub
 
-	''' <summary>A one-message SMTP server on 127.0.0.1 that keeps the commands and the DATA it gets.</summary>
+	''' <summary>An SMTP server on 127.0.0.1 that keeps the commands and the last DATA it gets, and counts the messages; it refuses a message without recipients.</summary>
 	Private Class ReceptorSmtp
 		Public ReadOnly Porta As Integer
 		Public ReadOnly Comandos As New List(Of String)
 		Public Mensagem As String = ""
+		Public Recebidas As Integer = 0
 		Public ReadOnly Recebida As New ManualResetEvent(False)
 		Private ReadOnly ouvinte As New TcpListener(IPAddress.Loopback, 0)
 
@@ -238,32 +261,39 @@ Public Class FaturasTests
 		End Sub
 
 		Private Sub Atender()
-			Using cliente As TcpClient = ouvinte.AcceptTcpClient(), leitor As New StreamReader(cliente.GetStream()), escritor As New StreamWriter(cliente.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
-				escritor.WriteLine("220 teste")
-				Do
-					Dim linha As String = leitor.ReadLine()
-					If linha Is Nothing Then Exit Do
-					Comandos.Add(linha)
-					If linha = "DATA" Then
-						escritor.WriteLine("354 fim com .")
-						Dim dados As New Text.StringBuilder
-						Do
-							linha = leitor.ReadLine()
-							If linha Is Nothing OrElse linha = "." Then Exit Do
-							dados.AppendLine(linha)
-						Loop
-						Mensagem = dados.ToString()
-						Recebida.Set()
-						escritor.WriteLine("250 ok")
-					ElseIf linha = "QUIT" Then
-						escritor.WriteLine("221 tchau")
-						Exit Do
-					Else
-						escritor.WriteLine("250 ok")
-					End If
-				Loop
-			End Using
-			ouvinte.Stop()
+			Do
+				Using cliente As TcpClient = ouvinte.AcceptTcpClient(), leitor As New StreamReader(cliente.GetStream()), escritor As New StreamWriter(cliente.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+					escritor.WriteLine("220 teste")
+					Dim destinatarios As Integer = 0
+					Do
+						Dim linha As String = leitor.ReadLine()
+						If linha Is Nothing Then Exit Do
+						Comandos.Add(linha)
+						If linha.StartsWith("RCPT TO:") Then destinatarios += 1
+						If linha = "DATA" And destinatarios = 0 Then
+							' As a real server does, a message with no recipient is refused.
+							escritor.WriteLine("503 sem destinatário")
+						ElseIf linha = "DATA" Then
+							escritor.WriteLine("354 fim com .")
+							Dim dados As New Text.StringBuilder
+							Do
+								linha = leitor.ReadLine()
+								If linha Is Nothing OrElse linha = "." Then Exit Do
+								dados.AppendLine(linha)
+							Loop
+							Mensagem = dados.ToString()
+							Recebidas += 1
+							Recebida.Set()
+							escritor.WriteLine("250 ok")
+						ElseIf linha = "QUIT" Then
+							escritor.WriteLine("221 tchau")
+							Exit Do
+						Else
+							escritor.WriteLine("250 ok")
+						End If
+					Loop
+				End Using
+			Loop
 		End Sub
 	End Class
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Ferramentas › Configurações (with the edit form), Configurações de proxy and SAMP, and
+''' Ferramentas › Configurações (with the edit form), Configurações de proxy, Parâmetros de conexão and SAMP, and
 ''' Manutenção › Atualizar tabela de configuração, each opened from the main menu.
 ''' </summary>
 Public Class FerramentasTests
@@ -97,6 +97,51 @@ Public Class FerramentasTests
 					 Assert.False(GetProxyStatus())
 				 End Sub)
 		Assert.Empty(Ui.Erros)
+	End Sub
+
+	<Fact>
+	Public Sub ParametrosDeConexaoValemNoProximoLogin()
+		Try
+			Ui.Rodar(Sub()
+						 Principal.MenuFerramentasBancoDadosParametrosConexao.PerformClick()
+						 Dim f As frmParametrosConexao = Ui.Aberto(Of frmParametrosConexao)()
+						 Assert.Equal({"127.0.0.1", Banco.Porta, "root"}, {f.txtServidor.Text, f.txtPorta.Text, f.txtUsuario.Text})
+						 f.txtServidor.Text = ""
+						 f.btSalvar.PerformClick()
+						 f.txtServidor.Text = "localhost"
+						 f.txtPorta.Text = "porta"
+						 f.btSalvar.PerformClick()
+						 Assert.Equal({"O endereço do servidor não pode ficar em branco!", "A porta do servidor não é válida!"}, Ui.Mensagens)
+						 f.txtPorta.Text = Banco.Porta
+						 f.btSalvar.PerformClick()
+						 Principal.MenuFerramentasTrocarUsuario.PerformClick()
+					 End Sub)
+			Ui.Esperar()
+			' The next login connects to the saved server.
+			Ui.Rodar(Sub()
+						 Dim l As frmLogin = Ui.Aberto(Of frmLogin)()
+						 l.txtUsuario.Text = "admin"
+						 l.txtSenha.Text = "admin"
+						 l.cbEmpresa.SelectedItem = Banco.Empresa
+						 l.btEntrar.PerformClick()
+					 End Sub)
+			Ui.Esperar()
+			Assert.NotNull(Principal)
+			Assert.Equal("localhost", Ui.Rodar(Function() mySqlHostName))
+			' A wrong port saved there makes the next login say that it cannot connect.
+			Ui.Rodar(Sub()
+						 Principal.MenuFerramentasBancoDadosParametrosConexao.PerformClick()
+						 Dim f As frmParametrosConexao = Ui.Aberto(Of frmParametrosConexao)()
+						 f.txtPorta.Text = "1"
+						 f.btSalvar.PerformClick()
+						 Principal.MenuFerramentasTrocarUsuario.PerformClick()
+					 End Sub)
+			Ui.Esperar()
+			Assert.Contains(Ui.Mensagens, Function(m) m.StartsWith("Não foi possível conectar ao servidor localhost!"))
+		Finally
+			My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\CalvaBex\Fat-T\Conexao", "Servidor", "127.0.0.1")
+			My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\CalvaBex\Fat-T\Conexao", "Porta", Banco.Porta)
+		End Try
 	End Sub
 
 	<Fact>

@@ -24,7 +24,8 @@ Public Class InicioTests
 
 	<Fact>
 	Public Sub LoginRecusaSenhaErradaECampoVazio()
-		Ui.Entrar("admin", "errada")
+		' The password is compared exactly: "admin" in other letter case is refused.
+		Ui.Entrar("admin", "ADMIN")
 		Assert.Null(Principal)
 		Assert.NotNull(Ui.Aberto(Of frmLogin)())
 		Assert.Contains("Usuário ou senha inválidos!", Ui.Mensagens)

@@ -8,7 +8,7 @@ Public Class NFeTests
 
 	''' <summary>
 	''' Logs in, turns sistema.nfe.ativa on, adds two clients (SP with a valid IE, MG with a bad one),
-	''' two concessions and Recife's codes, then logs in again so the main window shows the NF-e menu.
+	''' two concessions, then logs in again so the main window shows the NF-e menu.
 	''' </summary>
 	Private Sub EntrarComNFe()
 		Ui.Entrar()
@@ -16,8 +16,7 @@ Public Class NFeTests
 		Banco.Mysql("INSERT INTO `clientes` (`codigo_ons`, `razao_social`, `sigla`, `cnpj`, `inscricao_estadual`, `bairro`, `cidade`, `uf`, `cod_cidade`, `cod_uf`) VALUES " &
 					"(10, 'Distribuidora Paulista S.A.', 'DPA', '11.222.333/0001-81', '110042490114', 'Centro', 'São Paulo', 'SP', '3550308', '35')," &
 					"(20, 'Energia Mineira Ltda.', 'EMI', '11.222.333/0001-81', '0623079040082', 'Savassi', 'Belo Horizonte', 'MG', '3106200', '31');" &
-					"INSERT INTO `concessoes` (`id`, `contrato`) VALUES (1, '001/2000'), (2, '002/2000');" &
-					"INSERT INTO `cod_uf_municipio` VALUES ('2611606', 'Recife', 'PE', '26');", Banco.Empresa)
+					"INSERT INTO `concessoes` (`id`, `contrato`) VALUES (1, '001/2000'), (2, '002/2000');", Banco.Empresa)
 		Ui.Rodar(Sub()
 					 Principal.Close()
 					 Dim f As frmLogin = Global.FatTransmissão.NET.My.MyProject.Forms.frmLogin
@@ -110,7 +109,7 @@ Public Class NFeTests
 		Banco.Mysql("INSERT INTO `nfe_numeracao_cancelada` (`id_nfe`) VALUES (1);" &
 					"INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES " &
 					"(7, 10, 1, 3, 2024, 1500.25, '2024-03-10', 'avc'), (8, 20, 1, 3, 2024, 300.00, '2024-03-10', 'avc'), (9, 20, 2, 3, 2024, 99.00, '2024-03-10', 'avc');" &
-					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `data_vencimento`) VALUES (7, 1, 0, 1500.25, '2024-04-15'), (8, 1, 0, 300.00, '2024-04-15');", Banco.Empresa)
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `data_vencimento`) VALUES (7, 1, 1, 1500.25, '2024-04-15'), (8, 1, 1, 300.00, '2024-04-15'), (8, 1, 2, 50.00, '2024-04-15');", Banco.Empresa)
 		' Ferramentas opens the same screen as NF-e › Exportar.
 		Ui.Rodar(Sub() Principal.MenuFerramentasGerarArquivoTextoEmissorNfe.PerformClick())
 		Dim f = Ui.Aberto(Of frmNFeExportarArquivoTexto)()
@@ -127,7 +126,8 @@ Public Class NFeTests
 		Assert.Equal({"10|11222333000181|Distribuidora Paulista S.A.|110042490114", "20|11222333000181|Energia Mineira Ltda.|0623079040082"},
 					 linhas.Where(Function(l) l.StartsWith("E|")).Select(Function(l) String.Join("|", l.Split("|"c).Skip(1).Take(4))))
 		Assert.Equal({"W|1500.25|0.00|0.00|0.00|0.00", "W|300.00|0.00|0.00|0.00|0.00"}, linhas.Where(Function(l) l.StartsWith("W|")))
-		Assert.Equal({"Y|1|0|2024-04-15|1500.25", "Y|1|0|2024-04-15|300.00"}, linhas.Where(Function(l) l.StartsWith("Y|")))
+		' Invoice 8's parcel 1 was paid in part: its shortfall (sub-parcel 2) is not listed again.
+		Assert.Equal({"Y|1|1|2024-04-15|1500.25", "Y|1|1|2024-04-15|300.00"}, linhas.Where(Function(l) l.StartsWith("Y|")))
 		Assert.Equal("Z|ICMS ref. 3/2024. Parcelas: 1 - venc. 15/04/2024 - R$ 300,00.", linhas.Last())
 		Assert.Contains("C|11222333000181|Transmissora Exemplo S.A.|ISENTO|Avenida Central|100|Sala 1|Centro|2611606|Recife|PE|26|50000000|(81) 3000-0000|3", linhas)
 		Assert.Equal(2, Banco.Valor("SELECT `id_nfe` FROM `faturas` WHERE `id_fatura` = 7"))

@@ -1,0 +1,193 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmParametrosConexao
+	Inherits System.Windows.Forms.Form
+
+	'Descartar substituições de formulário para limpar a lista de componentes.
+	<System.Diagnostics.DebuggerNonUserCode()> _
+	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+		Try
+			If disposing AndAlso components IsNot Nothing Then
+				components.Dispose()
+			End If
+		Finally
+			MyBase.Dispose(disposing)
+		End Try
+	End Sub
+
+	'Exigido pelo Windows Form Designer
+	Private components As System.ComponentModel.IContainer
+
+	'OBSERVAÇÃO: o procedimento a seguir é exigido pelo Windows Form Designer
+	'Pode ser modificado usando o Windows Form Designer.
+	'Não o modifique usando o editor de códigos.
+	<System.Diagnostics.DebuggerStepThrough()> _
+	Private Sub InitializeComponent()
+		Me.tsMenuPrincipal = New FatTransmissão.NET.ToolStripEx()
+		Me.btSalvar = New System.Windows.Forms.ToolStripButton()
+		Me.separador1 = New System.Windows.Forms.ToolStripSeparator()
+		Me.btFechar = New System.Windows.Forms.ToolStripButton()
+		Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+		Me.Label1 = New System.Windows.Forms.Label()
+		Me.txtServidor = New System.Windows.Forms.TextBox()
+		Me.Label2 = New System.Windows.Forms.Label()
+		Me.txtPorta = New System.Windows.Forms.TextBox()
+		Me.Label3 = New System.Windows.Forms.Label()
+		Me.txtUsuario = New System.Windows.Forms.TextBox()
+		Me.Label4 = New System.Windows.Forms.Label()
+		Me.txtSenha = New System.Windows.Forms.TextBox()
+		Me.tsMenuPrincipal.SuspendLayout()
+		Me.GroupBox1.SuspendLayout()
+		Me.SuspendLayout()
+		'
+		'tsMenuPrincipal
+		'
+		Me.tsMenuPrincipal.ImageScalingSize = New System.Drawing.Size(32, 32)
+		Me.tsMenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btSalvar, Me.separador1, Me.btFechar})
+		Me.tsMenuPrincipal.Location = New System.Drawing.Point(0, 0)
+		Me.tsMenuPrincipal.Name = "tsMenuPrincipal"
+		Me.tsMenuPrincipal.Size = New System.Drawing.Size(384, 54)
+		Me.tsMenuPrincipal.TabIndex = 1
+		'
+		'btSalvar
+		'
+		Me.btSalvar.Name = "btSalvar"
+		Me.btSalvar.Size = New System.Drawing.Size(42, 51)
+		Me.btSalvar.Text = "Salvar"
+		'
+		'separador1
+		'
+		Me.separador1.Name = "separador1"
+		Me.separador1.Size = New System.Drawing.Size(6, 54)
+		'
+		'btFechar
+		'
+		Me.btFechar.Name = "btFechar"
+		Me.btFechar.Size = New System.Drawing.Size(46, 51)
+		Me.btFechar.Text = "Fechar"
+		'
+		'GroupBox1
+		'
+		Me.GroupBox1.Controls.Add(Me.Label1)
+		Me.GroupBox1.Controls.Add(Me.txtServidor)
+		Me.GroupBox1.Controls.Add(Me.Label2)
+		Me.GroupBox1.Controls.Add(Me.txtPorta)
+		Me.GroupBox1.Controls.Add(Me.Label3)
+		Me.GroupBox1.Controls.Add(Me.txtUsuario)
+		Me.GroupBox1.Controls.Add(Me.Label4)
+		Me.GroupBox1.Controls.Add(Me.txtSenha)
+		Me.GroupBox1.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.GroupBox1.Location = New System.Drawing.Point(12, 64)
+		Me.GroupBox1.Name = "GroupBox1"
+		Me.GroupBox1.Size = New System.Drawing.Size(360, 143)
+		Me.GroupBox1.TabIndex = 0
+		Me.GroupBox1.TabStop = False
+		Me.GroupBox1.Text = "Servidor MySQL"
+		'
+		'Label1
+		'
+		Me.Label1.AutoSize = True
+		Me.Label1.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label1.Location = New System.Drawing.Point(15, 26)
+		Me.Label1.Name = "Label1"
+		Me.Label1.Size = New System.Drawing.Size(55, 15)
+		Me.Label1.Text = "Servidor:"
+		'
+		'txtServidor
+		'
+		Me.txtServidor.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.txtServidor.Location = New System.Drawing.Point(80, 23)
+		Me.txtServidor.Name = "txtServidor"
+		Me.txtServidor.Size = New System.Drawing.Size(265, 23)
+		Me.txtServidor.TabIndex = 1
+		'
+		'Label2
+		'
+		Me.Label2.AutoSize = True
+		Me.Label2.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label2.Location = New System.Drawing.Point(15, 55)
+		Me.Label2.Name = "Label2"
+		Me.Label2.Size = New System.Drawing.Size(38, 15)
+		Me.Label2.Text = "Porta:"
+		'
+		'txtPorta
+		'
+		Me.txtPorta.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.txtPorta.Location = New System.Drawing.Point(80, 52)
+		Me.txtPorta.MaxLength = 5
+		Me.txtPorta.Name = "txtPorta"
+		Me.txtPorta.Size = New System.Drawing.Size(60, 23)
+		Me.txtPorta.TabIndex = 2
+		Me.txtPorta.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+		'
+		'Label3
+		'
+		Me.Label3.AutoSize = True
+		Me.Label3.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label3.Location = New System.Drawing.Point(15, 84)
+		Me.Label3.Name = "Label3"
+		Me.Label3.Size = New System.Drawing.Size(50, 15)
+		Me.Label3.Text = "Usuário:"
+		'
+		'txtUsuario
+		'
+		Me.txtUsuario.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.txtUsuario.Location = New System.Drawing.Point(80, 81)
+		Me.txtUsuario.Name = "txtUsuario"
+		Me.txtUsuario.Size = New System.Drawing.Size(180, 23)
+		Me.txtUsuario.TabIndex = 3
+		'
+		'Label4
+		'
+		Me.Label4.AutoSize = True
+		Me.Label4.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label4.Location = New System.Drawing.Point(15, 113)
+		Me.Label4.Name = "Label4"
+		Me.Label4.Size = New System.Drawing.Size(42, 15)
+		Me.Label4.Text = "Senha:"
+		'
+		'txtSenha
+		'
+		Me.txtSenha.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.txtSenha.Location = New System.Drawing.Point(80, 110)
+		Me.txtSenha.Name = "txtSenha"
+		Me.txtSenha.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+		Me.txtSenha.Size = New System.Drawing.Size(180, 23)
+		Me.txtSenha.TabIndex = 4
+		'
+		'frmParametrosConexao
+		'
+		Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
+		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+		Me.ClientSize = New System.Drawing.Size(384, 219)
+		Me.Controls.Add(Me.GroupBox1)
+		Me.Controls.Add(Me.tsMenuPrincipal)
+		Me.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+		Me.KeyPreview = True
+		Me.MaximizeBox = False
+		Me.MinimizeBox = False
+		Me.Name = "frmParametrosConexao"
+		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+		Me.Text = "Parâmetros de Conexão"
+		Me.tsMenuPrincipal.ResumeLayout(False)
+		Me.tsMenuPrincipal.PerformLayout()
+		Me.GroupBox1.ResumeLayout(False)
+		Me.GroupBox1.PerformLayout()
+		Me.ResumeLayout(False)
+		Me.PerformLayout()
+
+	End Sub
+	Friend WithEvents tsMenuPrincipal As FatTransmissão.NET.ToolStripEx
+	Friend WithEvents btSalvar As System.Windows.Forms.ToolStripButton
+	Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+	Friend WithEvents btFechar As System.Windows.Forms.ToolStripButton
+	Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+	Friend WithEvents Label1 As System.Windows.Forms.Label
+	Friend WithEvents txtServidor As System.Windows.Forms.TextBox
+	Friend WithEvents Label2 As System.Windows.Forms.Label
+	Friend WithEvents txtPorta As System.Windows.Forms.TextBox
+	Friend WithEvents Label3 As System.Windows.Forms.Label
+	Friend WithEvents txtUsuario As System.Windows.Forms.TextBox
+	Friend WithEvents Label4 As System.Windows.Forms.Label
+	Friend WithEvents txtSenha As System.Windows.Forms.TextBox
+End Class
