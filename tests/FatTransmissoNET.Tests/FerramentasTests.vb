@@ -118,14 +118,7 @@ Public Class FerramentasTests
 					 End Sub)
 			Ui.Esperar()
 			' The next login connects to the saved server.
-			Ui.Rodar(Sub()
-						 Dim l As frmLogin = Ui.Aberto(Of frmLogin)()
-						 l.txtUsuario.Text = "admin"
-						 l.txtSenha.Text = "admin"
-						 l.cbEmpresa.SelectedItem = Banco.Empresa
-						 l.btEntrar.PerformClick()
-					 End Sub)
-			Ui.Esperar()
+			Ui.Logar()
 			Assert.NotNull(Principal)
 			Assert.Equal("localhost", Ui.Rodar(Function() mySqlHostName))
 			' A wrong port saved there makes the next login say that it cannot connect.

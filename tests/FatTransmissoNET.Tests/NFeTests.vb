@@ -17,16 +17,8 @@ Public Class NFeTests
 					"(10, 'Distribuidora Paulista S.A.', 'DPA', '11.222.333/0001-81', '110042490114', 'Centro', 'São Paulo', 'SP', '3550308', '35')," &
 					"(20, 'Energia Mineira Ltda.', 'EMI', '11.222.333/0001-81', '0623079040082', 'Savassi', 'Belo Horizonte', 'MG', '3106200', '31');" &
 					"INSERT INTO `concessoes` (`id`, `contrato`) VALUES (1, '001/2000'), (2, '002/2000');", Banco.Empresa)
-		Ui.Rodar(Sub()
-					 Principal.Close()
-					 Dim f As frmLogin = Global.FatTransmissão.NET.My.MyProject.Forms.frmLogin
-					 f.Show()
-					 f.txtUsuario.Text = "admin"
-					 f.txtSenha.Text = "admin"
-					 f.cbEmpresa.SelectedItem = Banco.Empresa
-					 f.btEntrar.PerformClick()
-				 End Sub)
-		Ui.Esperar()
+		Ui.Rodar(Sub() Principal.Close())
+		Ui.Logar()
 	End Sub
 
 	<Fact>

@@ -134,6 +134,11 @@ Public Module Ui
 		Banco.Recriar()
 		If sqlAntes <> "" Then Banco.Mysql(sqlAntes, Banco.Empresa)
 		Limpar()
+		Logar(login, senha)
+	End Sub
+
+	''' <summary>Shows frmLogin (the program's own instance) and logs in on the test company.</summary>
+	Public Sub Logar(Optional ByVal login As String = "admin", Optional ByVal senha As String = "admin")
 		Rodar(Sub()
 					 Dim f As frmLogin = Global.FatTransmissão.NET.My.MyProject.Forms.frmLogin
 					 f.Show()
