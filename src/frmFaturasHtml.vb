@@ -671,7 +671,7 @@ Public Class frmFaturasHtml
         End If
 
         If GetConfig("sistema.email.confirmacaoLeitura", Nothing, False) Then
-            myMail.Headers.Add("Disposition-Notification-To", GetConfig("sistema.email.emailRemetente", Nothing, False))
+            myMail.Headers.Set("Disposition-Notification-To", GetConfig("sistema.email.emailRemetente", Nothing, False))
         End If
 
         Try
@@ -803,7 +803,7 @@ Public Class frmFaturasHtml
             End If
         End If
         If GetConfig("sistema.email.confirmacaoLeitura", Nothing, False) Then
-            myMail.Headers.Add("Disposition-Notification-To", GetConfig("sistema.email.emailRemetente", Nothing, False))
+            myMail.Headers.Set("Disposition-Notification-To", GetConfig("sistema.email.emailRemetente", Nothing, False))
         End If
 
         Try

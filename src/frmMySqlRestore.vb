@@ -59,17 +59,25 @@ Public Class frmMySqlRestore
 		If MsgBox("Os dados atuais do banco de dados " & item.SubItems(2).Text & " serão substituídos pelos do back-up de " & item.Text & " " & item.SubItems(1).Text & "." & vbCrLf & vbCrLf & "Deseja continuar?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
 
 		Me.Cursor = Cursors.WaitCursor
-		' The password must follow -p with no space. mysql's exit code and error text tell whether the
-		' dump was loaded.
+		' The password must follow -p with no space. With no shell to read "<", the dump goes in on
+		' mysql's standard input; its exit code and error text tell whether the dump was loaded.
 		Dim info As New ProcessStartInfo(Path.Combine(My.Application.Info.DirectoryPath, "mysql.exe"), "-h " & mySqlHostName & " -P " & mySqlPort & " -u " & _
-		mySqlUserName & " -p" & mySqlPassWord & " < """ & item.Tag & """") With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardError = True}
+		mySqlUserName & " -p" & mySqlPassWord) With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardError = True, .RedirectStandardInput = True}
 		Dim processo As Process = Process.Start(info)
-		Dim erro As String = processo.StandardError.ReadToEnd()
+		Dim erro As Threading.Tasks.Task(Of String) = processo.StandardError.ReadToEndAsync()
+		Try
+			Using arquivo As FileStream = File.OpenRead(item.Tag)
+				arquivo.CopyTo(processo.StandardInput.BaseStream)
+			End Using
+			processo.StandardInput.Close()
+		Catch ex As IOException
+			' mysql stops at the first error and closes its input; the exit code below tells it.
+		End Try
 		processo.WaitForExit()
 		Me.Cursor = Cursors.Default
 		Listar()
 		If processo.ExitCode <> 0 Then
-			MsgBox("Ocorreu um erro ao restaurar o back-up!" & vbCrLf & vbCrLf & erro, MsgBoxStyle.Exclamation)
+			MsgBox("Ocorreu um erro ao restaurar o back-up!" & vbCrLf & vbCrLf & erro.Result, MsgBoxStyle.Exclamation)
 		Else
 			MsgBox("Back-up restaurado!", MsgBoxStyle.Information)
 		End If

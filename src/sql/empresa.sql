@@ -294,7 +294,7 @@ CREATE TABLE IF NOT EXISTS `rastreamento` (
 -- The two invoice templates that GetFaturaHtml reads: fatura_end_entrega, and
 -- fatura_pis_cofins_end_entrega for invoices with flag_pis_cofins = 'S'.
 INSERT IGNORE INTO `modelo_fatura_html` (`modelo`, `conteudo`) VALUES
-('fatura_end_entrega', '<html><head><meta charset="utf-8"><title>Fatura [CABECALHO.COD_FATURA, ''000000'']</title></head>
+('fatura_end_entrega', '<html><head><title>Fatura [CABECALHO.COD_FATURA, ''000000'']</title></head>
 <body style="font-family: Arial, sans-serif; font-size: 12px">
 <table width="100%" border="1" cellspacing="0" cellpadding="4">
 <tr><td><img src="[SISTEMA.EMPRESA_LOGO_WEB]"></td>
@@ -315,7 +315,7 @@ INSERT IGNORE INTO `modelo_fatura_html` (`modelo`, `conteudo`) VALUES
 <tr><td colspan="3">Dados para pagamento:<br>[SISTEMA.MENSAGEM_DADOS_PAGAMENTO]</td></tr>
 </table>
 </body></html>'),
-('fatura_pis_cofins_end_entrega', '<html><head><meta charset="utf-8"><title>Fatura [CABECALHO.COD_FATURA, ''000000'']</title></head>
+('fatura_pis_cofins_end_entrega', '<html><head><title>Fatura [CABECALHO.COD_FATURA, ''000000'']</title></head>
 <body style="font-family: Arial, sans-serif; font-size: 12px">
 <table width="100%" border="1" cellspacing="0" cellpadding="4">
 <tr><td><img src="[SISTEMA.EMPRESA_LOGO_WEB]"></td>

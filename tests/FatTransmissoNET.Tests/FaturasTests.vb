@@ -218,38 +218,41 @@ Public Class FaturasTests
 		Assert.Contains("Fatura enviada com sucesso!", Ui.Mensagens)
 		Assert.True(receptor.Recebida.WaitOne(5000))
 		Assert.Contains("RCPT TO:<fulano@cliente.test>", receptor.Comandos)
-		Assert.Contains("Subject: Fatura 000001", receptor.Mensagem)
-		Assert.Contains("1234112026000001.html", receptor.Mensagem)
-		Assert.Contains("12341120260000011.pdf", receptor.Mensagem)
+		Assert.Contains("Subject: Fatura 000001", receptor.Mensagens(0))
+		Assert.Contains("1234112026000001.html", receptor.Mensagens(0))
+		Assert.Contains("12341120260000011.pdf", receptor.Mensagens(0))
 		Assert.Equal("S", Banco.Valor("SELECT `enviada` FROM `faturas` WHERE `id_fatura` = 1"))
 
-		' Enviar todas on one message: invoice 2's client has no contact to send invoices to, so it gets
-		' no mail (not the previous client's) and is not flagged as sent.
+		' Enviar todas on one message, with read receipts: invoices 1 and 2 each carry the receipt
+		' header once; invoice 3's client has no contact to send invoices to, so it gets no mail (not the
+		' previous client's) and is not flagged as sent.
 		Banco.Mysql("INSERT INTO `clientes` (`codigo_ons`, `razao_social`, `sigla`, `cnpj`) VALUES (5678, 'Sem Contato S.A.', 'SCO', '11.222.333/0001-81');" &
 					"INSERT INTO `contatos` (`id`, `nome`, `email`) VALUES (2, 'Beltrano', 'beltrano@cliente.test');" &
 					"INSERT INTO `clientes_contatos` (`id_cliente`, `id_contato`, `tipo`, `enviar_fatura`) VALUES (5678, 2, 'DOC', 'Não');" &
-					"INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (2, 5678, 1, 11, 2026, 300, 300, '2026-12-01', 'avulsa');" &
-					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `data_vencimento`) VALUES (2, 1, 1, 300, '2026-12-25');", Banco.Empresa)
+					"INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (2, 1234, 1, 11, 2026, 200, 200, '2026-12-01', 'avulsa'), (3, 5678, 1, 11, 2026, 300, 300, '2026-12-01', 'avulsa');" &
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `data_vencimento`) VALUES (2, 1, 1, 200, '2026-12-25'), (3, 1, 1, 300, '2026-12-25');", Banco.Empresa)
+		Ui.Rodar(Sub() SetConfig("sistema.email.confirmacaoLeitura", "Boolean", "True", "False", "", 1))
 		Dim todas = Abrir(Of frmFaturasHtml)(Function(p) p.MenuFaturasVisualizarEnviarFaturas)
 		Ui.Rodar(Sub()
 						todas.rbPorFaixaFatura.Checked = True
 						todas.txtFaixaInicial.Text = "1"
-						todas.txtFaixaFinal.Text = "2"
+						todas.txtFaixaFinal.Text = "3"
 						todas.chkListarFaturasEnviadas.Checked = True
 						todas.btLocalizar.PerformClick()
 						todas.rbEnviarTodas.Checked = True
 						todas.btExecutar.PerformClick()
 					End Sub)
-		Assert.Equal(2, receptor.Recebidas)
-		Assert.Equal("N", Banco.Valor("SELECT `enviada` FROM `faturas` WHERE `id_fatura` = 2"))
+		Assert.Equal(3, receptor.Mensagens.Count)
+		Assert.Equal("N", Banco.Valor("SELECT `enviada` FROM `faturas` WHERE `id_fatura` = 3"))
+		Assert.All(receptor.Mensagens.Skip(1), Sub(m) Assert.Equal({"Disposition-Notification-To: faturamento@empresa.test"},
+			m.Split(ControlChars.Lf).Where(Function(l) l.StartsWith("Disposition-Notification-To")).Select(Function(l) l.TrimEnd()).ToArray()))
 	End Sub
 
-	''' <summary>An SMTP server on 127.0.0.1 that keeps the commands and the last DATA it gets, and counts the messages; it refuses a message without recipients.</summary>
+	''' <summary>An SMTP server on 127.0.0.1 that keeps the commands and the messages it gets; it refuses a message without recipients.</summary>
 	Private Class ReceptorSmtp
 		Public ReadOnly Porta As Integer
 		Public ReadOnly Comandos As New List(Of String)
-		Public Mensagem As String = ""
-		Public Recebidas As Integer = 0
+		Public ReadOnly Mensagens As New List(Of String)
 		Public ReadOnly Recebida As New ManualResetEvent(False)
 		Private ReadOnly ouvinte As New TcpListener(IPAddress.Loopback, 0)
 
@@ -281,8 +284,7 @@ Public Class FaturasTests
 								If linha Is Nothing OrElse linha = "." Then Exit Do
 								dados.AppendLine(linha)
 							Loop
-							Mensagem = dados.ToString()
-							Recebidas += 1
+							Mensagens.Add(dados.ToString())
 							Recebida.Set()
 							escritor.WriteLine("250 ok")
 						ElseIf linha = "QUIT" Then
