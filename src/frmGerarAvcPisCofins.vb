@@ -262,8 +262,10 @@ Public Class frmGerarAvcPisCofins
 
         Select Case Consultar(strSQL, rsFetch)
             Case ""
-                Return rsFetch.Fields("tem_retencao").Value
+                TemRetencao = rsFetch.Fields("tem_retencao").Value
+                rsFetch.Close()
             Case "-1"
+                rsFetch.Close()
                 Return ""
             Case Else
                 Return ""

@@ -107,9 +107,9 @@ Public Class frmIntegracaoContabilidadeLancto
             Next
         End If
 
-        ' Synthetic mode covers invoicing only. With the flag off and receipts selected, no
-        ' entries are sent.
-        If contabilizarAnalitico Then
+        ' Synthetic mode covers invoicing only, so receipts are always sent one checked row at a
+        ' time.
+        If contabilizarAnalitico Or rbArrecadacao.Checked Then
             If rbFaturamento.Checked Then
                 For Each lancto As ListViewItem In listLanctos.CheckedItems
                     ContabilizarFatura(lancto.SubItems(2).Text)
@@ -559,6 +559,7 @@ Public Class frmIntegracaoContabilidadeLancto
             ConsultandoDados.Close()
 
         End If
+        rsConsulta.Close()
 
         pgb.Visible = False
         ' The exported tab is refreshed even when nothing is pending.
@@ -904,11 +905,13 @@ Public Class frmIntegracaoContabilidadeLancto
                     End If
                     rsTotal.MoveNext()
                 End While
+                rsTotal.Close()
 
             Case "-1"
                 ' // Nada a fazer, sem registros.
             Case Else
-                ' // Erro
+                MsgBox("Ocorreu um erro ao consultar os lançamentos exportados!" & vbNewLine & vbNewLine & strRet, _
+                    MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
         End Select
 
         txtTotalBruto.Text = Format(totalBruto, "Standard")

@@ -117,7 +117,7 @@ Public Class frmSamp
             While Not rstRecordSet1.EOF
                 ' A record without a SAMP code still gets a nameless row so its amounts stay
                 ' visible. Export stays disabled until the code is registered.
-                If String.IsNullOrEmpty(rstRecordSet1.Fields("codigo_samp").Value) Then
+                If String.IsNullOrEmpty(rstRecordSet1.Fields("codigo_samp").Value.ToString) Then
                     lvSamp.Items.Add("", 0)
                     blnExportar = False
                     MsgBox("O código SAMP do cliente " & rstRecordSet1.Fields("codigo_ons").Value & " não está cadastrado!", MsgBoxStyle.Exclamation)
@@ -136,9 +136,10 @@ Public Class frmSamp
                             rstRecordSet2.Close()
                         End If
                     Else
-                        ' LIVRE records get no row of their own here. Their revenue is summed into
-                        ' a single row after the loop, and it still counts in the group totals
-                        ' below.
+                        ' LIVRE records get no row of their own here: this one only takes the
+                        ' columns below and is removed after them. Their revenue is summed into a
+                        ' single row after the loop, and it still counts in the group totals below.
+                        lvSamp.Items.Add("", 0)
                         dblTotalReceitaLivre = dblTotalReceitaLivre + rstRecordSet1.Fields("valor_receita").Value
                     End If
                 End If
@@ -179,6 +180,7 @@ Public Class frmSamp
                 ' A null revenue shows 0. Otherwise "Standard" gives two decimals with thousands
                 ' separators, and Exportar later parses that text back with CDbl.
                 lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add(IIf(String.IsNullOrEmpty(rstRecordSet1.Fields("valor_receita").Value), 0, Format(rstRecordSet1.Fields("valor_receita").Value, "Standard")))
+                If rstRecordSet1.Fields("codigo_samp").Value.ToString = "LIVRE" Then lvSamp.Items.RemoveAt(lvSamp.Items.Count - 1)
                 EfeitoZebradoListView(lvSamp)
 
                 If rstRecordSet1.Fields("valor_pis").Value + rstRecordSet1.Fields("valor_cofins").Value > 0 Then
@@ -198,6 +200,7 @@ Public Class frmSamp
                                 rstRecordSet2.Close()
                             End If
                         Else
+                            lvSamp.Items.Add("", 0)
                             dblTotalPisCofinsLivre = dblTotalPisCofinsLivre + (rstRecordSet1.Fields("valor_pis").Value + rstRecordSet1.Fields("valor_cofins").Value)
                         End If
                     End If
@@ -225,6 +228,7 @@ Public Class frmSamp
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add("20")
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add("3")
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add(IIf(IsDBNull(rstRecordSet1.Fields("valor_pis").Value) Or IsDBNull(rstRecordSet1.Fields("valor_cofins").Value), 0, Format(rstRecordSet1.Fields("valor_pis").Value + rstRecordSet1.Fields("valor_cofins").Value, "Standard")))
+                    If rstRecordSet1.Fields("codigo_samp").Value.ToString = "LIVRE" Then lvSamp.Items.RemoveAt(lvSamp.Items.Count - 1)
                     EfeitoZebradoListView(lvSamp)
                 End If
 
@@ -247,6 +251,7 @@ Public Class frmSamp
                                 rstRecordSet2.Close()
                             End If
                         Else
+                            lvSamp.Items.Add("", 0)
                             dblTotalCDE = dblTotalCDE + rstRecordSet1.Fields("valor_quota_cde").Value
                         End If
                     End If
@@ -271,6 +276,7 @@ Public Class frmSamp
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add("21")
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add("3")
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add(IIf(IsDBNull(rstRecordSet1.Fields("valor_quota_cde").Value), 0, Format(rstRecordSet1.Fields("valor_quota_cde").Value, "Standard")))
+                    If rstRecordSet1.Fields("codigo_samp").Value.ToString = "LIVRE" Then lvSamp.Items.RemoveAt(lvSamp.Items.Count - 1)
                     EfeitoZebradoListView(lvSamp)
                 End If
 
@@ -291,6 +297,7 @@ Public Class frmSamp
                                 rstRecordSet2.Close()
                             End If
                         Else
+                            lvSamp.Items.Add("", 0)
                             dblTotalCCC = dblTotalCCC + rstRecordSet1.Fields("valor_quota_ccc").Value
                         End If
                     End If
@@ -313,6 +320,7 @@ Public Class frmSamp
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add("22")
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add("3")
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add(IIf(IsDBNull(rstRecordSet1.Fields("valor_quota_ccc").Value), 0, Format(rstRecordSet1.Fields("valor_quota_ccc").Value, "Standard")))
+                    If rstRecordSet1.Fields("codigo_samp").Value.ToString = "LIVRE" Then lvSamp.Items.RemoveAt(lvSamp.Items.Count - 1)
                     EfeitoZebradoListView(lvSamp)
                 End If
 
@@ -333,6 +341,7 @@ Public Class frmSamp
                                 rstRecordSet2.Close()
                             End If
                         Else
+                            lvSamp.Items.Add("", 0)
                             dblTotalProinfa = dblTotalProinfa + rstRecordSet1.Fields("valor_quota_proinfa").Value
                         End If
                     End If
@@ -355,6 +364,7 @@ Public Class frmSamp
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add("23")
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add("3")
                     lvSamp.Items(lvSamp.Items.Count - 1).SubItems.Add(IIf(IsDBNull(rstRecordSet1.Fields("valor_quota_proinfa").Value), 0, Format(rstRecordSet1.Fields("valor_quota_proinfa").Value, "Standard")))
+                    If rstRecordSet1.Fields("codigo_samp").Value.ToString = "LIVRE" Then lvSamp.Items.RemoveAt(lvSamp.Items.Count - 1)
                     EfeitoZebradoListView(lvSamp)
                 End If
                 pgb.Value += 1

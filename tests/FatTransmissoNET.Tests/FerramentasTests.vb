@@ -164,6 +164,39 @@ Public Class FerramentasTests
 		Assert.Empty(Ui.Erros)
 	End Sub
 
+	''' <summary>Analyses 03/2024 on the SAMP screen; returns its rows (columns joined by "|") and whether export is on.</summary>
+	Private Function AnalisarSamp(ByRef exportar As Boolean) As String()
+		Dim f As frmSamp = Ui.Abrir(Of frmSamp)(Function(p) p.MenuFerramentasSamp)
+		Dim linhas = Ui.Rodar(Function()
+								  f.dtpCompetencia.Value = New Date(2024, 3, 1)
+								  f.btAnalisar.PerformClick()
+								  Return f.lvSamp.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text))).ToArray()
+							  End Function)
+		exportar = Ui.Rodar(Function() f.btExportar.Enabled)
+		Return linhas
+	End Function
+
+	<Fact>
+	Public Sub SampListaClienteSemCodigoEAvisa()
+		Banco.Mysql("INSERT INTO `clientes` (`codigo_ons`, `razao_social`) VALUES (2001, 'Distribuidora');" &
+					"INSERT INTO `faturas` (`codigo_ons`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_rede_fronteira`, `valor_pis`, `valor_cofins`, `valor_quota_cde`, `flag_cancelada`) VALUES " &
+					"(2001, 3, 2024, 1000, 0, 0, 0, 0, 'N');", Banco.Empresa)
+		Dim exportar As Boolean
+		Assert.Equal({"||12|5|6|11|3|1.000,00"}, AnalisarSamp(exportar))
+		Assert.False(exportar)
+		Assert.Contains("O código SAMP do cliente 2001 não está cadastrado!", Ui.Mensagens)
+	End Sub
+
+	<Fact>
+	Public Sub SampSomaOsClientesLivresNumaLinhaPorEncargo()
+		Banco.Mysql("INSERT INTO `clientes` (`codigo_ons`, `razao_social`, `codigo_samp`) VALUES (5001, 'Consumidor Livre', 'LIVRE');" &
+					"INSERT INTO `faturas` (`codigo_ons`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_rede_fronteira`, `valor_pis`, `valor_cofins`, `valor_quota_cde`, `flag_cancelada`) VALUES " &
+					"(5001, 3, 2024, 400, 0, 4, 6, 0, 'N');", Banco.Empresa)
+		Dim exportar As Boolean
+		Assert.Equal({"Consumidor Livre|LIVRE|6|1|6|11|3|400,00", "Consumidor Livre|LIVRE|6|1|6|20|3|10,00"}, AnalisarSamp(exportar))
+		Assert.True(exportar)
+	End Sub
+
 	<Fact>
 	Public Sub AtualizarTabelaDeConfiguracaoCriaOsParametros()
 		Banco.Mysql("INSERT INTO `configuracoes` (`nome`, `tipo`, `valor`, `acesso`) VALUES ('boleto.nossoNumero', 'String', '15', 1);", Banco.Empresa)

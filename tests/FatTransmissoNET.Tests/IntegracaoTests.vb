@@ -131,6 +131,18 @@ Public Class IntegracaoTests
 	End Sub
 
 	<Fact>
+	Public Sub ExportaRecebimentosComFaturamentoSintetico()
+		Preparar()
+		Banco.Mysql("UPDATE `configuracoes` SET `valor` = 'False' WHERE `nome` = 'contabilizacao.faturamento.contabilizarAnalitico'", Banco.Empresa)
+		Dim f = Abrir(Of frmIntegracaoContabilidadeLancto)(Principal.MenuIntegracaoContabilidadeLancamento)
+
+		Analisar(f, False)
+		Ui.Rodar(Sub() f.btExportar.PerformClick())
+		Assert.Equal(1250.52D, Lancado("D"))
+		Assert.Equal(0L, Banco.Valor("SELECT COUNT(*) FROM `faturas_det` WHERE `data_exportacao_contabil` IS NULL"))
+	End Sub
+
+	<Fact>
 	Public Sub RecusaDebitoDiferenteContaForaDoPlanoLoteFechadoEParametroAusente()
 		Preparar()
 		Dim f = Abrir(Of frmIntegracaoContabilidadeLancto)(Principal.MenuIntegracaoContabilidadeLancamento)
