@@ -193,6 +193,8 @@ Public Class frmBoletosGerarArquivoRemessa
 			Case "033" : arquivo = modBoletoSantander.GetArquivoRemessa(rstBoletos)
 			Case Else : arquivo = modBoletoBancoDoNordeste.GetArquivoRemessa(rstBoletos, 1)
 		End Select
+		' An empty text is a file that could not be built; the module has said why.
+		If arquivo = "" Then Exit Sub
 
 		' GetArquivoRemessa has just stored the number of this file in boleto.sequencialRemessa. The
 		' records are fixed-width, so the text goes out one byte per character.

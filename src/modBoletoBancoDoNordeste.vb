@@ -40,6 +40,7 @@ Module modBoletoBancoDoNordeste
     ' vbNewLine is CR LF.
     strLinha = strLinha & vbNewLine
     intNumeroRegistro += 1
+    rstEmpresa.Close()
 
     'Transação
     Do While Not rst.EOF
@@ -216,11 +217,11 @@ Module modBoletoBancoDoNordeste
     ' Counts days from the fixed base date; a date ten days later gives 10, an earlier date gives
     ' a negative value that is returned unchanged.
     lngDias = DateDiff(DateInterval.Day, DateSerial(1997, 10, 7), pDataVencimento)
-    ' Later dates are capped at 9999 so the factor stays within four digits.
+    ' Past 9999 (22/02/2025 on) the factor starts again at 1000 so it stays within four digits.
     If lngDias < 9999 Then
       Return lngDias
     Else
-      Return 9999
+      Return (lngDias - 1000) Mod 9000 + 1000
     End If
   End Function
 

@@ -40,6 +40,7 @@ Module modBoletoBradesco
         linha = linha & Space(277) 'pos: 118 a 394 (tamanho 277)
         linha = linha & Format(contadorLinha, "000000") & vbCrLf 'pos: 395 a 400 (tamanho 06)
         contadorLinha = contadorLinha + 1
+        rstCedente.Close()
 
         Do While rst.EOF = False
             'REGISTRO DETALHE
@@ -313,9 +314,10 @@ Module modBoletoBradesco
 
         fatorVencimento = DateDiff(DateInterval.Day, DateSerial(1997, 10, 7), pDataVencimento)
 
-        ' Later dates are capped at 9999 instead of growing past four digits.
+        ' Past 9999 (22/02/2025 on) the factor starts again at 1000 instead of growing past four
+        ' digits.
         If fatorVencimento > 9999 Then
-            fatorVencimento = 9999
+            fatorVencimento = (fatorVencimento - 1000) Mod 9000 + 1000
         End If
 
         Return fatorVencimento
@@ -512,8 +514,8 @@ Module modBoletoBradesco
 
         resConsulta = Consultar(strSql, rstAux)
 
-        ' "" means rows were found and "-1" means none. Any other text is an error, which also
-        ' yields an empty string, so callers cannot tell the two apart.
+        ' "" means rows were found and "-1" means none. Any other text is an error, which is shown
+        ' and also yields an empty string.
         Select Case resConsulta
             Case ""
                 'Dados foram buscados corretamente
@@ -526,8 +528,10 @@ Module modBoletoBradesco
                 GetIdentificacaoBoleto = ""
             Case Else
                 'Erro ao buscar dados
+                MsgBox("Ocorreu um erro ao buscar a identificação do boleto " & pNossoNumero & "!" & vbNewLine & vbNewLine & resConsulta, MsgBoxStyle.Exclamation)
                 GetIdentificacaoBoleto = ""
         End Select
+        If rstAux.State = ADODB.ObjectStateEnum.adStateOpen Then rstAux.Close()
 
 
     End Function

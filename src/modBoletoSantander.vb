@@ -2,6 +2,7 @@ Module modBoletoSantander
     Public Function GetArquivoRemessa(ByVal rst As ADODB.Recordset) As String
         Dim SQL As String = ""
         Dim ln As String = ""
+        Dim msg As String = ""
         ' The file number is the stored one plus 1. It is saved only after the whole file has been
         ' built, so an exception before then leaves the stored number unchanged.
         Dim idGeracaoRemessa As Integer = GetConfig("boleto.sequencialRemessa") + 1
@@ -61,6 +62,7 @@ Module modBoletoSantander
         ln &= Format(Now, "ddMMyyyy")
         ln &= Space(41)
         ln &= vbNewLine
+        rstEmpresa.Close()
 
         While Not rst.EOF
             SQL = "SELECT c.codigo_ons, c.cnpj, c.razao_social, con.endereco, con.numero, con.bairro, con.cep, con.cidade, con.uf "
@@ -75,7 +77,14 @@ Module modBoletoSantander
             ' Only contacts of type DOC supply the payer address. When several rows match, the
             ' fields come from the row the recordset is positioned on after the query.
             SQL &= "AND cc.tipo = 'DOC' "
-            Consultar(SQL, rstDados)
+            ' Without that address no file is built: the caller takes the empty text as a failure.
+            msg = Consultar(SQL, rstDados)
+            If msg <> "" Then
+                If rstDados.State = ADODB.ObjectStateEnum.adStateOpen Then rstDados.Close()
+                MsgBox("Não foi possível buscar o endereço do sacado da fatura " & Format(rst.Fields("id_fatura").Value, "000000") & "!" & vbNewLine & vbNewLine & _
+                       IIf(msg = "-1", "O cliente não tem contato do tipo DOC.", msg), MsgBoxStyle.Exclamation)
+                Return ""
+            End If
 
             'Segmento P
             'Remessa 240 posicoes
@@ -255,13 +264,13 @@ Module modBoletoSantander
     End Function
 
     Public Function GetFatorVencimento(ByVal pDataVencimento As Date) As Integer
-        ' Days from 7 Oct 1997 to the due date, e.g. 8 Oct 1997 gives 1. Later dates are held at
-        ' 9999. Dates on or before the base date give 0 or a negative number.
+        ' Days from 7 Oct 1997 to the due date, e.g. 8 Oct 1997 gives 1, starting again at 1000 past
+        ' 9999 (22/02/2025 on). Dates on or before the base date give 0 or a negative number.
         Dim fatorVencimento As Integer = DateDiff(DateInterval.Day, DateSerial(1997, 10, 7), pDataVencimento)
         If fatorVencimento < 9999 Then
             Return fatorVencimento
         Else
-            Return 9999
+            Return (fatorVencimento - 1000) Mod 9000 + 1000
         End If
     End Function
 
@@ -385,11 +394,11 @@ Module modBoletoSantander
             Case "03"
                 Return "Entrada rejeitada! " & vbNewLine & vbNewLine & _
                     "Motivo:" & vbNewLine & _
-                    IIf(GetCodigoRejeicaoNota40a(codigoNota40a) = "00", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40a)) & _
-                    IIf(GetCodigoRejeicaoNota40a(codigoNota40c) = "00", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40c)) & _
-                    IIf(GetCodigoRejeicaoNota40a(codigoNota40d) = "00", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40d)) & _
-                    IIf(GetCodigoRejeicaoNota40a(codigoNota40e) = "00", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40e)) & _
-                    IIf(GetCodigoRejeicaoNota40a(codigoNota40f) = "00", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40f))
+                    IIf(GetCodigoRejeicaoNota40a(codigoNota40a) = "", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40a)) & _
+                    IIf(GetCodigoRejeicaoNota40a(codigoNota40c) = "", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40c)) & _
+                    IIf(GetCodigoRejeicaoNota40a(codigoNota40d) = "", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40d)) & _
+                    IIf(GetCodigoRejeicaoNota40a(codigoNota40e) = "", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40e)) & _
+                    IIf(GetCodigoRejeicaoNota40a(codigoNota40f) = "", "", vbNewLine & GetCodigoRejeicaoNota40a(codigoNota40f))
             Case "04"
                 Return "Transferência de carteira/entrada"
             Case "05"
@@ -556,11 +565,13 @@ Module modBoletoSantander
         msg = Consultar(SQL, rst)
         ' A non-empty message from Consultar is treated as failure, and the function returns "".
         If msg <> "" Then
+            If rst.State = ADODB.ObjectStateEnum.adStateOpen Then rst.Close()
             Return ""
         Else
             ' The string is built in the same layout as the "Seu número" field of the P segment,
             ' so that field can be matched back to an instalment.
-            Return rst.Fields("codigo_ons").Value & Format(rst.Fields("id_fatura").Value, "000000") & Format(rst.Fields("id_parcela").Value, "00") & rst.Fields("id_sub_parcela").Value
+            GetIdentificacaoBoleto = rst.Fields("codigo_ons").Value & Format(rst.Fields("id_fatura").Value, "000000") & Format(rst.Fields("id_parcela").Value, "00") & rst.Fields("id_sub_parcela").Value
+            rst.Close()
         End If
     End Function
 

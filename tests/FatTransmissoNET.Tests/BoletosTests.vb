@@ -66,6 +66,30 @@ Public Class BoletosTests
 	End Sub
 
 	<Fact>
+	Public Sub RemessaSantanderSemContatoDocAvisaENaoGravaArquivo()
+		Banco.Mysql("UPDATE `configuracoes` SET `valor` = '033' WHERE `nome` = 'boleto.numeroBanco'", Banco.Empresa)
+		Ui.Rodar(Sub() Principal().MenuBoletosGerarBoletosArquivoRemessa.PerformClick())
+		Dim f As frmBoletosGerarArquivoRemessa = Ui.Aberto(Of frmBoletosGerarArquivoRemessa)()
+		Ui.Rodar(Sub()
+					 f.dtpCompetencia.Value = New Date(2024, 5, 1)
+					 f.btAnalisar.PerformClick()
+					 f.btGerar.PerformClick()
+					 f.btFechar.PerformClick()
+				 End Sub)
+		Assert.Contains(Ui.Mensagens, Function(m) m.EndsWith("O cliente não tem contato do tipo DOC."))
+		Assert.DoesNotContain(Ui.Mensagens, Function(m) m.StartsWith("Arquivo de remessa gerado"))
+		Assert.False(File.Exists(Path.Combine(pasta, "REMESSA000001.TXT")))
+	End Sub
+
+	''' <summary>The due-date factor starts again at 1000 on 22/02/2025, the day after it reaches 9999.</summary>
+	<Fact>
+	Public Sub FatorDeVencimentoRecomecaEm1000()
+		Dim dia As New Date(2025, 2, 22)
+		Assert.Equal({9999, 1000, 1000, 1000}, {modBoletoBradesco.GetFatorVencimento(dia.AddDays(-1)), modBoletoBradesco.GetFatorVencimento(dia),
+												modBoletoBancoDoNordeste.GetFatorVencimento(dia), modBoletoSantander.GetFatorVencimento(dia)})
+	End Sub
+
+	<Fact>
 	Public Sub RetornoBaixaAParcelaLiquidadaEMostraARejeitada()
 		' The parcels as the remittance leaves them: each with its nosso número and its boleto.
 		For parcela As Integer = 1 To 2
