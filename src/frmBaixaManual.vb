@@ -85,7 +85,7 @@ Public Class frmBaixaManual
 							  "REPLACE(REPLACE(REPLACE(FORMAT(`p`.`valor_parcela`, 2), '.', '|'), ',', '.'), '|', ',')"}
 		frm.p8ColunasFiltro = {"CONVERT(CONCAT(LPAD(`p`.`id_fatura`, 6, '0'), '-', LPAD(`p`.`id_parcela`, 2, '0'), '-', `p`.`id_sub_parcela`) USING utf8)", _
 							   "`c`.`codigo_ons`", "`c`.`razao_social`", "DATE_FORMAT(`p`.`data_vencimento`, '%d/%m/%Y')", _
-							   "REPLACE(REPLACE(FORMAT(`p`.`valor_parcela`, 2), ',', ''), '.', ',')"}
+							   "REPLACE(REPLACE(REPLACE(FORMAT(`p`.`valor_parcela`, 2), '.', '|'), ',', '.'), '|', ',')"}
 		frm.Show(Me)
 	End Sub
 

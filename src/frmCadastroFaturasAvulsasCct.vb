@@ -20,9 +20,9 @@ Public Class frmCadastroFaturasAvulsasCct
         anoAtual = dtpCompetencia.Value.Year
         ' The up-down picker wraps the month field without changing the year, so a step from
         ' December to January or back moves the year by one here. The test compares months only,
-        ' so any change from December to January lands on January of the year after the previous
-        ' value, including a change set from code. Setting Value runs this handler again, where
-        ' the months now match and nothing more happens.
+        ' so code that sets Value sets mesAtual to the new month first and is left as it is.
+        ' Setting Value runs this handler again, where the months now match and nothing more
+        ' happens.
         If dtpCompetencia.Value.Month = 1 And mesAnterior = 12 Then
             dtpCompetencia.Value = DateSerial(anoAnterior + 1, 1, 1)
         ElseIf dtpCompetencia.Value.Month = 12 And mesAnterior = 1 Then
@@ -72,7 +72,7 @@ Public Class frmCadastroFaturasAvulsasCct
              "CONVERT(CONCAT(LPAD(mes_fatura, 2, '0'), '/', ano_fatura) USING utf8)", _
              "tipo_fatura", _
              "DATE_FORMAT(`data_emissao`, '%d/%m/%Y')", _
-             "REPLACE(REPLACE(FORMAT(valor_total, 2), ',', ''), '.', ',')"}
+             "REPLACE(REPLACE(REPLACE(FORMAT(valor_total, 2), '.', '|'), ',', '.'), '|', ',')"}
         Dim frm As New frmPesquisaSimples
         frm.p1FormOrigem = Me
         ' The target method is named by a string, so the compiler will not catch a rename of
@@ -249,6 +249,7 @@ Public Class frmCadastroFaturasAvulsasCct
     Private Sub LimparCampos()
         txtId.Clear()
         txtIdFatura.Clear()
+        mesAtual = Now.Month
         dtpCompetencia.Value = DateSerial(Now.Year, Now.Month, 1)
         dtpDataEmissao.Value = Now
         ' The value is cleared before the options are reset below, so their CheckedChanged
@@ -318,6 +319,7 @@ Public Class frmCadastroFaturasAvulsasCct
             txtId.Text = pIdFatura
             txtIdFatura.Text = pIdFatura
 
+            mesAtual = rst("mes_fatura").Value
             dtpCompetencia.Value = DateSerial(rst("ano_fatura").Value, rst("mes_fatura").Value, 1)
             dtpDataEmissao.Value = rst("data_emissao").Value
             txtValor.Text = Format$(rst("valor_rede_basica").Value, "Standard")

@@ -338,6 +338,8 @@ Public Class frmFaturasHtml
         Next
 
         pBar.Visible = False
+        myMail.Dispose()
+        mySmtpClient.Dispose()
 
         If ErroEnvio Then
             MsgBox("Envio de faturas concluído com erros!" & vbNewLine & vbNewLine & _
@@ -369,6 +371,8 @@ Public Class frmFaturasHtml
             SetLog("Enviando fatura " & Format(CInt(lvFaturas.SelectedItems(0).Text), "000000") & "... ")
             ' SubItems(0) is the same as the item Text, the padded invoice number.
             Dim Msg As String = EnviarFaturaEmail(CInt(lvFaturas.SelectedItems(0).SubItems(0).Text), CInt(lvFaturas.SelectedItems(0).SubItems(3).Text), lvFaturas.SelectedItems(0).SubItems(2).Text, myMail, mySmtpClient, GetLogotipoFatura())
+            myMail.Dispose()
+            mySmtpClient.Dispose()
 
             If Msg = "" Then
                 SetLog("Fatura " & Format(CInt(lvFaturas.SelectedItems(0).Text), "000000") & " enviada com sucesso!")
@@ -558,6 +562,8 @@ Public Class frmFaturasHtml
                 myEmails = Split(RsTemp.Fields("email").Value.ToString, ";")
 
                 For Each myEmail As String In myEmails
+                    ' An empty entry, as after a trailing ";", names no address.
+                    If myEmail.Trim = "" Then Continue For
                     ' Contacts of type "DOC" go to To and every other type goes to CC. One email
                     ' field may hold several addresses separated by ";".
                     If RsTemp.Fields("tipo").Value.ToString = "DOC" Then
@@ -572,6 +578,9 @@ Public Class frmFaturasHtml
         End If
 
         myStream = New MemoryStream(System.Text.Encoding.Default.GetBytes(GetFaturaHtml(pIdFatura, pLogoFatura)))
+        For Each anexo As Attachment In myMail.Attachments
+            anexo.Dispose()
+        Next
         myMail.Attachments.Clear()
         ' Attachment name follows the disk export name: ONS code, period without the slash,
         ' six-digit invoice. For example, "1234032024000057.html".
@@ -720,6 +729,8 @@ Public Class frmFaturasHtml
                 myEmails = Split(RsTemp.Fields("email").Value.ToString, ";")
 
                 For Each myEmail As String In myEmails
+                    ' An empty entry, as after a trailing ";", names no address.
+                    If myEmail.Trim = "" Then Continue For
                     If RsTemp.Fields("tipo").Value.ToString = "DOC" Then
                         myMail.To.Add(New MailAddress(myEmail.Trim, RsTemp.Fields("nome").Value.ToString))
                     Else
@@ -732,6 +743,9 @@ Public Class frmFaturasHtml
         End If
 
         myStream = New MemoryStream(System.Text.Encoding.Default.GetBytes(GetFaturaHtml(pIdFatura, pLogoFatura)))
+        For Each anexo As Attachment In myMail.Attachments
+            anexo.Dispose()
+        Next
         myMail.Attachments.Clear()
         myMail.Attachments.Add(New Attachment(myStream, pIdCliente & Replace(pPeriodo, "/", "") & Format(pIdFatura, "000000") & ".html"))
 
@@ -746,9 +760,9 @@ Public Class frmFaturasHtml
 
         ' ACERTO NO XML DE AVC E CCT
         Dim anexarXmlNfe As Boolean = GetConfig("sistema.email.anexarXmlNfe", Nothing, False)
-        ' As above, the repository setting must end with a separator. Here the XML is always
-        ' looked up by invoice number, never by NF-e number.
-        Dim xmlNfe As String = GetCaminhoXmlNfe(GetConfig("sistema.nfe.caminhoRepositorio", Nothing, False) & Strings.Right(pPeriodo, 4) & "-" & Strings.Left(pPeriodo, 2), pIdFatura)
+        ' As above, the repository setting must end with a separator, and the XML is looked up
+        ' by NF-e number when numbering is automatic. An invoice without one finds no XML.
+        Dim xmlNfe As String = GetCaminhoXmlNfe(GetConfig("sistema.nfe.caminhoRepositorio", Nothing, False) & Strings.Right(pPeriodo, 4) & "-" & Strings.Left(pPeriodo, 2), IIf(numeracaoAutomaticaNFe, GetValorCampoTabela("`id_nfe`", "`faturas`", "`id_fatura` = " & pIdFatura, 0), pIdFatura))
         Select Case GetTipoFatura(pIdFatura)
             Case "avc", "cct"
 

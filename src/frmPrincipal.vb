@@ -1672,8 +1672,8 @@ Partial Public Class frmPrincipal
         ' Position i in p6Colunas, p7ColunasLista and p8ColunasFiltro describes the same column,
         ' so reordering one array means reordering all three. MySQL FORMAT(1234.5, 2) gives
         ' 1,234.50. The display list swaps the separators through a '|' placeholder to get
-        ' 1.234,50. The filter list drops the thousands mark to get 1234,50. A nosso_numero of
-        ' 123456 is shown as 12345-6, and an empty one stays empty.
+        ' 1.234,50, and the filter list does the same. A nosso_numero of 123456 is shown as
+        ' 12345-6, and an empty one stays empty.
         frmTemp.p6Colunas = {
                              {"Fatura", "D"}, {"Parcela", "D"}, {"Sub-Parcela", "D"}, {"Mês/Ano", "C"}, {"Código ONS", "D"}, {"Razão Social", "E"},
                              {"Data Vencimento", "C"}, {"Valor Parcela (R$)", "D"}, {"Data Pagamento", "C"}, {"Valor Pago (R$)", "D"}, {"Valor Retido (R$)", "D"},
@@ -1710,10 +1710,10 @@ Partial Public Class frmPrincipal
                             "`c`.`codigo_ons`",
                             "`c`.`razao_social`",
                             "DATE_FORMAT(`p`.`data_vencimento`, '%d/%m/%Y')",
-                            "REPLACE(REPLACE(FORMAT(`p`.`valor_parcela`, 2), ',', ''), '.', ',')",
+                            "REPLACE(REPLACE(REPLACE(FORMAT(`p`.`valor_parcela`, 2), '.', '|'), ',', '.'), '|', ',')",
                             "DATE_FORMAT(`p`.`data_pagamento`, '%d/%m/%Y')",
-                            "REPLACE(REPLACE(FORMAT(`p`.`valor_pago`, 2), ',', ''), '.', ',')",
-                            "REPLACE(REPLACE(FORMAT(`p`.`valor_retido`, 2), ',', ''), '.', ',')",
+                            "REPLACE(REPLACE(REPLACE(FORMAT(`p`.`valor_pago`, 2), '.', '|'), ',', '.'), '|', ',')",
+                            "REPLACE(REPLACE(REPLACE(FORMAT(`p`.`valor_retido`, 2), '.', '|'), ',', '.'), '|', ',')",
                             "`p`.`conta_contabil`",
                             "`f`.`avc_numero`",
                             "DATE_FORMAT(`f`.`avc_data`, '%d/%m/%Y')",

@@ -77,7 +77,7 @@ Module modPesquisa
                                                     "CONVERT(CONCAT(LPAD(`mes_fatura`, 2, '0'), '/', `ano_fatura`) USING utf8)", _
                                                     "UCASE(`tipo_fatura`)", _
                                                     "DATE_FORMAT(`data_emissao`, '%d/%m/%Y')", _
-                                                    "REPLACE(REPLACE(FORMAT(valor_total, 2), ',', ''), '.', ',')"}
+                                                    "REPLACE(REPLACE(REPLACE(FORMAT(`valor_total`, 2), '.', '|'), ',', '.'), '|', ',')"}
 
         frmPesquisa.p9RetornarResultado = True
         frmPesquisa.p10GroupBy = ""

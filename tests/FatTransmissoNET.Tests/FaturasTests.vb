@@ -52,6 +52,21 @@ Public Class FaturasTests
 	End Sub
 
 	<Fact>
+	Public Sub FaturaAvulsaDeJaneiroRegravadaNoSeuAno()
+		' Invoice 1 of 01/2025, loaded while the picker shows 12/2025, is saved again as 01/2025.
+		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (1, 1234, 1, 1, 2025, 100, 100, '2025-01-20', 'avulsa');" &
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `data_vencimento`) VALUES (1, 1, 1, 100, '2025-02-25');", Banco.Empresa)
+		Dim f = Abrir(Of frmCadastroFaturasAvulsasCct)(Function(p) p.MenuCadastrosFaturasAvulsasCCT)
+		Ui.Rodar(Sub()
+						f.dtpCompetencia.Value = New Date(2025, 12, 1)
+						f.LocalizarFatura(1)
+						f.btSalvar.PerformClick()
+					End Sub)
+		Assert.Contains("Fatura gravada com sucesso!", Ui.Mensagens)
+		Assert.Equal(2025, Banco.Valor("SELECT `ano_fatura` FROM `faturas` WHERE `id_fatura` = 1"))
+	End Sub
+
+	<Fact>
 	Public Sub FaturaDeJurosGravadaEVencimentoAlterado()
 		' Parcel 01-1 of invoice 1, 1.000,00 due 25/01/2026 and paid on 10/03/2026.
 		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (1, 1234, 1, 12, 2025, 1000, 1000, '2025-12-20', 'avulsa');" &
@@ -89,6 +104,16 @@ Public Class FaturasTests
 						Assert.False(f.btSalvar.Enabled)
 					End Sub)
 		Assert.Equal(2, Ui.Mensagens.Where(Function(m) m.Contains("já foi quitada ou contabilizada")).Count())
+	End Sub
+
+	<Fact>
+	Public Sub FaturaDeJurosPesquisadaPeloValorComoListado()
+		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_total`, `data_emissao`, `tipo_fatura`) VALUES (7, 1234, 1, 3, 2026, 1500, '2026-03-20', 'juros');" &
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `data_vencimento`) VALUES (7, 1, 1, 1500, '2026-04-25');", Banco.Empresa)
+		Dim v = Abrir(Of frmCadastroFaturasJurosAlteracaoVencimento)(Function(p) p.MenuCadastrosFaturasJurosAlterarDataVencimento)
+		' The search window lists the total as 1.500,00 and finds it by that text.
+		Escolher(Sub() v.btLocalizar.PerformClick(), "1.500,00")
+		Assert.Equal("7", Ui.Rodar(Function() v.txtId.Text))
 	End Sub
 
 	<Fact>
@@ -198,8 +223,8 @@ Public Class FaturasTests
 		Assert.Equal("123456", Ui.Rodar(Function() CType(r.crvRelatorio.Controls(0), ListView).Items(0).Text))
 	End Sub
 
-	<Fact>
-	Public Sub FaturaEnviadaPorEmailComOBoleto()
+	''' <summary>Invoice 1 with its boleto, and the e-mail settings pointed at a new ReceptorSmtp.</summary>
+	Private Function FaturaParaEmail() As ReceptorSmtp
 		FaturaComBoleto()
 		Dim receptor As New ReceptorSmtp
 		Ui.Rodar(Sub()
@@ -210,11 +235,23 @@ Public Class FaturasTests
 						SetConfig("sistema.email.mensagemCorpo", "String", "Segue a fatura de [periodo].", "", "", 1)
 						SetConfig("sistema.email.anexarBoletos", "Boolean", "True", "False", "", 1)
 					End Sub)
-		Dim f = Localizar(1)
+		Return receptor
+	End Function
+
+	Private Sub EnviarSelecionada(ByVal idFatura As Integer)
+		Dim f = Localizar(idFatura)
 		Ui.Rodar(Sub()
 						f.rbEnviarSelecionada.Checked = True
 						f.btExecutar.PerformClick()
 					End Sub)
+	End Sub
+
+	<Fact>
+	Public Sub FaturaEnviadaPorEmailComOBoleto()
+		Dim receptor = FaturaParaEmail()
+		' The contact's e-mail field ends with the ";" separator.
+		Banco.Mysql("UPDATE `contatos` SET `email` = 'fulano@cliente.test;' WHERE `id` = 1", Banco.Empresa)
+		EnviarSelecionada(1)
 		Assert.Contains("Fatura enviada com sucesso!", Ui.Mensagens)
 		Assert.True(receptor.Recebida.WaitOne(5000))
 		Assert.Contains("RCPT TO:<fulano@cliente.test>", receptor.Comandos)
@@ -246,6 +283,25 @@ Public Class FaturasTests
 		Assert.Equal("N", Banco.Valor("SELECT `enviada` FROM `faturas` WHERE `id_fatura` = 3"))
 		Assert.All(receptor.Mensagens.Skip(1), Sub(m) Assert.Equal({"Disposition-Notification-To: faturamento@empresa.test"},
 			m.Split(ControlChars.Lf).Where(Function(l) l.StartsWith("Disposition-Notification-To")).Select(Function(l) l.TrimEnd()).ToArray()))
+	End Sub
+
+	<Fact>
+	Public Sub FaturaCctEnviadaComOXmlDaSuaNFe()
+		' With automatic numbering invoice 1 has NF-e 57, and the repository names its XML by 57.
+		Dim receptor = FaturaParaEmail()
+		Dim repositorio As String = Path.Combine(Path.GetTempPath(), "fatt-faturas", "nfe") & Path.DirectorySeparatorChar
+		Dim xml As String = "35261111111111000111550010000000571000000570-nfe.xml"
+		Directory.CreateDirectory(repositorio & "2026-11")
+		File.WriteAllText(Path.Combine(repositorio & "2026-11", xml), "<NFe><infNFe Id=""NFe35261111111111000111550010000000571000000570""><ide><nNF>57</nNF></ide></infNFe></NFe>")
+		Banco.Mysql("UPDATE `faturas` SET `tipo_fatura` = 'cct', `id_nfe` = 57 WHERE `id_fatura` = 1", Banco.Empresa)
+		Ui.Rodar(Sub()
+						SetConfig("sistema.nfe.numeracaoAutomatica", "Boolean", "True", "False", "", 1)
+						SetConfig("sistema.email.anexarXmlNfe", "Boolean", "True", "False", "", 1)
+						SetConfig("sistema.nfe.caminhoRepositorio", "String", repositorio, "", "", 1)
+					End Sub)
+		EnviarSelecionada(1)
+		Assert.Contains("Fatura enviada com sucesso!", Ui.Mensagens)
+		Assert.Contains(xml, receptor.Mensagens(0))
 	End Sub
 
 	''' <summary>An SMTP server on 127.0.0.1 that keeps the commands and the messages it gets; it refuses a message without recipients.</summary>
