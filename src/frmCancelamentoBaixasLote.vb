@@ -318,13 +318,15 @@ Public Class frmCancelamentoBaixasLote
         End If
 
         Dim strComando As String = ""
+        Dim strErro As String = ""
         Dim aguarde As frmAguarde = New frmAguarde
         pBar.Minimum = 0
         pBar.Maximum = lvResultado.Items.Count - 1
         pBar.Value = pBar.Minimum
         aguarde.Show(Me)
 
-        ' If the reset of a row fails, only that row is skipped and the loop goes on to the next.
+        ' The first statement that fails stops the loop, and its error is shown instead of the
+        ' success message.
         For Each item As ListViewItem In lvResultado.CheckedItems
 
             'atualiza o status da parcela para não paga
@@ -342,7 +344,8 @@ Public Class frmCancelamentoBaixasLote
 
             ' Executar returns an empty string on success. The tax delete, the child delete and
             ' the record insert run only after the selected row was reset.
-            If Executar(strComando) = "" Then
+            strErro = Executar(strComando)
+            If strErro = "" Then
                 'atualiza apenas se consegquiu desbaixar a parcela pai
 
                 'apaga os impostos
@@ -353,7 +356,7 @@ Public Class frmCancelamentoBaixasLote
                 strComando = strComando & "WHERE `id_fatura` = " & item.SubItems(0).Text & " "
                 strComando = strComando & "AND `id_parcela` = " & item.SubItems(1).Text & " "
                 'executa o comando
-                Executar(strComando)
+                strErro = Executar(strComando)
 
                 'apaga parcelas filhas
                 strComando = "DELETE FROM `faturas_det` "
@@ -363,16 +366,15 @@ Public Class frmCancelamentoBaixasLote
                 ' of parcela 03 deletes 2, 3 and so on, and keeps 1.
                 strComando = strComando & "AND `id_sub_parcela` > " & item.SubItems(2).Text & " "
                 'executa o comando
-                Executar(strComando)
+                If strErro = "" Then strErro = Executar(strComando)
 
                 'cadastra o cancelamento
                 strComando = "INSERT INTO `cancelamentos` SET "
                 strComando = strComando & "`id_fatura` = " & item.SubItems(0).Text & ", "
                 strComando = strComando & "`id_parcela` = " & item.SubItems(1).Text & ", "
                 strComando = strComando & "`id_sub_parcela` = " & item.SubItems(2).Text & ", "
-                ' The client code comes from the filter box, not from the row. When that box is
-                ' empty, Val gives 0.
-                strComando = strComando & "`codigo_ons` = " & CStr(Val(txtCodigoCliente.Text)) & ", "
+                ' The client code is the invoice's own, whatever filter found the row.
+                strComando = strComando & "`codigo_ons` = (SELECT `codigo_ons` FROM `faturas` WHERE `id_fatura` = " & item.SubItems(0).Text & "), "
                 ' The value columns hold "Standard" text in the current culture. CDbl reads it
                 ' back and the comma becomes a dot for the SQL literal, so "1.234,50" becomes
                 ' 1234.5 and then "1234.5".
@@ -389,8 +391,9 @@ Public Class frmCancelamentoBaixasLote
                 strComando = strComando & "`id_usuario` = " & CStr(usuario.id) & ", "
                 strComando = strComando & "`data_hora_usuario` = '" & Format(Now(), "yyyy-MM-dd HH:mm:ss") & "' "
                 'executa o comando
-                Executar(strComando)
+                If strErro = "" Then strErro = Executar(strComando)
             End If
+            If strErro <> "" Then Exit For
             pBar.PerformStep()
         Next
         aguarde.Close()
@@ -403,7 +406,11 @@ Public Class frmCancelamentoBaixasLote
         ' The list is cleared, so rows must be searched again before another run.
         lvResultado.Items.Clear()
         pBar.Value = pBar.Minimum
-        MsgBox("Baixa(s) efetuada(s) com sucesso!", MsgBoxStyle.Information)
+        If strErro <> "" Then
+            MsgBox("Ocorreu um erro ao cancelar as baixas!" + vbNewLine + vbNewLine + strErro, MsgBoxStyle.Exclamation)
+        Else
+            MsgBox("Baixa(s) efetuada(s) com sucesso!", MsgBoxStyle.Information)
+        End If
     End Sub
 
     Private Sub lvResultado_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvResultado.DoubleClick

@@ -209,8 +209,8 @@ Public Class frmCancelamentoFaturasLote
 
 					strRetorno = Executar(strSQL)
 
-					' A failed insert stops the loop and skips the refresh. Invoices already
-					' processed stay cancelled.
+					' A failed insert or update stops the loop and skips the refresh. Invoices
+					' already processed stay cancelled.
 					If strRetorno <> "" Then
 						MsgBox("Ocorreu um erro ao cancelar a fatura!" & vbNewLine & vbNewLine & strRetorno, MsgBoxStyle.Critical)
 						Exit Sub
@@ -222,6 +222,8 @@ Public Class frmCancelamentoFaturasLote
 						strRetorno = Executar(strSQL)
 
 						If strRetorno <> "" Then
+							MsgBox("Ocorreu um erro ao cancelar a fatura!" & vbNewLine & vbNewLine & strRetorno, MsgBoxStyle.Critical)
+							Exit Sub
 						Else
 							item.SubItems(7).Text = "Cancelada!"
 						End If

@@ -202,6 +202,24 @@ Public Class BaixasTests
 	End Sub
 
 	<Fact>
+	Public Sub CancelamentoDeBaixaPorDataGravaOClienteDaFatura()
+		Preparar()
+		BaixarManual("000002-01-1")
+		Dim cb As frmCancelamentoBaixasLote = Abrir(Of frmCancelamentoBaixasLote)(Function(p) p.MenuFaturasCancelamentosBaixas)
+		Ui.Rodar(Sub()
+					 cb.rbPorDataBaixa.Checked = True
+					 cb.dtInicial.Value = New Date(2024, 2, 1)
+					 cb.dtFinal.Value = New Date(2024, 2, 29)
+					 cb.btAnalisar.PerformClick()
+					 cb.lvResultado.Items(0).Checked = True
+					 cb.txtMotivo.Text = "Pagamento estornado"
+					 cb.btCancelar.PerformClick()
+				 End Sub)
+		Assert.Equal(102, CInt(Banco.Valor("SELECT codigo_ons FROM cancelamentos WHERE flag_tipo = 'P' AND id_fatura = 2")))
+		Assert.Empty(Ui.Erros)
+	End Sub
+
+	<Fact>
 	Public Sub RecusasDeParcelaBloqueadaFaturaCanceladaESemMotivo()
 		Preparar()
 		Banco.Mysql("UPDATE faturas_det SET data_exportacao_contabil = NOW() WHERE id_fatura = 1 AND id_parcela = 2; UPDATE faturas SET flag_cancelada = 'S' WHERE id_fatura = 2;", Banco.Empresa)
