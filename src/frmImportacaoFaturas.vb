@@ -17,9 +17,9 @@ Public Class frmImportacaoFaturas
     End Sub
 
     Private Sub Importar(ByVal pAnalisar As Boolean)
-        ' Any runtime error, such as CLng or CInt on a blank or non-numeric field, skips only the
-        ' failing statement and the loop goes on; variables keep whatever value they held before.
-        On Error Resume Next
+        ' Any runtime error, such as CLng or CInt on a blank or non-numeric field, stops the run
+        ' with a message naming the invoice of that line.
+        On Error GoTo Erro
 
         Dim strDados() As String
 
@@ -48,7 +48,7 @@ Public Class frmImportacaoFaturas
         Dim strCancelada As String = ""
         Dim strExecutadaTAN As String = ""
         ' Read once per run, so every line takes the same tax branch.
-        Dim bIncluiuPisCofins As Boolean = GetConfig("fatura.pisCofins", Nothing, False)
+        Dim bIncluiuPisCofins As Boolean = GetConfig("fatura.pisCofins", False, False)
 
         ' With no path chosen this only opens the file picker and imports nothing; the button must
         ' be pressed again.
@@ -61,8 +61,12 @@ Public Class frmImportacaoFaturas
 
             If System.IO.File.Exists(txtArquivo.Text) Then
                 strDados = System.IO.File.ReadAllLines(txtArquivo.Text)
-
+            Else
+                MsgBox("O arquivo de faturas não foi encontrado!", MsgBoxStyle.Exclamation)
+                Exit Sub
             End If
+            btAnalisar.Enabled = False
+            btImportar.Enabled = False
 
             pBar.Minimum = 0
             ' PerformStep stops at Maximum, so the bar fills on the last line even though it is
@@ -87,14 +91,14 @@ Public Class frmImportacaoFaturas
                     dblAliquotaPisMeses = Mid(item, 119, 4) 'CASAS DECIMAIS
                     ' A zero-filled rate field falls back to the default rate set above.
                     If dblAliquotaPisMeses = "0000" Then dblAliquotaPisMeses = dblAliquotaPis
-                    dblValorPisMeses = Math.Round(GetPisCofins(Mid(item, 157, 15), dblAliquotaPis, dblaliquotaCofins, "PIS"), 2)
-
                     dblAliquotaCofinsMeses = Mid(item, 138, 4) 'CASAS DECIMAIS
                     If dblAliquotaCofinsMeses = "0000" Then dblAliquotaCofinsMeses = dblaliquotaCofins
+                    dblValorPisMeses = Math.Round(GetPisCofins(Mid(item, 157, 15), dblAliquotaPisMeses, dblAliquotaCofinsMeses, "PIS"), 2)
+
                     dblValorCofinsMeses = Mid(item, 123, 15) - dblValorPisMeses
                     ' The total is the base value plus PIS and COFINS, each rounded to 2 decimals
                     ' before adding.
-                    dblValorTotal = Mid(item, 157, 15) + Math.Round(GetPisCofins(Mid(item, 157, 15), dblAliquotaPis, dblaliquotaCofins, "PIS"), 2) + Math.Round(GetPisCofins(Mid(item, 157, 15), dblAliquotaPis, dblaliquotaCofins, "COFINS"), 2)
+                    dblValorTotal = Mid(item, 157, 15) + Math.Round(GetPisCofins(Mid(item, 157, 15), dblAliquotaPisMeses, dblAliquotaCofinsMeses, "PIS"), 2) + Math.Round(GetPisCofins(Mid(item, 157, 15), dblAliquotaPisMeses, dblAliquotaCofinsMeses, "COFINS"), 2)
                 Else
                     ' The rates are zeroed so the INSERT stores 0 for both taxes. They stay zero
                     ' for all later lines because they are declared outside the loop.
@@ -137,9 +141,9 @@ Public Class frmImportacaoFaturas
                     ' comma decimal separator.
                     strSQL += "`valor_rede_basica` = " & CStr(Replace(Replace(dblValorRedeBasica, ".", ""), ",", ".")) & ", "
 
-                    strSQL += "`aliquota_pis` = " & CStr(Replace(Replace(dblAliquotaPis, ".", ""), ",", ".")) & ", "
+                    strSQL += "`aliquota_pis` = " & CStr(Replace(Replace(dblAliquotaPisMeses, ".", ""), ",", ".")) & ", "
                     strSQL += "`valor_pis` = " & CStr(Replace(Replace(dblValorPisMeses, ".", ""), ",", ".")) & ", "
-                    strSQL += "`aliquota_cofins` = " & CStr(Replace(Replace(dblaliquotaCofins, ".", ""), ",", ".")) & ", "
+                    strSQL += "`aliquota_cofins` = " & CStr(Replace(Replace(dblAliquotaCofinsMeses, ".", ""), ",", ".")) & ", "
                     strSQL += "`valor_cofins` = " & CStr(Replace(Replace(dblValorCofinsMeses, ".", ""), ",", ".")) & ", "
 
                     strSQL += "`valor_total` = " & CStr(Replace(Replace(dblValorTotal, ".", ""), ",", ".")) & ", "
@@ -155,7 +159,7 @@ Public Class frmImportacaoFaturas
 
                     ' Analysis mode builds the SQL but never runs it.
                     If pAnalisar = False Then
-                        Call Executar(strSQL)
+                        strMsg = Executar(strSQL)
                     End If
 
                     If strMsg <> "" Then
@@ -177,13 +181,20 @@ Public Class frmImportacaoFaturas
                 End If
                 pBar.PerformStep()
 
-                ' Lets the progress bar and list repaint during the loop. It also processes button
-                ' clicks, so Importar can be entered again mid-run.
+                ' Lets the progress bar and list repaint during the loop. Button clicks are
+                ' processed too, so both buttons stay off until the run ends.
                 Application.DoEvents()
 
             Next
             MsgBox(IIf(pAnalisar = True, "Análise ", "Importação ") & "concluída!", MsgBoxStyle.Information)
         End If
+Fim:
+        btAnalisar.Enabled = True
+        btImportar.Enabled = True
+        Exit Sub
+Erro:
+        MsgBox("Ocorreu um erro ao importar a fatura " & strIdFatura & "!" & vbNewLine & vbNewLine & Err.Description, MsgBoxStyle.Critical)
+        Resume Fim
 
     End Sub
 

@@ -15,7 +15,9 @@ Public Class frmImportacaoParcelas
     End Sub
 
     Private Sub Importar(ByVal pAnalisar As Boolean)
-        On Error Resume Next
+        ' Any runtime error, such as a conversion of a blank or short field, stops the run with a
+        ' message.
+        On Error GoTo Erro
 
         Dim lValorFrete As Double = 7.6 '7,60
         Dim lValorTDA As Double = 1.65 '1,65
@@ -36,9 +38,9 @@ Public Class frmImportacaoParcelas
             Dim id_sub_parcela As String = ""
             Dim nosso_numero As String = ""
 
-            Dim vlr_parcela As Double = ""
-            Dim vlr_pago As Double = ""
-            Dim vlr_retido As Double = ""
+            Dim vlr_parcela As Double = 0
+            Dim vlr_pago As Double = 0
+            Dim vlr_retido As Double = 0
             Dim dta_vencimento As String = ""
             Dim dta_pagamento As String = ""
             Dim dta_criacao As String = ""
@@ -47,7 +49,12 @@ Public Class frmImportacaoParcelas
 
             If (File.Exists(txtArquivo.Text) = True) Then
                 txtLinhas = File.ReadAllLines(txtArquivo.Text)
+            Else
+                MsgBox("O arquivo de parcelas não foi encontrado!", MsgBoxStyle.Exclamation)
+                Exit Sub
             End If
+            btAnalisar.Enabled = False
+            btImportar.Enabled = False
 
             pBar.Minimum = 0
             pBar.Maximum = txtLinhas.Length - 1
@@ -108,7 +115,7 @@ Public Class frmImportacaoParcelas
                     ' Analysis builds the same statement but never runs it; it only fills the
                     ' list.
                     If (pAnalisar = False) Then
-                        Executar(strSQL)
+                        lstrMsgErro = Executar(strSQL)
                     End If
 
                     If Not (lstrMsgErro = "") Then
@@ -133,12 +140,20 @@ Public Class frmImportacaoParcelas
                 End If
 
                 pBar.PerformStep()
-                ' Lets the progress bar and list repaint while the loop runs.
+                ' Lets the progress bar and list repaint while the loop runs. Button clicks are
+                ' processed too, so both buttons stay off until the run ends.
                 Application.DoEvents()
             Next
 
             MsgBox(IIf(pAnalisar, "Análise ", "Importação ") & "concluída!", MsgBoxStyle.Information)
         End If
+Fim:
+        btAnalisar.Enabled = True
+        btImportar.Enabled = True
+        Exit Sub
+Erro:
+        MsgBox("Ocorreu um erro ao importar as parcelas!" & vbNewLine & vbNewLine & Err.Description, MsgBoxStyle.Critical)
+        Resume Fim
 
     End Sub
 

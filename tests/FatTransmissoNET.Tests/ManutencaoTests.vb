@@ -100,4 +100,61 @@ Public Class ManutencaoTests
 		File.Delete(parcelas)
 	End Sub
 
+	<Fact>
+	Public Sub ImportacaoRmFluxusDeFaturasComAliquotasDoArquivoParaNaLinhaInvalida()
+		Dim faturas As String = Path.GetTempFileName()
+		' Invoice 201 carries its own rates, PIS 1 and COFINS 5 on a base of 1000,00; 202 has no parcel count.
+		File.WriteAllLines(faturas, {
+			Linha(188, 1, "000201", 7, "1234", 11, "0042", 15, "15012026", 23, "01", 25, "2026", 119, "1,00", 123, "000000000063,83", 138, "5,00", 157, "000000001000,00", 172, "1", 173, "20012026", 181, "000000", 187, "N"),
+			Linha(188, 1, "000202", 7, "1234", 11, "0043", 15, "15012026", 23, "01", 25, "2026", 119, "0000", 123, "000000000000,00", 138, "0000", 157, "000000000100,00", 173, "20012026", 181, "000000", 187, "N")})
+		Ui.Entrar()
+		Banco.Mysql("INSERT INTO `clientes` (`codigo_ons`, `razao_social`) VALUES (1234, 'Cliente');" &
+					"INSERT INTO `configuracoes` (`nome`, `tipo`, `valor`) VALUES ('fatura.pisCofins', 'Boolean', 'True');", Banco.Empresa)
+		Dim f As frmImportacaoFaturas = Abrir(Of frmImportacaoFaturas)(Function(p) p.MenuImportacaoRMFluxusFaturas)
+		Dim importarDuranteARodada As Boolean = True
+		Ui.Rodar(Sub()
+					 f.txtArquivo.Text = faturas & ".nao"
+					 f.btImportar.PerformClick()
+					 f.txtArquivo.Text = faturas
+					 ' Read while the run repaints, where a second click would be taken.
+					 f.BeginInvoke(New Action(Sub() importarDuranteARodada = f.btImportar.Enabled))
+					 f.btImportar.PerformClick()
+					 Assert.True(f.btImportar.Enabled)
+				 End Sub)
+		Assert.False(importarDuranteARodada)
+		Assert.Contains("O arquivo de faturas não foi encontrado!", Ui.Mensagens)
+		Assert.Equal(1D, CDec(Banco.Valor("SELECT `aliquota_pis` FROM `faturas` WHERE `id_fatura` = 201")))
+		Assert.Equal(10.64D, CDec(Banco.Valor("SELECT `valor_pis` FROM `faturas` WHERE `id_fatura` = 201")))
+		Assert.Equal(1063.83D, CDec(Banco.Valor("SELECT `valor_total` FROM `faturas` WHERE `id_fatura` = 201")))
+		Assert.Null(Banco.Valor("SELECT `id_fatura` FROM `faturas` WHERE `id_fatura` = 202"))
+		Assert.Contains(Ui.Mensagens, Function(m) m.StartsWith("Ocorreu um erro ao importar a fatura 000202!"))
+		Assert.DoesNotContain("Importação concluída!", Ui.Mensagens)
+		Assert.Empty(Ui.Erros)
+		File.Delete(faturas)
+	End Sub
+
+	<Fact>
+	Public Sub ImportacaoRmFluxusDeParcelasRelataValorEmBrancoEChaveRepetida()
+		Dim parcelas As String = Path.GetTempFileName()
+		' The second line has blank values.
+		File.WriteAllLines(parcelas, {
+			Linha(128, 1, "000101", 7, "01", 9, "1", 10, "000000000001", 60, "000000000411,52", 75, "000000000000,00", 90, "000000000000,00", 105, "15022026", 113, "00000000", 121, "20012026"),
+			Linha(128, 1, "000101", 7, "02", 9, "1", 10, "000000000002", 105, "15032026", 113, "00000000", 121, "20012026")})
+		Ui.Entrar()
+		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `mes_fatura`, `ano_fatura`) VALUES (101, 1234, 1, 2026);", Banco.Empresa)
+		Dim f As frmImportacaoParcelas = Abrir(Of frmImportacaoParcelas)(Function(p) p.MenuImportacaoRMFluxusParcelas)
+		Ui.Rodar(Sub()
+					 f.txtArquivo.Text = parcelas
+					 f.btImportar.PerformClick()
+				 End Sub)
+		Assert.Equal(1L, CLng(Banco.Valor("SELECT COUNT(*) FROM `faturas_det`")))
+		Assert.Contains(Ui.Mensagens, Function(m) m.StartsWith("Ocorreu um erro ao importar as parcelas!"))
+		Assert.DoesNotContain("Importação concluída!", Ui.Mensagens)
+		' The same file again: parcel 1 is there already.
+		Ui.Rodar(Sub() f.btImportar.PerformClick())
+		Assert.Contains(Ui.Mensagens, Function(m) m.StartsWith("Duplicate entry"))
+		Assert.Empty(Ui.Erros)
+		File.Delete(parcelas)
+	End Sub
+
 End Class
