@@ -2,6 +2,7 @@ Module modAutoUpdateDatabase
     Public Sub UpdateDatabase()
         Dim strBuffer As String = ""
         Dim strLinha As String = ""
+        Dim strErro As String = ""
         Dim lngScriptFile As Integer
         Dim strFilePath = My.Application.Info.DirectoryPath & "\update.sql"
         lngScriptFile = FreeFile()
@@ -27,14 +28,15 @@ Module modAutoUpdateDatabase
                         If Left(strLinha, 7) = "--- END" Then
                             If Trim(strBuffer) <> "" Then
                                 Try
-                                    Executar(strBuffer)
+                                    strErro = Executar(strBuffer)
                                 Catch ex As Exception
                                 End Try
-                                ' Errors are swallowed and the version is still recorded, so a
-                                ' failed block is not retried.
-                                strVersaoBancoDados = indexVersao
-                                SetConfig("sistema.versaoBancoDados", "String", indexVersao, "0", "Última atualização do banco de dados", 1)
                             End If
+                            ' A failed statement stops the update before its version is recorded,
+                            ' so the block runs again on the next start.
+                            If strErro <> "" Then Exit Do
+                            strVersaoBancoDados = indexVersao
+                            SetConfig("sistema.versaoBancoDados", "String", indexVersao, "0", "Última atualização do banco de dados", 1)
 
                             intROLLBACK = False
                             strBuffer = ""
@@ -42,10 +44,11 @@ Module modAutoUpdateDatabase
                             Try
                                 ' Only statements ended by a "/" line get the table placeholders
                                 ' replaced.
-                                Executar(Replace(Replace(strBuffer, ("[[clientes]]"), strTabelaClientes), ("[[contatos]]"), strTabelaContatos))
+                                strErro = Executar(Replace(Replace(strBuffer, ("[[clientes]]"), strTabelaClientes), ("[[contatos]]"), strTabelaContatos))
                             Catch ex As Exception
                             End Try
                             strBuffer = ""
+                            If strErro <> "" Then Exit Do
                         Else
                             strBuffer = strBuffer & strLinha & vbLf & vbCr
                         End If
@@ -53,6 +56,7 @@ Module modAutoUpdateDatabase
                 End If
             Loop
             FileClose(lngScriptFile)
+            If strErro <> "" Then MsgBox("Ocorreu um erro ao atualizar o banco de dados para a versão " & indexVersao & "!" & vbNewLine & vbNewLine & strErro, MsgBoxStyle.Critical)
         End If
     End Sub
 End Module

@@ -60,6 +60,28 @@ Public Class InicioTests
 	End Sub
 
 	<Fact>
+	Public Sub UpdateSqlGravaAVersaoSoDosBlocosQueRodaram()
+		Dim arquivo As String = Path.Combine(Global.FatTransmissão.NET.My.MyProject.Application.Info.DirectoryPath, "update.sql")
+		Dim versao As Func(Of Object) = Function() Banco.Valor("SELECT `valor` FROM `configuracoes` WHERE `nome` = 'sistema.versaoBancoDados'")
+		Ui.Entrar()
+		Try
+			' Block 1 closes its statement with a slash line; block 2 fails in one closed the same way.
+			File.WriteAllText(arquivo, "--- BEG # 0001" & vbLf & "CREATE TABLE `teste_barra` (`id` int);" & vbLf & "/" & vbLf & "--- END" & vbLf &
+										"--- BEG # 0002" & vbLf & "INSERT INTO `nao_existe` VALUES (1);" & vbLf & "/" & vbLf & "CREATE TABLE `teste_depois` (`id` int);" & vbLf & "--- END" & vbLf)
+			Ui.Rodar(Sub() UpdateDatabase())
+			Assert.Equal("1", versao())
+			' Block 2 again, its failing statement closed by the end marker.
+			File.WriteAllText(arquivo, "--- BEG # 0002" & vbLf & "INSERT INTO `nao_existe` VALUES (1);" & vbLf & "--- END" & vbLf)
+			Ui.Rodar(Sub() UpdateDatabase())
+			Assert.Equal("1", versao())
+		Finally
+			File.Delete(arquivo)
+		End Try
+		Assert.Equal(2, Ui.Mensagens.Where(Function(m) m.StartsWith("Ocorreu um erro ao atualizar o banco de dados para a versão 2!")).Count())
+		Assert.Null(Banco.Valor("SELECT `TABLE_NAME` FROM `information_schema`.`TABLES` WHERE `TABLE_SCHEMA` = ? AND `TABLE_NAME` = 'teste_depois'", Banco.Empresa))
+	End Sub
+
+	<Fact>
 	Public Sub BackupDiarioGravaOsDoisBancos()
 		Dim pasta As String = Path.Combine(Path.GetTempPath(), "fatt-backup-" & Guid.NewGuid().ToString("N"))
 		Directory.CreateDirectory(pasta)
