@@ -132,6 +132,8 @@ Public Class frmNFeExportarArquivoTexto
 			Dim numero As Object = IIf(numeracaoAutomatica, rs("id_nfe").Value, rs("id_fatura").Value)
 			If IsDBNull(numero) Then
 				numero = GetFirstAvailableIdNFe()
+				' 0 when the numbering could not be read; the error has been shown.
+				If numero = 0 Then Exit Sub
 				sErro = Executar("UPDATE `faturas` SET `id_nfe` = ? WHERE `id_fatura` = ?", numero, rs("id_fatura").Value)
 				If sErro <> "" Then
 					MsgBox("Ocorreu um erro ao gravar o número de NF-e da fatura " & rs("id_fatura").Value & "!" & vbCrLf & vbCrLf & sErro, MsgBoxStyle.Exclamation)

@@ -39,8 +39,6 @@ Public Class frmNFeGerenciarNumeracao
                     "IF(`flag_cancelada` = 'S', 'Cancelada', '') AS `status` "
             sSQL += "FROM `faturas` "
             sSQL += "WHERE `id_nfe` IS NOT NULL "
-            ' Bills flagged as cancelled are left out, even when they still hold a number.
-            sSQL += "AND `flag_cancelada` != 'S' "
             If chkCompetencia.Checked Then
                 sSQL += "AND `mes_fatura` = " & Me.dtpCompetencia.Value.Month & " "
                 sSQL += "AND `ano_fatura` = " & Me.dtpCompetencia.Value.Year & " "
@@ -148,8 +146,7 @@ Public Class frmNFeGerenciarNumeracao
         If ShowCenteredMessageBox.ShowMsgBox(Me, "Tem certeza de que deseja cancelar o número de NF-e " & Me.lvNroNFeUtilizada.SelectedItems(0).Text & "?", nomeSistema, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Dim sRetorno As String = ""
             ' The number is taken off the bill before it is recorded as cancelled. If the insert
-            ' then fails, the bill stays without a number and the number is not listed as
-            ' cancelled.
+            ' then fails, the number is put back on the bill.
             sRetorno = Executar("UPDATE `faturas` SET `id_nfe` = NULL WHERE `id_fatura` = " & Val(Me.lvNroNFeUtilizada.SelectedItems(0).SubItems(1).Text) & " ")
 
             If sRetorno = "" Then
@@ -163,6 +160,7 @@ Public Class frmNFeGerenciarNumeracao
 
                     ShowCenteredMessageBox.ShowMsgBox(Me, "O número de NF-e foi cancelado com sucesso!", nomeSistema, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
+                    Executar("UPDATE `faturas` SET `id_nfe` = ? WHERE `id_fatura` = ?", Val(Me.lvNroNFeUtilizada.SelectedItems(0).Text), Val(Me.lvNroNFeUtilizada.SelectedItems(0).SubItems(1).Text))
                     ShowCenteredMessageBox.ShowMsgBox(Me, "Ocorreu um erro ao inserir o número de NF-e da fatura selecionada na lista de faturas canceladas!" & vbCrLf & vbCrLf & sRetorno, nomeSistema, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
             Else

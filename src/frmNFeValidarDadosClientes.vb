@@ -44,8 +44,9 @@ Public Class frmNFeValidarDadosClientes
 
             Loop
 
+            rs.Close()
         ElseIf sErro = "-1" Then
-            'Faço nada
+            rs.Close()
         Else
             'Faço nada
         End If

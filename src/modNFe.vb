@@ -2,7 +2,8 @@ Module modNFe
 
     ''' <summary>
     ''' Returns the smallest positive number not used in faturas.id_nfe or in
-    ''' nfe_numeracao_cancelada, so cancelled numbers are never reused. Any query error gives 1.
+    ''' nfe_numeracao_cancelada, so cancelled numbers are never reused. A query error is shown
+    ''' and gives 0, which is no number.
     ''' </summary>
     Public Function GetFirstAvailableIdNFe() As Integer
 
@@ -30,6 +31,7 @@ Module modNFe
                 Rst.MoveNext()
 
             Loop
+            Rst.Close()
 
             ' Except drops duplicates and ignores order, so repeats from UNION ALL do no harm.
             ' Example: used {1, 2, 4} gives 3; no used numbers gives 1.
@@ -39,11 +41,13 @@ Module modNFe
 
         ElseIf ErrNum = "-1" Then
 
+            Rst.Close()
             GetFirstAvailableIdNFe = 1
 
         Else
 
-            GetFirstAvailableIdNFe = 1
+            MsgBox("Ocorreu um erro ao consultar a numeração de NF-e!" & vbNewLine & vbNewLine & ErrNum, MsgBoxStyle.Exclamation)
+            GetFirstAvailableIdNFe = 0
 
         End If
 
@@ -71,9 +75,10 @@ Module modNFe
 
             FileName = System.IO.Path.GetFileName(ArrArquivosXml(i))
 
-            ' The invoice id is the 9 characters starting at position 26 of the file name. Every
-            ' file in the folder must have digits there, or ToInt32 throws.
-            If System.Convert.ToInt32(Mid(FileName, 26, 9)) = pIdFatura Then
+            ' The invoice id is the 9 characters starting at position 26 of the file name. A file
+            ' without digits there is skipped.
+            IdFaturaString = Mid(FileName, 26, 9)
+            If IdFaturaString Like "#########" AndAlso System.Convert.ToInt32(IdFaturaString) = pIdFatura Then
 
                 CaminhoXmlEncontrado = ArrArquivosXml(i)
 

@@ -48,6 +48,19 @@ Public Class NFeTests
 	End Sub
 
 	<Fact>
+	Public Sub XmlDaFaturaLocalizadoEntreOutrosArquivos()
+		' The invoice's number is at position 26 of the access key; the repository also holds a log.
+		Dim pasta As String = Path.Combine(Path.GetTempPath(), "fatt_nfe_xml")
+		If Directory.Exists(pasta) Then Directory.Delete(pasta, True)
+		Directory.CreateDirectory(pasta)
+		Dim xml As String = Path.Combine(pasta, "35240311222333000181550010000000071000000070-nfe.xml")
+		File.WriteAllText(xml, "<nfeProc/>")
+		File.WriteAllText(Path.Combine(pasta, "envio.log"), "")
+		Assert.Equal(xml, GetCaminhoXmlNfe(pasta, 7))
+		Assert.Equal("", GetCaminhoXmlNfe(pasta, 8))
+	End Sub
+
+	<Fact>
 	Public Sub ValidadorMarcaIEInvalida()
 		EntrarComNFe()
 		Ui.Rodar(Sub() Principal.MenuNFeValidadorDadosClientes.PerformClick())
