@@ -110,8 +110,8 @@ Module modPrincipal
 						Optional pProxyPass As String = "") As System.IO.Stream
 
 		' Reads the whole response into memory. Any exception, including a read timeout, returns
-		' Nothing, so callers must test for Nothing.
-		Dim response As HttpWebResponse
+		' Nothing, so callers must test for Nothing. The response is closed either way.
+		Dim response As HttpWebResponse = Nothing
 		Dim responseStream As System.IO.Stream
 
 		Try
@@ -134,7 +134,8 @@ Module modPrincipal
 
       ' VB array bounds are inclusive, so the buffer holds ContentLength + 1 bytes. For 5000 bytes
       ' of content there are 5001 slots, and the loop ends when Read returns 0 after the last real
-      ' byte. A response without Content-Length (-1) gives an empty buffer and no read at all.
+      ' byte; only the pos bytes read are returned. A response without Content-Length (-1) gives
+      ' an empty buffer and no read at all.
       Dim buffer(response.ContentLength) As Byte
       Dim remaining = buffer.Length
       Dim pos = 0
@@ -149,10 +150,12 @@ Module modPrincipal
         ' while this runs on the UI thread.
         Application.DoEvents
       End While
-      Return New MemoryStream(buffer)
+      Return New MemoryStream(buffer, 0, pos)
 
       Catch ex As Exception
 			Return Nothing
+		Finally
+			If response IsNot Nothing Then response.Close()
 		End Try
 
 	End Function
@@ -183,7 +186,8 @@ Module modPrincipal
 
 		' Returns "" on success or the exception message. The file is written only after the whole
 		' body is in memory, so a failed download leaves any existing destination file untouched.
-		Dim response As HttpWebResponse
+		' The response and the file are closed either way.
+		Dim response As HttpWebResponse = Nothing
 		Dim responseStream As System.IO.Stream
 
 		Try
@@ -253,19 +257,21 @@ Module modPrincipal
 			' Save data to local file
 			CriarPastas(pArquivoDestino)
 			' FileMode.Create replaces an existing file of the same name.
-			Dim file As FileStream = New FileStream(pArquivoDestino, FileMode.Create, FileAccess.Write)
-			' Only the Pos bytes actually received are written, so the spare array slot is not
-			' saved.
-			file.Write(Buffer, 0, Pos)
+			Using file As FileStream = New FileStream(pArquivoDestino, FileMode.Create, FileAccess.Write)
+				' Only the Pos bytes actually received are written, so the spare array slot is not
+				' saved.
+				file.Write(Buffer, 0, Pos)
+			End Using
 
 			responseStream.Close()
-			file.Close()
 
 			Return ""
 
 		Catch e As Exception
 			Return e.Message
 
+		Finally
+			If response IsNot Nothing Then response.Close()
 		End Try
 
 	End Function
@@ -1219,6 +1225,11 @@ Module modPrincipal
 		' Obtém a primeira linha de detalhe
 		While Not IsNumeric(worksheet.Worksheets(0).Cells(countLinha,0).Value)
 			countLinha += 1
+			' An Excel 97-2003 sheet ends at row 65536 (index 65535).
+			If countLinha > 65535 Then
+				CallByName(pFormOrigem,"AddLog",CallType.Method,"Nenhuma linha de detalhe foi localizada na planilha!")
+				Return -1
+			End If
 		End While
 
 		Return countLinha
@@ -1831,6 +1842,9 @@ Module modPrincipal
 			Else
 				clienteContribuintePisCofins = False
 			End If
+
+			' As in GetValorRetencaoTotal, a client rate of 0 means no withholding.
+			clienteAliquotaIrrf3 = (adoCliente.Fields("aliquota_retencao").Value <> 0)
 
 			'OBTEM MODELO
 			strSql  =  "SELECT `conteudo` "
@@ -2494,7 +2508,7 @@ Module modPrincipal
 				' 100 on its own is "Cem". From 101 to 199 the word is "Cento", e.g. 150 gives
 				' "Cento e Cinquenta ".
 				Case 100
-					Return "Cem"
+					Return "Cem "
 				Case 101 To 999
 					Dim centenas() As String = {"Cento", "Duzentos", "Trezentos", "Quatrocentos", "Quinhentos", "Seiscentos", "Setecentos", "Oitocentos", "Novecentos"}
 					If pNumero Mod 100 = 0 Then
@@ -2505,7 +2519,7 @@ Module modPrincipal
 				Case 1000 To 1999
 					Select Case pNumero Mod 1000
 						Case 0
-							Return "Mil"
+							Return "Mil "
 						Case Is <= 100
 							Return "Mil e " & GetInteger(pNumero Mod 1000)
 						Case Else
@@ -2523,7 +2537,7 @@ Module modPrincipal
 				Case 1000000 To 1999999
 					Select Case pNumero Mod 1000000
 						Case 0
-							Return "Um Milhão"
+							Return "Um Milhão de "
 						Case Is <= 100
 							Return GetInteger(pNumero \ 1000000) & "Milhão e " & GetInteger(pNumero Mod 1000000)
 						Case Else
@@ -2543,7 +2557,7 @@ Module modPrincipal
 				Case 1000000000 To 1999999999
 					Select Case pNumero Mod 1000000000
 						Case 0
-							Return "Um Bilhão"
+							Return "Um Bilhão de "
 						Case Is <= 100
 							Return GetInteger(pNumero \ 1000000000) & "Bilhão e " & GetInteger(pNumero Mod 1000000000)
 						Case Else
@@ -2628,7 +2642,9 @@ Module modPrincipal
 
     rptBoleto.SetDataSource(adoBoleto)
 
-    Return rptBoleto.ExportToStream(ExportFormatType.PortableDocFormat)
+    GetBoletoStream = rptBoleto.ExportToStream(ExportFormatType.PortableDocFormat)
+    ' Closing releases the report's job and temporary files; the exported stream stays readable.
+    rptBoleto.Close()
 
   End Function
 
@@ -2664,6 +2680,7 @@ Module modPrincipal
       rptBoleto.Load(My.Application.Info.DirectoryPath & "\Report\" & GetConfig("boleto.arquivoRptExportacao"))
     Catch ex As Exception
       MsgBox("Não foi possível localizar o arquivo `" & GetConfig("boleto.arquivoRptExportacao") & "`!", MsgBoxStyle.Critical)
+      Exit Sub
     End Try
 
     rptBoleto.SetDataSource(adoBoleto)
@@ -2678,6 +2695,8 @@ Module modPrincipal
                                                                adoBoleto.Fields("ano_fatura").Value & _
                                                                Format(adoBoleto.Fields("id_fatura").Value, "000000") & _
                                                                adoBoleto.Fields("id_parcela").Value & ".pdf")
+    ' Closing releases the report's job and temporary files.
+    rptBoleto.Close()
 
   End Sub
 

@@ -82,6 +82,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
 			File.WriteAllBytes(path, GerarPdf(LinhasTexto()))
 		End Sub
 
+		''' <summary>Releases the report's job and temporary files; the stand-in holds none.</summary>
+		Public Sub Close()
+		End Sub
+
 		''' <summary>
 		''' Builds a minimal PDF by hand: A4 pages, Courier 9pt, 80 lines a page, long lines wrapped at 95
 		''' characters. Text is written as Latin-1 (WinAnsiEncoding covers the Portuguese letters).

@@ -133,6 +133,15 @@ Public Class FaturasTests
 		' The same AVC again leaves the client's invoice alone.
 		Ui.Rodar(Sub() f.btImportar.PerformClick())
 		Assert.Equal(1L, Banco.Valor("SELECT COUNT(*) FROM `faturas`"))
+
+		' A sheet with no client code in column A is refused, not searched without end.
+		livro = New HSSFWorkbook
+		livro.CreateSheet("AVC").CreateRow(0).CreateCell(0).SetCellValue("AVISO DE CRÉDITO")
+		Using fs As New FileStream(arquivo, FileMode.Create)
+			livro.Write(fs)
+		End Using
+		Assert.True(Tasks.Task.Run(Sub() Ui.Rodar(Sub() f.btAnalisar.PerformClick())).Wait(30000))
+		Assert.Contains(Ui.Rodar(Function() f.lbLog.Items.Cast(Of String)().ToList()), Function(l) l.EndsWith("Nenhuma linha de detalhe foi localizada na planilha!"))
 	End Sub
 
 	''' <summary>Invoice 1: an avulsa of client 1234 with one unpaid parcel and its boleto.</summary>
@@ -196,6 +205,16 @@ Public Class FaturasTests
 		Dim r = Ui.Aberto(Of frmRelatorio)()
 		Assert.Equal("Impressão de Boletos", Ui.Rodar(Function() r.Text))
 		Assert.Equal("123456", Ui.Rodar(Function() CType(r.crvRelatorio.Controls(0), ListView).Items(0).Text))
+	End Sub
+
+	<Fact>
+	Public Sub FaturaComRetencaoTotalizaOValorLiquido()
+		' Client 1234 withholds 5,85 %: COFINS 3, CSLL 1, IRRF 1,2 and PIS 0,65 % of the 500,00 parcel.
+		FaturaComBoleto()
+		Banco.Mysql("UPDATE `clientes` SET `aliquota_retencao` = 5.85;" &
+					"INSERT INTO `configuracoes` (`nome`, `tipo`, `valor`) VALUES ('aliquota.retencao.cofins', 'Número Real', '3'), ('aliquota.retencao.csll', 'Número Real', '1')," &
+					"('aliquota.retencao.irrf', 'Número Real', '1,2'), ('aliquota.retencao.pis', 'Número Real', '0,65');", Banco.Empresa)
+		Assert.Contains("<b>470,75</b>", Ui.Rodar(Function() GetFaturaHtml(1, "")))
 	End Sub
 
 	<Fact>

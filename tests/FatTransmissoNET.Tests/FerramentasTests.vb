@@ -70,6 +70,28 @@ Public Class FerramentasTests
 	End Sub
 
 	<Fact>
+	Public Sub LogotipoBaixadoPorEnderecoTemOsBytesDoArquivo()
+		' A web server on 127.0.0.1 answers with the six bytes of a GIF header and their Content-Length.
+		Dim livre As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+		livre.Start()
+		Dim endereco As String = "http://127.0.0.1:" & CType(livre.LocalEndpoint, Net.IPEndPoint).Port & "/"
+		livre.Stop()
+		Dim gif As Byte() = {71, 73, 70, 56, 57, 97}
+		Dim servidor As New Net.HttpListener
+		servidor.Prefixes.Add(endereco)
+		servidor.Start()
+		servidor.BeginGetContext(Sub(r)
+									 Dim c = servidor.EndGetContext(r)
+									 c.Response.ContentLength64 = gif.Length
+									 c.Response.OutputStream.Write(gif, 0, gif.Length)
+									 c.Response.Close()
+								 End Sub, Nothing)
+		Dim baixado As MemoryStream = Ui.Rodar(Function() DownloadFile(endereco & "logo.gif"))
+		servidor.Stop()
+		Assert.Equal(gif, baixado.ToArray())
+	End Sub
+
+	<Fact>
 	Public Sub ProxyGravadoELidoDeVolta()
 		Dim abrir = Function() As frmConfiguracoesProxy
 						Principal().MenuFerramentasConfiguracoesProxy.PerformClick()
