@@ -35,7 +35,7 @@ Public Class frmCadastroPermissaoMenu
         pFormAguarde.Show(Me)
 
         Dim pSQL As String = ""
-        If txtCodigo.Text = "" Then
+        If txtCodigoPrincipal.Text = "" Then
             pSQL = "INSERT INTO `" & strPrefixoTabelas & "`.`permissao_menu` SET "
             pSQL = pSQL & "`descricao` = '" & SetStringMySql(txtDescricao.Text.Trim) & "' "
         Else
@@ -57,12 +57,16 @@ Public Class frmCadastroPermissaoMenu
             pSQL = "DELETE "
             pSQL = pSQL & "FROM `" & strPrefixoTabelas & "`.`permissao_menu_det` "
             pSQL = pSQL & "WHERE `id_permissao` = " & txtCodigoPrincipal.Text & " "
-            Executar(pSQL)
+            Dim pRet As String = Executar(pSQL)
 
-            SaveTree(tvPermissoes.Nodes)
+            If pRet = "" Then pRet = SaveTree(tvPermissoes.Nodes)
 
             pFormAguarde.Close()
-            MsgBox("Perfil gravado com sucesso!", MsgBoxStyle.Information)
+            If pRet = "" Then
+                MsgBox("Perfil gravado com sucesso!", MsgBoxStyle.Information)
+            Else
+                MsgBox("Houve um problema na gravação das permissões do perfil!" & vbCrLf & vbCrLf & pRet, MsgBoxStyle.Critical)
+            End If
         Else
             pFormAguarde.Close()
             MsgBox("Houve um problema na gravação!" & vbCrLf & vbCrLf & "O perfil não foi salvo!", MsgBoxStyle.Critical)
@@ -86,18 +90,23 @@ Public Class frmCadastroPermissaoMenu
                 pSQL = "DELETE "
                 pSQL = pSQL & "FROM `" & strPrefixoTabelas & "`.`permissao_menu` "
                 pSQL = pSQL & "WHERE `id_permissao` = " & txtCodigoPrincipal.Text & " "
-                Executar(pSQL)
+                Dim pRet As String = Executar(pSQL)
                 pSQL = "OPTIMIZE TABLE `" & strPrefixoTabelas & "`.`permissao_menu` "
                 Executar(pSQL)
 
                 pSQL = "DELETE "
                 pSQL = pSQL & "FROM `" & strPrefixoTabelas & "`.`permissao_menu_det` "
                 pSQL = pSQL & "WHERE `id_permissao` = " & txtCodigoPrincipal.Text & " "
-                Executar(pSQL)
+                If pRet = "" Then pRet = Executar(pSQL)
                 pSQL = "OPTIMIZE TABLE `" & strPrefixoTabelas & "`.`permissao_menu_det` "
                 Executar(pSQL)
 
-                MsgBox("Perfil excluído com sucesso!", MsgBoxStyle.Information)
+                If pRet = "" Then
+                    MsgBox("Perfil excluído com sucesso!", MsgBoxStyle.Information)
+                    btNovo.PerformClick()
+                Else
+                    MsgBox("Ocorreu um erro ao excluir o perfil selecionado!" & vbCrLf & vbCrLf & pRet, MsgBoxStyle.Exclamation)
+                End If
             End If
         End If
     End Sub
@@ -155,11 +164,12 @@ Public Class frmCadastroPermissaoMenu
             pSQL = "SELECT * "
             pSQL = pSQL & "FROM `" & strPrefixoTabelas & "`.`permissao_menu_det` "
             pSQL = pSQL & "WHERE `id_permissao` = " & pCodigo & " "
-            ' Each assignment in getTree fires AfterCheck, so one row also changes that node's
-            ' children and parents. A later row can override what an earlier row cascaded, so the
-            ' final tree depends on the order the rows come back in.
+            ' Each row holds its node's own saved state, so the AfterCheck cascades to children
+            ' and parents stay off while the rows are applied.
             If Consultar(pSQL, pRS_det) = "" Then
                 If pRS_det.RecordCount > 0 Then
+                    bChildTrigger = False
+                    bParentTrigger = False
                     Do Until pRS_det.EOF = True
                         ' Rows are matched to the menu rebuilt above by node Name. A saved name
                         ' missing from the current menu is ignored. A menu entry with no row stays
@@ -168,6 +178,8 @@ Public Class frmCadastroPermissaoMenu
                         getTree(tvPermissoes.Nodes, pRS_det.Fields("name").Value.ToString, pRS_det.Fields("habilitado").Value)
                         pRS_det.MoveNext()
                     Loop
+                    bChildTrigger = True
+                    bParentTrigger = True
                 End If
             End If
         Else
@@ -221,14 +233,16 @@ Public Class frmCadastroPermissaoMenu
         Next
     End Sub
 
-    Private Sub SaveTree(ByVal nodes As TreeNodeCollection)
+    Private Function SaveTree(ByVal nodes As TreeNodeCollection) As String
         For Each node As TreeNode In nodes
-            SaveNode(node)
-            SaveTree(node.Nodes)
+            Dim pRet As String = SaveNode(node)
+            If pRet = "" Then pRet = SaveTree(node.Nodes)
+            If pRet <> "" Then Return pRet
         Next
-    End Sub
+        Return ""
+    End Function
 
-    Private Sub SaveNode(ByVal Node As System.Windows.Forms.TreeNode)
+    Private Function SaveNode(ByVal Node As System.Windows.Forms.TreeNode) As String
         Dim pId As Integer = Node.Tag
         Dim pName As String = Node.Name
         Dim pText As String = Node.Text
@@ -251,8 +265,8 @@ Public Class frmCadastroPermissaoMenu
         ' A Boolean joined into a string becomes True or False, which MySQL reads as boolean
         ' literals.
         pSQL = pSQL & "`habilitado` = " & pHabilitado & " "
-        Executar(pSQL)
-    End Sub
+        Return Executar(pSQL)
+    End Function
 
     Private Sub getTree(ByVal nodes As TreeNodeCollection, ByVal nodeName As String, ByVal nodeVisible As Boolean)
         For Each node As TreeNode In nodes

@@ -184,6 +184,29 @@ Public Class CadastrosTabelasTests
 	End Sub
 
 	<Fact>
+	Public Sub PerfilDeMenuRelidoComoFoiGravado()
+		Ui.Entrar()
+		Dim f = Abrir(Of frmCadastroPermissaoMenu)(Function(p) p.MenuCadastrosPermissoesAcesso)
+		Dim no = Function(nome As String) f.tvPermissoes.Nodes.Find(nome, True)(0)
+		Ui.Rodar(Sub()
+					 f.btNovo.PerformClick()
+					 f.txtDescricao.Select()
+					 f.txtDescricao.Text = "Juros sem vencimento"
+					 no("MenuCadastros").Checked = True
+					 no("MenuCadastrosFaturasJurosAlterarDataVencimento").Checked = False
+					 no("MenuCadastrosFaturasJurosCadastrarAlterarFaturasJuros").Checked = False
+					 no("MenuCadastrosFaturasJurosCadastrarAlterarFaturasJuros").Checked = True
+					 f.btSalvar.PerformClick()
+					 f.btNovo.PerformClick()
+				 End Sub)
+		Localizar(f, "Juros sem vencimento")
+		Ui.Rodar(Sub()
+					 Assert.True(no("MenuCadastrosFaturasJuros").Checked)
+					 Assert.False(no("MenuCadastrosFaturasJurosAlterarDataVencimento").Checked)
+				 End Sub)
+	End Sub
+
+	<Fact>
 	Public Sub PermissoesDeAcessoRecusadasAoUsuarioLimitado()
 		Ui.Entrar("operador", "op", "INSERT INTO `fatt`.`usuarios` (`nome`, `login`, `senha`, `tipoAcesso`) VALUES ('Operador', 'operador', 'op', 'Limitado')")
 		Assert.Null(Abrir(Of frmCadastroPermissaoMenu)(Function(p) p.MenuCadastrosPermissoesAcesso))
