@@ -161,6 +161,9 @@ Public Class frmCadastroMensagemCct
             If strErro = "-1" Then
                 strSQL = "INSERT INTO `mensagens_cct` SET "
                 strSQL = strSQL & "`codigo_ons` = '" & SetStringMySql(Me.txtCodigoOns.Text) & "', "
+            Else
+                MsgBox("Ocorreu um erro ao consultar a mensagem do cliente selecionado!" & vbCrLf & vbCrLf & strErro, MsgBoxStyle.Exclamation)
+                Exit Sub
             End If
         Else
             strSQL = "UPDATE `mensagens_cct` SET "

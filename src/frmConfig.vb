@@ -186,6 +186,7 @@ Public Class frmConfig
     Private Sub txtCaminhoLogoFatura_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCaminhoLogoFatura.LostFocus
         Dim f As New frmAguarde
         f.Show(Me)
+        Dim pLogoAnterior As Image = pbLogoFatura.Image
         Try
             ' Same file-then-URL order as in Load, but here the path is saved only when an image
             ' actually loads. A failure clears the stored path to an empty string. The path is
@@ -201,6 +202,7 @@ Public Class frmConfig
                 SetConfig("fatura.urlLogotipo", "String", "", "", "", 0)
             End Try
         End Try
+        If pLogoAnterior IsNot Nothing Then pLogoAnterior.Dispose()
         f.Close()
     End Sub
 
@@ -214,6 +216,7 @@ Public Class frmConfig
             ' handler instead.
             txtCaminhoLogoFatura.Text = OpenFileDialog1.FileName
 
+            Dim pLogoAnterior As Image = pbLogoFatura.Image
             Try
                 pbLogoFatura.Image = Image.FromFile(txtCaminhoLogoFatura.Text)
                 SetConfig("fatura.urlLogotipo", "String", txtCaminhoLogoFatura.Text, "", "", 0)
@@ -222,6 +225,7 @@ Public Class frmConfig
                 ' the stored setting is left as it was.
                 pbLogoFatura.Image = Nothing
             End Try
+            If pLogoAnterior IsNot Nothing Then pLogoAnterior.Dispose()
         End If
     End Sub
 End Class

@@ -102,7 +102,9 @@ Public Class frmConfiguracoes
 
                     rstDados.MoveNext()
                 Loop
+                rstDados.Close()
             Case Is = "-1"
+                rstDados.Close()
             Case Else
                 MsgBox("Ocorreu um erro aos listar os parâmetros!" & vbNewLine & vbNewLine & strFila, vbCritical)
         End Select

@@ -332,9 +332,9 @@ Public Class frmManutencaoParametrosConfiguracao
                 Case "" ' parâmetro já existe no BD
 
                     ListBox1.Items.Add("O parâmetro `" & item.SubItems.Item(0).Text & "` já existe!")
-                    ' The result of this UPDATE is not checked. The "já existe" line above is
-                    ' logged whether or not the update succeeds.
-                    Executar("UPDATE `configuracoes` SET `acesso` = " & item.SubItems.Item(5).Text & " WHERE `nome` = '" & EscapaSql(item.SubItems.Item(0).Text) & "' ")
+                    ' A failed UPDATE of `acesso` is logged after the "já existe" line.
+                    sRetorno = Executar("UPDATE `configuracoes` SET `acesso` = " & item.SubItems.Item(5).Text & " WHERE `nome` = '" & EscapaSql(item.SubItems.Item(0).Text) & "' ")
+                    If sRetorno <> "" Then ListBox1.Items.Add("Erro ao atualizar o acesso do parâmetro `" & item.SubItems.Item(0).Text & "`! Erro: " & sRetorno)
                     ' Both handled branches close the recordset, because the same Recordset object
                     ' is passed to Consultar again on the next iteration.
                     rsParametro.Close()
@@ -368,7 +368,7 @@ Public Class frmManutencaoParametrosConfiguracao
 
                 Case Else
 
-                    MsgBox("")
+                    ListBox1.Items.Add("Erro ao consultar o parâmetro `" & item.SubItems.Item(0).Text & "`! Erro: " & sRetorno)
 
             End Select
 

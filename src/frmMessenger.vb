@@ -46,10 +46,13 @@ Public Class frmMessenger
 
                     rs.MoveNext()
                 Loop
+                rs.Close()
             Case "-1"
+                rs.Close()
 
-            ' Any non-empty result leaves the list empty, with no message shown.
+            ' Any other result leaves the list empty and shows the error.
             Case Else
+                MsgBox("Ocorreu um erro ao carregar as mensagens!" & vbNewLine & vbNewLine & strResult, MsgBoxStyle.Exclamation)
 
         End Select
 
@@ -70,6 +73,7 @@ Public Class frmMessenger
         ' Any query failure, not only a missing table, leads on to the CREATE TABLE attempt.
         Select Case strResult
             Case ""
+                rs.Close()
                 Exit Sub
 
             Case Else
