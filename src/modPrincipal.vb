@@ -1911,6 +1911,12 @@ Module modPrincipal
       htmlFatura = Replace(htmlFatura, "[CABECALHO.CID_FATURA]",               adoCliente.Fields("cidade").Value.ToString())
       htmlFatura = Replace(htmlFatura, "[CABECALHO.UF_FATURA]",                adoCliente.Fields("uf").Value.ToString())
 
+			' A client without a DOC contact gets the contact address left blank.
+			If adoEndCliente.EOF Then
+				For Each marcador As String In {"NOM_CONTATO", "END_CONTATO", "NUMERO", "COMPLEMENTO", "BAI_CONTATO", "CID_CONTATO", "UF_CONTATO", "CEP_CONTATO"}
+					htmlFatura = Replace(htmlFatura, "[CABECALHO." & marcador & "]", "")
+				Next
+			Else
 			htmlFatura = Replace(htmlFatura, "[CABECALHO.NOM_CONTATO]",              adoEndCliente.Fields("nome").Value.ToString())
 			htmlFatura = Replace(htmlFatura, "[CABECALHO.END_CONTATO]",              adoEndCliente.Fields("endereco").Value.ToString())
 			htmlFatura = Replace(htmlFatura, "[CABECALHO.NUMERO]",              		 adoEndCliente.Fields("numero").Value.ToString())
@@ -1920,6 +1926,7 @@ Module modPrincipal
 			htmlFatura = Replace(htmlFatura, "[CABECALHO.UF_CONTATO]",               adoEndCliente.Fields("uf").Value.ToString())
 			htmlFatura = Replace(htmlFatura, "[CABECALHO.CEP_CONTATO]",              adoEndCliente.Fields("cep").Value.ToString())
 			htmlFatura = Replace(htmlFatura, "[CABECALHO.UF_CONTATO]",               adoEndCliente.Fields("uf").Value.ToString())
+			End If
 
 			If clienteContribuintePisCofins Then
 				' Receita is the sum of the six invoice components, formatted "Standard"

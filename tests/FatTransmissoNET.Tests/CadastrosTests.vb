@@ -136,8 +136,8 @@ Public Class CadastrosTests
 		Ui.Rodar(Sub()
 					 Assert.False(p.btSelecionar.Visible)
 					 Assert.Equal(2, p.ListView1.Items.Count)
-					 ' The filter matches the value without the thousands mark.
-					 p.txtPesquisa.Text = "1234,5"
+					 ' The filter matches the value as the list shows it.
+					 p.txtPesquisa.Text = "1.234,5"
 					 Assert.Equal(1, p.ListView1.Items.Count)
 					 Assert.Equal({"000007", "01", "1", "03/2024", "1234", "Distribuidora Teste", "10/04/2024", "1.234,50"},
 								  p.ListView1.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Take(8).Select(Function(s) s.Text).ToArray())

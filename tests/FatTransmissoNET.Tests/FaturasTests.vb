@@ -242,6 +242,15 @@ Public Class FaturasTests
 		Assert.Contains("<b>470,75</b>", Ui.Rodar(Function() GetFaturaHtml(1, "")))
 	End Sub
 
+	<Fact>
+	Public Sub FaturaDeClienteSemContatoDocSaiSemEnderecoDeContato()
+		FaturaComBoleto()
+		Banco.Mysql("UPDATE `clientes_contatos` SET `tipo` = 'CC'", Banco.Empresa)
+		Dim html As String = Ui.Rodar(Function() GetFaturaHtml(1, ""))
+		Assert.Contains("<b>Distribuidora Teste S.A.</b>", html)
+		Assert.DoesNotContain("_CONTATO]", html)
+	End Sub
+
 	''' <summary>Invoice 1 with its boleto, and the e-mail settings pointed at a new ReceptorSmtp.</summary>
 	Private Function FaturaParaEmail() As ReceptorSmtp
 		FaturaComBoleto()
