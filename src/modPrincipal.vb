@@ -1204,8 +1204,8 @@ Module modPrincipal
 
 	''' <summary>
 	''' Finds the first detail row of an .xls sheet. Starting at zero-based row 5, it moves down
-	''' until column A holds a number and returns that row index. On a load failure it calls the
-	''' form's AddLog and returns -1.
+	''' until column A holds a number and returns that row index. On a load failure, or when no
+	''' row of the sheet holds one, it calls the form's AddLog and returns -1.
 	''' </summary>
 	Function GetInicioAvc(ByVal 	pArquivo				As String, _
 	                      ByVal   pFormOrigem     As Form) As Integer
