@@ -1896,8 +1896,8 @@ Module modPrincipal
           htmlFatura = Replace(htmlFatura, "[FATURA.TITULO]", "FATURA AVULSA")
       End Select
 
-			htmlFatura = Replace(htmlFatura, "[CABECALHO.COD_FATURA, '000000']",     Format(adoFatura.Fields("id_fatura").Value, "000000").ToString())
-			htmlFatura = Replace(htmlFatura, "[CABECALHO.MESANO]",     							 Format(adoFatura.Fields("mes_fatura").Value, "00") & "/" & Format(adoFatura.Fields("ano_fatura").Value, "0000").ToString())
+			htmlFatura = Replace(htmlFatura, "[CABECALHO.COD_FATURA, '000000']",     Format(adoFatura.Fields("id_fatura").Value, "000000"))
+			htmlFatura = Replace(htmlFatura, "[CABECALHO.MESANO]",     							 Format(adoFatura.Fields("mes_fatura").Value, "00") & "/" & Format(adoFatura.Fields("ano_fatura").Value, "0000"))
 			htmlFatura = Replace(htmlFatura, "[CABECALHO.DAT_EMISSAO]",              Format(adoFatura.Fields("data_emissao").Value, "dd/MM/yyyy") & "")
       htmlFatura = Replace(htmlFatura, "[CABECALHO.COD_CLIENTE]",              adoCliente.Fields("codigo_ons").Value.ToString())
       htmlFatura = Replace(htmlFatura, "[CABECALHO.NOM_CLIENTE]",              adoCliente.Fields("razao_social").Value.ToString())
@@ -2121,7 +2121,7 @@ Module modPrincipal
 						' filled as MM/yyyy. The configured text is used when the client has none.
 						mensagemHistorico = Replace(GetHistoricoCctCliente(adoFatura.Fields("codigo_ons").Value), _
 						                            "[periodo]",                                            _
-						                            Format(adoFatura.Fields("mes_fatura").Value, "00") & "/" & Format(adoFatura.Fields("ano_fatura").Value, "0000").ToString)
+						                            Format(adoFatura.Fields("mes_fatura").Value, "00") & "/" & Format(adoFatura.Fields("ano_fatura").Value, "0000"))
 						If mensagemHistorico = "" Then
 						  mensagemHistorico = GetConfig("fatura.cct.historicoFaturamento")
 						End If
