@@ -120,8 +120,7 @@ Module modPrincipal
 
 			' Configura o proxy, caso necessário
 			If pProxy Then
-				Dim myProxy = New WebProxy(pProxyHost, True, Nothing, New NetworkCredential(pProxyUser, pProxyPass))
-				request.Proxy = myProxy
+				request.Proxy = New WebProxy(pProxyHost, True, Nothing, New NetworkCredential(pProxyUser, pProxyPass))
 			End If
 
 			' Cria o objeto WebResponse
@@ -196,8 +195,7 @@ Module modPrincipal
 
 			' Configura o proxy, caso necessário
 			If pProxy Then
-				Dim myProxy = New WebProxy(pProxyHost, True, Nothing, New NetworkCredential(pProxyUser, pProxyPass))
-				request.Proxy = myProxy
+				request.Proxy = New WebProxy(pProxyHost, True, Nothing, New NetworkCredential(pProxyUser, pProxyPass))
 			End If
 
 			' Cria o objeto WebResponse
@@ -2186,8 +2184,7 @@ Module modPrincipal
 	Function GetFileSize(ByVal pCaminhoArquivo As String) As Long
 		Dim infoArquivo 	As FileInfo = New FileInfo(pCaminhoArquivo)
 		' FileInfo.Length throws when the file does not exist.
-		Dim tamanho 			As Long = infoArquivo.Length
-		Return tamanho
+		Return infoArquivo.Length
 	End Function
 
 	Function GetEstadoBoleto(ByVal pIdFatura 		As Integer, _
