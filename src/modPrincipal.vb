@@ -1681,8 +1681,8 @@ Module modPrincipal
       If (pKeyAscii <> "." And _
       		pKeyAscii <> "," And _
           pKeyAscii <> "-" And _
-          pKeyAscii <> Chr(8)) Then
-          pKeyAscii = Chr(0)
+          pKeyAscii <> ControlChars.Back) Then
+          pKeyAscii = ControlChars.NullChar
       Else
         If pKeyAscii = "."
           pKeyAscii = ","
@@ -1693,10 +1693,10 @@ Module modPrincipal
             pTextBox.Text = "0,"
             ' The caret is moved to the end because the text was set directly rather than typed.
             pTextBox.SelectionStart = pTextBox.Text.Length
-            pKeyAscii = Chr(0)
+            pKeyAscii = ControlChars.NullChar
           Else
             If  pTextBox.Text.Contains(",") 
-              pKeyAscii = Chr(0)
+              pKeyAscii = ControlChars.NullChar
             End If
           End If
         End If
@@ -1709,11 +1709,11 @@ Module modPrincipal
               pKeyAscii = "-"
             Else
               If  pTextBox.Text.Length > 0
-                pKeyAscii = Chr(0)
+                pKeyAscii = ControlChars.NullChar
               End If
             End If
           Else
-            pKeyAscii = Chr(0)
+            pKeyAscii = ControlChars.NullChar
           End If
         End If
       End If
@@ -1731,9 +1731,9 @@ Module modPrincipal
 		If (pKeyAscii < "0" Or pKeyAscii > "9") Then
 
 			If (pKeyAscii <> "-" And _
-				  pKeyAscii <> Chr(8)) Then
+				  pKeyAscii <> ControlChars.Back) Then
 
-				pKeyAscii = Chr(0)
+				pKeyAscii = ControlChars.NullChar
 			Else
 				If pKeyAscii = "-" Then
 					If pNegativo = True Then
@@ -1741,11 +1741,11 @@ Module modPrincipal
 							pKeyAscii = "-"
 						Else
 							If pTextBox.Text.Length > 0 Then
-								pKeyAscii = Chr(0)
+								pKeyAscii = ControlChars.NullChar
 							End If
 						End If
 					Else
-						pKeyAscii = Chr(0)
+						pKeyAscii = ControlChars.NullChar
 					End If
 
 				End If
