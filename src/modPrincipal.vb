@@ -1208,10 +1208,10 @@ Module modPrincipal
 	Function GetInicioAvc(ByVal 	pArquivo				As String, _
 	                      ByVal   pFormOrigem     As Form) As Integer
 		Dim countLinha 	As Integer = 5
-		Dim worksheet   As GemBox.Spreadsheet.ExcelFile = New GemBox.Spreadsheet.ExcelFile
+		Dim ef          As GemBox.Spreadsheet.ExcelFile = New GemBox.Spreadsheet.ExcelFile
 
 		Try
-			worksheet.LoadXls(pArquivo)
+			ef.LoadXls(pArquivo)
 		Catch exc			As Exception
 			' CallByName looks AddLog up at run time, so pFormOrigem must expose a public AddLog
 			' method taking one argument. An OLE2 error means the file is not in the Excel 97-2003
@@ -1221,7 +1221,7 @@ Module modPrincipal
 		End Try
 
 		' Obtém a primeira linha de detalhe
-		While Not IsNumeric(worksheet.Worksheets(0).Cells(countLinha,0).Value)
+		While Not IsNumeric(ef.Worksheets(0).Cells(countLinha,0).Value)
 			countLinha += 1
 			' An Excel 97-2003 sheet ends at row 65536 (index 65535).
 			If countLinha > 65535 Then
