@@ -480,7 +480,7 @@ Public Class frmFaturasHtml
             ' The NF-e index needs both NF-e being active and NFE.TXT generation turned on. It
             ' runs over the repository folders, not the export folders.
             If GetConfig("sistema.nfe.ativa", Nothing, False) And GetConfig("sistema.nfe.gerarNfeTxt", Nothing, False) Then
-                Dim Contador As String = ""
+                Dim CodChave As String = ""
                 Dim IdNnf As String = ""
                 Diretorios = Directory.GetDirectories(GetConfig("sistema.nfe.caminhoRepositorio", Nothing, False))
                 For Each D As String In Diretorios
@@ -488,7 +488,7 @@ Public Class frmFaturasHtml
                     Repositorio = Directory.GetFiles(D)
                     For Each R As String In Repositorio
                         If Path.GetExtension(R) = ".xml" Then
-                            GetIdNnfFromXML(R, Contador, IdNnf)
+                            GetIdNnfFromXML(R, CodChave, IdNnf)
 
                             ' Each line is the ONS code of the invoice whose number came from the
                             ' XML, then the XML file name. GetCodigoOns gives "0000" when the
