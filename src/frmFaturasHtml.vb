@@ -294,7 +294,7 @@ Public Class frmFaturasHtml
 
         lbLog.Items.Clear()
         Dim ErroEnvio As Boolean = False
-        Dim RetenteEnviar As Boolean = True
+        Dim NotificarErros As Boolean = True
 
         For Each myLinha As ListViewItem In lvFaturas.Items
             SetLog("Enviando fatura " & Format(CInt(myLinha.Text), "000000") & "... ")
@@ -320,13 +320,13 @@ Public Class frmFaturasHtml
                 Else
                     ' Once the user declines further notifications, later errors are only logged
                     ' and the batch runs to the end.
-                    If RetenteEnviar Then
+                    If NotificarErros Then
                         If MsgBox("Ocorreu um erro ao enviar a fatura!" & vbNewLine & vbNewLine & _
                                   "Deseja interromper o processo de envio?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                             Exit For
                         Else
                             If MsgBox("Deseja ser notificado caso algum outro erro ocorra?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-                                RetenteEnviar = False
+                                NotificarErros = False
                             End If
                         End If
                     End If
