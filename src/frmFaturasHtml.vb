@@ -33,8 +33,7 @@ Public Class frmFaturasHtml
 
     Private Sub lvFaturas_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles lvFaturas.SelectedIndexChanged
         If lvFaturas.SelectedItems.Count = 1 Then
-            Dim Html As String = GetFaturaHtml(CInt(lvFaturas.SelectedItems(0).Text), GetLogotipoFatura())
-            WebBrowser.DocumentText = Html
+            WebBrowser.DocumentText = GetFaturaHtml(CInt(lvFaturas.SelectedItems(0).Text), GetLogotipoFatura())
         Else
             WebBrowser.DocumentText = Nothing
         End If
