@@ -312,7 +312,7 @@ Public Class frmFaturasHtml
                 ' the same way. Only the rate-limit text gets a message box.
                 If Msg.Contains("quota exceeded") Or Msg.Contains("you are sending too many") Then
                     If Msg.Contains("you are sending too many") Then
-                        MsgBox("O servidor SMTP """ & mySmtpClient.Host.ToString & """ bloqueou o envio de emails temporariamente!" & vbNewLine & vbNewLine &
+                        MsgBox("O servidor SMTP """ & mySmtpClient.Host & """ bloqueou o envio de emails temporariamente!" & vbNewLine & vbNewLine &
                                "Aguarde de 15 a 60 minutos (isso depende do seu servidor de envio) e tente novamente.", MsgBoxStyle.Exclamation)
                     End If
                     Exit For
