@@ -33,8 +33,7 @@ Public Class frmFaturasHtml
 
     Private Sub lvFaturas_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles lvFaturas.SelectedIndexChanged
         If lvFaturas.SelectedItems.Count = 1 Then
-            Dim Html As String = GetFaturaHtml(CInt(lvFaturas.SelectedItems(0).Text), GetLogotipoFatura())
-            WebBrowser.DocumentText = Html
+            WebBrowser.DocumentText = GetFaturaHtml(CInt(lvFaturas.SelectedItems(0).Text), GetLogotipoFatura())
         Else
             WebBrowser.DocumentText = Nothing
         End If
@@ -294,7 +293,7 @@ Public Class frmFaturasHtml
 
         lbLog.Items.Clear()
         Dim ErroEnvio As Boolean = False
-        Dim RetenteEnviar As Boolean = True
+        Dim NotificarErros As Boolean = True
 
         For Each myLinha As ListViewItem In lvFaturas.Items
             SetLog("Enviando fatura " & Format(CInt(myLinha.Text), "000000") & "... ")
@@ -313,20 +312,20 @@ Public Class frmFaturasHtml
                 ' the same way. Only the rate-limit text gets a message box.
                 If Msg.Contains("quota exceeded") Or Msg.Contains("you are sending too many") Then
                     If Msg.Contains("you are sending too many") Then
-                        MsgBox("O servidor SMTP """ & mySmtpClient.Host.ToString & """ bloqueou o envio de emails temporariamente!" & vbNewLine & vbNewLine &
+                        MsgBox("O servidor SMTP """ & mySmtpClient.Host & """ bloqueou o envio de emails temporariamente!" & vbNewLine & vbNewLine &
                                "Aguarde de 15 a 60 minutos (isso depende do seu servidor de envio) e tente novamente.", MsgBoxStyle.Exclamation)
                     End If
                     Exit For
                 Else
                     ' Once the user declines further notifications, later errors are only logged
                     ' and the batch runs to the end.
-                    If RetenteEnviar Then
+                    If NotificarErros Then
                         If MsgBox("Ocorreu um erro ao enviar a fatura!" & vbNewLine & vbNewLine & _
                                   "Deseja interromper o processo de envio?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                             Exit For
                         Else
                             If MsgBox("Deseja ser notificado caso algum outro erro ocorra?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
-                                RetenteEnviar = False
+                                NotificarErros = False
                             End If
                         End If
                     End If
@@ -480,7 +479,7 @@ Public Class frmFaturasHtml
             ' The NF-e index needs both NF-e being active and NFE.TXT generation turned on. It
             ' runs over the repository folders, not the export folders.
             If GetConfig("sistema.nfe.ativa", Nothing, False) And GetConfig("sistema.nfe.gerarNfeTxt", Nothing, False) Then
-                Dim Contador As String = ""
+                Dim CodChave As String = ""
                 Dim IdNnf As String = ""
                 Diretorios = Directory.GetDirectories(GetConfig("sistema.nfe.caminhoRepositorio", Nothing, False))
                 For Each D As String In Diretorios
@@ -488,7 +487,7 @@ Public Class frmFaturasHtml
                     Repositorio = Directory.GetFiles(D)
                     For Each R As String In Repositorio
                         If Path.GetExtension(R) = ".xml" Then
-                            GetIdNnfFromXML(R, Contador, IdNnf)
+                            GetIdNnfFromXML(R, CodChave, IdNnf)
 
                             ' Each line is the ONS code of the invoice whose number came from the
                             ' XML, then the XML file name. GetCodigoOns gives "0000" when the
