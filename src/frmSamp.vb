@@ -555,9 +555,9 @@ Public Class frmSamp
                             Case "21"
                                 dblTotalCDE = dblTotalCDE + lvSamp.Items(i).SubItems(7).Text
                             Case "22"
-                                dblTotalProinfa = dblTotalProinfa + lvSamp.Items(i).SubItems(7).Text
-                            Case "23"
                                 dblTotalCCC = dblTotalCCC + lvSamp.Items(i).SubItems(7).Text
+                            Case "23"
+                                dblTotalProinfa = dblTotalProinfa + lvSamp.Items(i).SubItems(7).Text
                             Case Else
                                 dblTotalSVA = dblTotalSVA + lvSamp.Items(i).SubItems(7).Text
                         End Select
@@ -599,24 +599,24 @@ Public Class frmSamp
                                    dblTotalCDE)
                 End If
 
-                If dblTotalProinfa > 0 Then
+                If dblTotalCCC > 0 Then
                     file.WriteLine("0" & ";" & _
                                    "6" & ";" & _
                                    "1" & ";" & _
                                    "6" & ";" & _
                                    "22" & ";" & _
                                    "3" & ";" & _
-                                   dblTotalProinfa)
+                                   dblTotalCCC)
                 End If
 
-                If dblTotalCCC > 0 Then
+                If dblTotalProinfa > 0 Then
                     file.WriteLine("0" & ";" & _
                                    "6" & ";" & _
                                    "1" & ";" & _
                                    "6" & ";" & _
                                    "23" & ";" & _
                                    "3" & ";" & _
-                                   dblTotalCCC)
+                                   dblTotalProinfa)
                 End If
 
                 ' The file is closed before the success message so it is complete when the user
