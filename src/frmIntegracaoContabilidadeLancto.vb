@@ -703,8 +703,6 @@ Public Class frmIntegracaoContabilidadeLancto
 
     Private Sub frmContabilizacaoLancto_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim tmpControl As ComboBox
-
         Me.ShowInTaskbar = GetConfig("sistema.forms.showInTaskbar", True, False)
         Me.BringToFront()
 
@@ -716,9 +714,7 @@ Public Class frmIntegracaoContabilidadeLancto
         dtpCompetencia.Value = DateSerial(Now.Year, Now.Month - 1, 1)
         LimparCampos()
 
-        tmpControl = Me.cbContratoConcessao
-        FillComboConcessoes(tmpControl, True)
-        Me.cbContratoConcessao = tmpControl
+        FillComboConcessoes(Me.cbContratoConcessao, True)
 
     End Sub
 
