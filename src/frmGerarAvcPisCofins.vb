@@ -29,9 +29,9 @@ Public Class frmGerarAvcPisCofins
             Exit Sub
         End If
 
-        Dim frmProgressBar As New frmAguarde
+        Dim Aguarde As New frmAguarde
 
-        frmProgressBar.Show(Me)
+        Aguarde.Show(Me)
 
         strAmostraAvc = txtCaminhoAvc.Text
 
@@ -63,7 +63,7 @@ Public Class frmGerarAvcPisCofins
 
         ' i is 0 only when GetInicioAvc returned -1, so nothing is loaded or saved.
         If i = 0 Then
-            frmProgressBar.Close()
+            Aguarde.Close()
             Exit Sub
         End If
 
@@ -170,7 +170,7 @@ Public Class frmGerarAvcPisCofins
             Next
         End If
 
-        frmProgressBar.Close()
+        Aguarde.Close()
 
         Try
             ' Every ".XLS", ".xls" or ".Xls" in the path is removed, not just the extension, and
