@@ -10,7 +10,7 @@ Module modNFe
         Dim CriterioSql As String = ""
         Dim ErrNum As String = ""
         Dim Rst As New ADODB.Recordset
-        Dim AvailableIds As New List(Of Integer)
+        Dim UsedIds As New List(Of Integer)
 
         CriterioSql = "SELECT `id_nfe` "
         CriterioSql &= "FROM `faturas` "
@@ -27,7 +27,7 @@ Module modNFe
 
             Do Until Rst.EOF = True
 
-                AvailableIds.Add(Rst.Fields("id_nfe").Value)
+                UsedIds.Add(Rst.Fields("id_nfe").Value)
                 Rst.MoveNext()
 
             Loop
@@ -35,9 +35,7 @@ Module modNFe
 
             ' Except drops duplicates and ignores order, so repeats from UNION ALL do no harm.
             ' Example: used {1, 2, 4} gives 3; no used numbers gives 1.
-            Dim nextId As Integer = Enumerable.Range(1, Integer.MaxValue).Except(AvailableIds).FirstOrDefault()
-
-            GetFirstAvailableIdNFe = nextId
+            GetFirstAvailableIdNFe = Enumerable.Range(1, Integer.MaxValue).Except(UsedIds).FirstOrDefault()
 
         ElseIf ErrNum = "-1" Then
 
