@@ -232,27 +232,27 @@ Module modBoletoSantander
 
         'Calcular o Digito
         Dim nSoma As Integer = 0
-        Dim nDigito As Integer = 2
-        Dim disv As Integer = 0
+        Dim nPeso As Integer = 2
+        Dim nResto As Integer = 0
         Dim strDV As String = ""
 
         ' Mod 11 over the 43 digits without the check digit, weighted 2 to 9 from the right and
         ' wrapping back to 2. Every character from the config values and pNossoNumero must be a
         ' digit, or CInt throws.
-        For nTmp As Integer = (strCodigoBarras & strCampoLivre).Length To 1 Step -1
-            nSoma += CInt(Mid((strCodigoBarras & strCampoLivre), nTmp, 1)) * nDigito
-            If nDigito < 9 Then
-                nDigito += 1
+        For nPosicao As Integer = (strCodigoBarras & strCampoLivre).Length To 1 Step -1
+            nSoma += CInt(Mid((strCodigoBarras & strCampoLivre), nPosicao, 1)) * nPeso
+            If nPeso < 9 Then
+                nPeso += 1
             Else
-                nDigito = 2
+                nPeso = 2
             End If
         Next
         'Verifica o dv da Linha Digitável
-        disv = nSoma Mod 11
-        strDV = 11 - disv
+        nResto = nSoma Mod 11
+        strDV = 11 - nResto
         ' Remainders 0, 1 and 10 force the digit to 1. Any other remainder gives 11 - remainder,
         ' e.g. remainder 3 gives "8".
-        Select Case disv
+        Select Case nResto
             Case 0, 1, 10
                 strDV = "1"
         End Select
