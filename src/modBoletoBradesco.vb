@@ -19,7 +19,7 @@ Module modBoletoBradesco
         Dim rstCedente As New ADODB.Recordset
         ' Only the current (first) row of empresa is read, for the company name.
         Consultar("SELECT * FROM `empresa` ", rstCedente)
-        Dim rst2 As New ADODB.Recordset
+        Dim rstCliente As New ADODB.Recordset
 
         ' REGISTRO MESTRE
         linha = "0"     'pos: 001 a 001 (tamanho 01)
@@ -54,7 +54,7 @@ Module modBoletoBradesco
             strSql = strSql & "AND p.id_fatura = " & SqlNumero(rst.Fields("id_fatura").Value) & " "
             strSql = strSql & "AND p.id_parcela = " & SqlNumero(rst.Fields("id_parcela").Value) & " "
             strSql = strSql & "AND p.id_sub_parcela = " & SqlNumero(rst.Fields("id_sub_parcela").Value) & " "
-            Consultar(strSql, rst2)
+            Consultar(strSql, rstCliente)
 
             ' TIPO DE REGISTRO: REGISTRO DETALHE/TIPO 1
             'pos: 001 a 001 (tamanho 01)
@@ -77,7 +77,7 @@ Module modBoletoBradesco
             GetConfig("boleto.cedente.contaCorrenteDigito", Nothing, False))
 
             'pos: 038 a 062 (tamanho 25)
-            linha = linha & (rst2.Fields("codigo_ons").Value & Format(rst.Fields("id_fatura").Value, "000000") & Format(rst.Fields("id_parcela").Value, "00") & rst.Fields("id_sub_parcela").Value).PadRight(25, " ")
+            linha = linha & (rstCliente.Fields("codigo_ons").Value & Format(rst.Fields("id_fatura").Value, "000000") & Format(rst.Fields("id_parcela").Value, "00") & rst.Fields("id_sub_parcela").Value).PadRight(25, " ")
             'pos: 063 a 065 (tamanho 03)
             linha = linha & "".PadLeft(3, "0")
             'pos: 066 a 066 (tamanho 01)
@@ -141,18 +141,18 @@ Module modBoletoBradesco
             linha = linha & "02"
             'pos: 221 a 234 (tamanho 14)
             linha = linha & _
-            Replace(Replace(Replace(rst2.Fields("cnpj").Value, ".", ""), "/", ""), "-", "").Trim()
+            Replace(Replace(Replace(rstCliente.Fields("cnpj").Value, ".", ""), "/", ""), "-", "").Trim()
             'pos: 235 a 274 (tamanho 40)
-            linha = linha & RemoveSpecialChar(Left(rst2.Fields("razao_social").Value.PadRight(40, " "), 40), False, False)
+            linha = linha & RemoveSpecialChar(Left(rstCliente.Fields("razao_social").Value.PadRight(40, " "), 40), False, False)
             'pos: 275 a 314 (tamanho 40)
             linha = linha & RemoveSpecialChar( _
-            Left((rst2.Fields("endereco").Value & ", " & rst2.Fields("numero").Value & " - " & rst2.Fields("complemento").Value).PadRight(40, " "), 40), False, False)
+            Left((rstCliente.Fields("endereco").Value & ", " & rstCliente.Fields("numero").Value & " - " & rstCliente.Fields("complemento").Value).PadRight(40, " "), 40), False, False)
             'pos: 315 a 326 (tamanho 12)
             linha = linha & "".PadRight(12, " ")
             'pos: 327 a 331 (tamanho 05)
-            linha = linha & IIf(Replace(rst2.Fields("cep").Value, "-", "") = "", "00000", Left(rst2.Fields("cep").Value, 5))
+            linha = linha & IIf(Replace(rstCliente.Fields("cep").Value, "-", "") = "", "00000", Left(rstCliente.Fields("cep").Value, 5))
             'pos: 332 a 334 (tamanho 03)
-            linha = linha & IIf(Replace(rst2.Fields("cep").Value, "-", "") = "", "000", Right(rst2.Fields("cep").Value, 3))
+            linha = linha & IIf(Replace(rstCliente.Fields("cep").Value, "-", "") = "", "000", Right(rstCliente.Fields("cep").Value, 3))
             'pos: 335 a 394 (tamanho 60)
             linha = linha & "".PadRight(60, " ")
 
@@ -161,10 +161,10 @@ Module modBoletoBradesco
             linha = linha & Format(contadorLinha, "000000") & vbCrLf
             contadorLinha = contadorLinha + 1
 
-            ' rst2 must be closed before the next iteration reopens it with a new query.
+            ' rstCliente must be closed before the next iteration reopens it with a new query.
             rst.MoveNext()
-            'Encerro rst2 antes de reexecutar a consulta
-            rst2.Close()
+            'Encerro rstCliente antes de reexecutar a consulta
+            rstCliente.Close()
 
         Loop
 
