@@ -204,10 +204,10 @@ Module modBoletoBradesco
     ''' </summary>
     Public Function GetCodigoBarras(ByVal pFatorVencimento As String, ByVal pValorDocumento As Double, ByVal pNossoNumero As String)
 
-        Dim codigoBarras, fatorValor, aux As String
+        Dim codigoBarras, fatorValor, campoLivre As String
         codigoBarras = ""
         fatorValor = ""
-        aux = ""
+        campoLivre = ""
         'Estrutura do Código de Barras - 44 POSIÇÕES
         'Campo 01 -> (três posições) - identificação do banco
         'Campo 02 -> (uma posição) - Moeda - "9" para o Real
@@ -227,11 +227,11 @@ Module modBoletoBradesco
         'Campo 08 -> (onze posições) - Número do "Nosso Número" sem o DV
         'Campo 09 -> (sete posições) - Conta sem DV - Alocar codigo do cedente com zeros não significativos à esquerda
         'Campo 10 -> (uma posição) - Zero.
-        aux = aux & GetConfig("boleto.cedente.agencia", Nothing, False)
-        aux = aux & GetConfig("boleto.carteira", Nothing, False)
-        aux = aux & Left(pNossoNumero, 11)
-        aux = aux & CStr(GetConfig("boleto.cedente.contaCorrente", Nothing, False)).PadLeft(7, "0")
-        aux = aux & "0"
+        campoLivre = campoLivre & GetConfig("boleto.cedente.agencia", Nothing, False)
+        campoLivre = campoLivre & GetConfig("boleto.carteira", Nothing, False)
+        campoLivre = campoLivre & Left(pNossoNumero, 11)
+        campoLivre = campoLivre & CStr(GetConfig("boleto.cedente.contaCorrente", Nothing, False)).PadLeft(7, "0")
+        campoLivre = campoLivre & "0"
 
 
         Dim Soma As Integer = 0
@@ -240,7 +240,7 @@ Module modBoletoBradesco
         Dim DAC As String = ""
 
         ' monta a string em Mod11
-        Dim tamanhoBarra As Integer = (codigoBarras & fatorValor & aux).Length
+        Dim tamanhoBarra As Integer = (codigoBarras & fatorValor & campoLivre).Length
 
 
         'Calculando o DV Geral - Módulo 11
@@ -249,7 +249,7 @@ Module modBoletoBradesco
         For N As Integer = tamanhoBarra To 1 Step -1
             ' The check digit is computed over the other 43 characters. Weights start at 2 on the
             ' rightmost character and cycle 2 to 9.
-            Soma += CInt(Mid(codigoBarras & fatorValor & aux, N, 1)) * Multi
+            Soma += CInt(Mid(codigoBarras & fatorValor & campoLivre, N, 1)) * Multi
             If Multi < 9 Then : Multi += 1 : Else : Multi = 2 : End If
         Next
 
@@ -264,7 +264,7 @@ Module modBoletoBradesco
         End If
 
         ' The check digit goes in position 5, between the currency digit and the due-date factor.
-        GetCodigoBarras = codigoBarras & DAC & fatorValor & aux
+        GetCodigoBarras = codigoBarras & DAC & fatorValor & campoLivre
 
     End Function
 
