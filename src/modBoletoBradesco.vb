@@ -276,31 +276,31 @@ Module modBoletoBradesco
     Private Function GetDvModulo10(ByVal pConteudo As String) As String
         Dim Total As Integer = 0
         Dim Resto As Integer = 0
-        Dim Auxiliar As Integer = 0
+        Dim Produto As Integer = 0
         Dim Multi As Integer = 2
-        Dim Auxiliar2 As Integer = 0
+        Dim ProximaDezena As Integer = 0
         Dim NumFormatado As String = ""
         Dim DAC As String = ""
 
         For N As Integer = pConteudo.Length To 1 Step -1
-            Auxiliar = CInt(Mid(pConteudo, N, 1)) * Multi
+            Produto = CInt(Mid(pConteudo, N, 1)) * Multi
 
-            If Not Auxiliar < 10 Then Auxiliar = CInt(Left(CStr(Auxiliar), 1)) + CInt(Right(CStr(Auxiliar), 1))
+            If Not Produto < 10 Then Produto = CInt(Left(CStr(Produto), 1)) + CInt(Right(CStr(Produto), 1))
 
-            Total += Auxiliar
-            Auxiliar = 0
+            Total += Produto
+            Produto = 0
             If Multi = 2 Then : Multi = 1 : Else : Multi = 2 : End If
         Next
 
-        Auxiliar2 = 0
+        ProximaDezena = 0
 
         ' When the total is already a multiple of ten, including 0, the loop stops at the total
         ' and the digit is 0.
-        While Auxiliar2 < Total
-            Auxiliar2 += 10
+        While ProximaDezena < Total
+            ProximaDezena += 10
         End While
 
-        DAC = CStr(Auxiliar2 - Total)
+        DAC = CStr(ProximaDezena - Total)
 
         Return DAC
     End Function
