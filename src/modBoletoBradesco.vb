@@ -367,16 +367,16 @@ Module modBoletoBradesco
     ''' GetArquivoRemessa splits as 11 plus 1.
     ''' </summary>
     Public Function GetNossoNumero(ByVal pCarteira As Integer, ByVal pIdentificacao As Long) As String
-        Dim parte1 As String
-        Dim parte2 As String
+        Dim carteira As String
+        Dim identificacao As String
         Dim grupo As String
         Dim Soma, Multi, Resto As Integer
         Dim DAC, Result As String
 
-        parte1 = Format(pCarteira, "00")
-        parte2 = Format(pIdentificacao, "00000000000")
+        carteira = Format(pCarteira, "00")
+        identificacao = Format(pIdentificacao, "00000000000")
 
-        grupo = parte1 & parte2
+        grupo = carteira & identificacao
 
         Soma = 0
         Multi = 2
@@ -406,7 +406,7 @@ Module modBoletoBradesco
                 DAC = "P"
         End Select
 
-        Return parte2 & DAC
+        Return identificacao & DAC
 
     End Function
 
