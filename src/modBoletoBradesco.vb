@@ -19,7 +19,7 @@ Module modBoletoBradesco
         Dim rstCedente As New ADODB.Recordset
         ' Only the current (first) row of empresa is read, for the company name.
         Consultar("SELECT * FROM `empresa` ", rstCedente)
-        Dim rst2 As New ADODB.Recordset
+        Dim rstCliente As New ADODB.Recordset
 
         ' REGISTRO MESTRE
         linha = "0"     'pos: 001 a 001 (tamanho 01)
@@ -54,7 +54,7 @@ Module modBoletoBradesco
             strSql = strSql & "AND p.id_fatura = " & SqlNumero(rst.Fields("id_fatura").Value) & " "
             strSql = strSql & "AND p.id_parcela = " & SqlNumero(rst.Fields("id_parcela").Value) & " "
             strSql = strSql & "AND p.id_sub_parcela = " & SqlNumero(rst.Fields("id_sub_parcela").Value) & " "
-            Consultar(strSql, rst2)
+            Consultar(strSql, rstCliente)
 
             ' TIPO DE REGISTRO: REGISTRO DETALHE/TIPO 1
             'pos: 001 a 001 (tamanho 01)
@@ -77,7 +77,7 @@ Module modBoletoBradesco
             GetConfig("boleto.cedente.contaCorrenteDigito", Nothing, False))
 
             'pos: 038 a 062 (tamanho 25)
-            linha = linha & (rst2.Fields("codigo_ons").Value & Format(rst.Fields("id_fatura").Value, "000000") & Format(rst.Fields("id_parcela").Value, "00") & rst.Fields("id_sub_parcela").Value).PadRight(25, " ")
+            linha = linha & (rstCliente.Fields("codigo_ons").Value & Format(rst.Fields("id_fatura").Value, "000000") & Format(rst.Fields("id_parcela").Value, "00") & rst.Fields("id_sub_parcela").Value).PadRight(25, " ")
             'pos: 063 a 065 (tamanho 03)
             linha = linha & "".PadLeft(3, "0")
             'pos: 066 a 066 (tamanho 01)
@@ -141,18 +141,18 @@ Module modBoletoBradesco
             linha = linha & "02"
             'pos: 221 a 234 (tamanho 14)
             linha = linha & _
-            Replace(Replace(Replace(rst2.Fields("cnpj").Value, ".", ""), "/", ""), "-", "").Trim()
+            Replace(Replace(Replace(rstCliente.Fields("cnpj").Value, ".", ""), "/", ""), "-", "").Trim()
             'pos: 235 a 274 (tamanho 40)
-            linha = linha & RemoveSpecialChar(Left(rst2.Fields("razao_social").Value.PadRight(40, " "), 40), False, False)
+            linha = linha & RemoveSpecialChar(Left(rstCliente.Fields("razao_social").Value.PadRight(40, " "), 40), False, False)
             'pos: 275 a 314 (tamanho 40)
             linha = linha & RemoveSpecialChar( _
-            Left((rst2.Fields("endereco").Value & ", " & rst2.Fields("numero").Value & " - " & rst2.Fields("complemento").Value).PadRight(40, " "), 40), False, False)
+            Left((rstCliente.Fields("endereco").Value & ", " & rstCliente.Fields("numero").Value & " - " & rstCliente.Fields("complemento").Value).PadRight(40, " "), 40), False, False)
             'pos: 315 a 326 (tamanho 12)
             linha = linha & "".PadRight(12, " ")
             'pos: 327 a 331 (tamanho 05)
-            linha = linha & IIf(Replace(rst2.Fields("cep").Value, "-", "") = "", "00000", Left(rst2.Fields("cep").Value, 5))
+            linha = linha & IIf(Replace(rstCliente.Fields("cep").Value, "-", "") = "", "00000", Left(rstCliente.Fields("cep").Value, 5))
             'pos: 332 a 334 (tamanho 03)
-            linha = linha & IIf(Replace(rst2.Fields("cep").Value, "-", "") = "", "000", Right(rst2.Fields("cep").Value, 3))
+            linha = linha & IIf(Replace(rstCliente.Fields("cep").Value, "-", "") = "", "000", Right(rstCliente.Fields("cep").Value, 3))
             'pos: 335 a 394 (tamanho 60)
             linha = linha & "".PadRight(60, " ")
 
@@ -161,10 +161,10 @@ Module modBoletoBradesco
             linha = linha & Format(contadorLinha, "000000") & vbCrLf
             contadorLinha = contadorLinha + 1
 
-            ' rst2 must be closed before the next iteration reopens it with a new query.
+            ' rstCliente must be closed before the next iteration reopens it with a new query.
             rst.MoveNext()
-            'Encerro rst2 antes de reexecutar a consulta
-            rst2.Close()
+            'Encerro rstCliente antes de reexecutar a consulta
+            rstCliente.Close()
 
         Loop
 
@@ -204,10 +204,10 @@ Module modBoletoBradesco
     ''' </summary>
     Public Function GetCodigoBarras(ByVal pFatorVencimento As String, ByVal pValorDocumento As Double, ByVal pNossoNumero As String)
 
-        Dim codigoBarras, fatorValor, aux As String
+        Dim codigoBarras, fatorValor, campoLivre As String
         codigoBarras = ""
         fatorValor = ""
-        aux = ""
+        campoLivre = ""
         'Estrutura do Código de Barras - 44 POSIÇÕES
         'Campo 01 -> (três posições) - identificação do banco
         'Campo 02 -> (uma posição) - Moeda - "9" para o Real
@@ -227,11 +227,11 @@ Module modBoletoBradesco
         'Campo 08 -> (onze posições) - Número do "Nosso Número" sem o DV
         'Campo 09 -> (sete posições) - Conta sem DV - Alocar codigo do cedente com zeros não significativos à esquerda
         'Campo 10 -> (uma posição) - Zero.
-        aux = aux & GetConfig("boleto.cedente.agencia", Nothing, False)
-        aux = aux & GetConfig("boleto.carteira", Nothing, False)
-        aux = aux & Left(pNossoNumero, 11)
-        aux = aux & CStr(GetConfig("boleto.cedente.contaCorrente", Nothing, False)).PadLeft(7, "0")
-        aux = aux & "0"
+        campoLivre = campoLivre & GetConfig("boleto.cedente.agencia", Nothing, False)
+        campoLivre = campoLivre & GetConfig("boleto.carteira", Nothing, False)
+        campoLivre = campoLivre & Left(pNossoNumero, 11)
+        campoLivre = campoLivre & CStr(GetConfig("boleto.cedente.contaCorrente", Nothing, False)).PadLeft(7, "0")
+        campoLivre = campoLivre & "0"
 
 
         Dim Soma As Integer = 0
@@ -240,7 +240,7 @@ Module modBoletoBradesco
         Dim DAC As String = ""
 
         ' monta a string em Mod11
-        Dim tamanhoBarra As Integer = (codigoBarras & fatorValor & aux).Length
+        Dim tamanhoBarra As Integer = (codigoBarras & fatorValor & campoLivre).Length
 
 
         'Calculando o DV Geral - Módulo 11
@@ -249,7 +249,7 @@ Module modBoletoBradesco
         For N As Integer = tamanhoBarra To 1 Step -1
             ' The check digit is computed over the other 43 characters. Weights start at 2 on the
             ' rightmost character and cycle 2 to 9.
-            Soma += CInt(Mid(codigoBarras & fatorValor & aux, N, 1)) * Multi
+            Soma += CInt(Mid(codigoBarras & fatorValor & campoLivre, N, 1)) * Multi
             If Multi < 9 Then : Multi += 1 : Else : Multi = 2 : End If
         Next
 
@@ -264,7 +264,7 @@ Module modBoletoBradesco
         End If
 
         ' The check digit goes in position 5, between the currency digit and the due-date factor.
-        GetCodigoBarras = codigoBarras & DAC & fatorValor & aux
+        GetCodigoBarras = codigoBarras & DAC & fatorValor & campoLivre
 
     End Function
 
@@ -276,31 +276,31 @@ Module modBoletoBradesco
     Private Function GetDvModulo10(ByVal pConteudo As String) As String
         Dim Total As Integer = 0
         Dim Resto As Integer = 0
-        Dim Auxiliar As Integer = 0
+        Dim Produto As Integer = 0
         Dim Multi As Integer = 2
-        Dim Auxiliar2 As Integer = 0
+        Dim ProximaDezena As Integer = 0
         Dim NumFormatado As String = ""
         Dim DAC As String = ""
 
         For N As Integer = pConteudo.Length To 1 Step -1
-            Auxiliar = CInt(Mid(pConteudo, N, 1)) * Multi
+            Produto = CInt(Mid(pConteudo, N, 1)) * Multi
 
-            If Not Auxiliar < 10 Then Auxiliar = CInt(Left(CStr(Auxiliar), 1)) + CInt(Right(CStr(Auxiliar), 1))
+            If Not Produto < 10 Then Produto = CInt(Left(CStr(Produto), 1)) + CInt(Right(CStr(Produto), 1))
 
-            Total += Auxiliar
-            Auxiliar = 0
+            Total += Produto
+            Produto = 0
             If Multi = 2 Then : Multi = 1 : Else : Multi = 2 : End If
         Next
 
-        Auxiliar2 = 0
+        ProximaDezena = 0
 
         ' When the total is already a multiple of ten, including 0, the loop stops at the total
         ' and the digit is 0.
-        While Auxiliar2 < Total
-            Auxiliar2 += 10
+        While ProximaDezena < Total
+            ProximaDezena += 10
         End While
 
-        DAC = CStr(Auxiliar2 - Total)
+        DAC = CStr(ProximaDezena - Total)
 
         Return DAC
     End Function
@@ -367,16 +367,16 @@ Module modBoletoBradesco
     ''' GetArquivoRemessa splits as 11 plus 1.
     ''' </summary>
     Public Function GetNossoNumero(ByVal pCarteira As Integer, ByVal pIdentificacao As Long) As String
-        Dim parte1 As String
-        Dim parte2 As String
+        Dim carteira As String
+        Dim identificacao As String
         Dim grupo As String
         Dim Soma, Multi, Resto As Integer
         Dim DAC, Result As String
 
-        parte1 = Format(pCarteira, "00")
-        parte2 = Format(pIdentificacao, "00000000000")
+        carteira = Format(pCarteira, "00")
+        identificacao = Format(pIdentificacao, "00000000000")
 
-        grupo = parte1 & parte2
+        grupo = carteira & identificacao
 
         Soma = 0
         Multi = 2
@@ -406,7 +406,7 @@ Module modBoletoBradesco
                 DAC = "P"
         End Select
 
-        Return parte2 & DAC
+        Return identificacao & DAC
 
     End Function
 
