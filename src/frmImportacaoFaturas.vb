@@ -139,14 +139,14 @@ Public Class frmImportacaoFaturas
                     ' Converts the culture-formatted number to SQL form. Dots are dropped and the
                     ' comma decimal becomes a dot, so "1234,5" becomes "1234.5". This relies on a
                     ' comma decimal separator.
-                    strSQL += "`valor_rede_basica` = " & CStr(Replace(Replace(dblValorRedeBasica, ".", ""), ",", ".")) & ", "
+                    strSQL += "`valor_rede_basica` = " & Replace(Replace(dblValorRedeBasica, ".", ""), ",", ".") & ", "
 
-                    strSQL += "`aliquota_pis` = " & CStr(Replace(Replace(dblAliquotaPisMeses, ".", ""), ",", ".")) & ", "
-                    strSQL += "`valor_pis` = " & CStr(Replace(Replace(dblValorPisMeses, ".", ""), ",", ".")) & ", "
-                    strSQL += "`aliquota_cofins` = " & CStr(Replace(Replace(dblAliquotaCofinsMeses, ".", ""), ",", ".")) & ", "
-                    strSQL += "`valor_cofins` = " & CStr(Replace(Replace(dblValorCofinsMeses, ".", ""), ",", ".")) & ", "
+                    strSQL += "`aliquota_pis` = " & Replace(Replace(dblAliquotaPisMeses, ".", ""), ",", ".") & ", "
+                    strSQL += "`valor_pis` = " & Replace(Replace(dblValorPisMeses, ".", ""), ",", ".") & ", "
+                    strSQL += "`aliquota_cofins` = " & Replace(Replace(dblAliquotaCofinsMeses, ".", ""), ",", ".") & ", "
+                    strSQL += "`valor_cofins` = " & Replace(Replace(dblValorCofinsMeses, ".", ""), ",", ".") & ", "
 
-                    strSQL += "`valor_total` = " & CStr(Replace(Replace(dblValorTotal, ".", ""), ",", ".")) & ", "
+                    strSQL += "`valor_total` = " & Replace(Replace(dblValorTotal, ".", ""), ",", ".") & ", "
                     strSQL += "`qtde_parcelas` = " & CLng(strQtdeParcelas) & ", "
                     strSQL += "`data_emissao` = '" & Format(DateSerial(Strings.Right(strDataEmissao, 4), Mid(strDataEmissao, 3, 2), Strings.Left(strDataEmissao, 2)), "yyyy-MM-dd") & "', "
                     strSQL += "`tipo_fatura` = '" & Replace(strTipoFatura, "'", "''") & "', "
