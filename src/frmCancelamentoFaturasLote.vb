@@ -155,7 +155,7 @@ Public Class frmCancelamentoFaturasLote
 
 		' If SubItems(7) does not exist yet, On Error Resume Next skips the read and strTipo stays
 		' Nothing, which equals "", so the tick is kept.
-		strTipo = CType(e.Item, ListViewItem).SubItems(7).Text
+		strTipo = e.Item.SubItems(7).Text
 
 		If strTipo <> "" Then
 			' This unchecks any row with a non-empty Situação, so blocked rows and rows marked
