@@ -259,14 +259,14 @@ Public Class frmCancelamentoFaturasLote
 	End Sub
 
 	Private Sub llMarcarTodos_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llMarcarTodos.LinkClicked
-		For Each File As ListViewItem In lvResultado.Items
-			File.Checked = True
+		For Each item As ListViewItem In lvResultado.Items
+			item.Checked = True
 		Next
 	End Sub
 
 	Private Sub llMarcarNenhum_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llMarcarNenhum.LinkClicked
-		For Each File As ListViewItem In lvResultado.Items
-			File.Checked = False
+		For Each item As ListViewItem In lvResultado.Items
+			item.Checked = False
 		Next
 	End Sub
 
