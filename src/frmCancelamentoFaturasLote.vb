@@ -149,15 +149,15 @@ Public Class frmCancelamentoFaturasLote
 	Private Sub lvResultado_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lvResultado.ItemChecked
 		On Error Resume Next
 		Dim bytPermitir As Boolean
-		Dim strTipo As String
+		Dim strSituacao As String
 
 		bytPermitir = True
 
-		' If SubItems(7) does not exist yet, On Error Resume Next skips the read and strTipo stays
+		' If SubItems(7) does not exist yet, On Error Resume Next skips the read and strSituacao stays
 		' Nothing, which equals "", so the tick is kept.
-		strTipo = e.Item.SubItems(7).Text
+		strSituacao = e.Item.SubItems(7).Text
 
-		If strTipo <> "" Then
+		If strSituacao <> "" Then
 			' This unchecks any row with a non-empty Situação, so blocked rows and rows marked
 			' "Cancelada!" never stay ticked.
 			e.Item.Checked = Not bytPermitir
