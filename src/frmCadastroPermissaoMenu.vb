@@ -246,12 +246,12 @@ Public Class frmCadastroPermissaoMenu
         Dim pId As Integer = Node.Tag
         Dim pName As String = Node.Name
         Dim pText As String = Node.Text
-        Dim pParentNameID As Integer = -1
+        Dim pParentId As Integer = -1
         Dim pHabilitado As Boolean = Node.Checked
         Try
             ' Root nodes have no Parent, so this throws. The empty Catch leaves -1 as the parent
             ' id for roots.
-            pParentNameID = Node.Parent.Tag
+            pParentId = Node.Parent.Tag
         Catch ex As Exception
         End Try
 
@@ -261,7 +261,7 @@ Public Class frmCadastroPermissaoMenu
         pSQL = pSQL & "`id_permissao` = " & txtCodigoPrincipal.Text & ", "
         pSQL = pSQL & "`name` = '" & SetStringMySql(pName) & "', "
         pSQL = pSQL & "`text` = '" & SetStringMySql(pText) & "', "
-        pSQL = pSQL & "`parent_id` = " & pParentNameID & ", "
+        pSQL = pSQL & "`parent_id` = " & pParentId & ", "
         ' A Boolean joined into a string becomes True or False, which MySQL reads as boolean
         ' literals.
         pSQL = pSQL & "`habilitado` = " & pHabilitado & " "
