@@ -6,7 +6,7 @@ Module modAutoUpdateDatabase
         Dim lngScriptFile As Integer
         Dim strFilePath = My.Application.Info.DirectoryPath & "\update.sql"
         lngScriptFile = FreeFile()
-        Dim intROLLBACK As Boolean = False
+        Dim bolRollback As Boolean = False
         Dim strVersaoBancoDados As String = GetConfig("sistema.versaoBancoDados", Nothing, False)
         ' A missing setting counts as version 0, so every numbered block in the file is applied.
         If strVersaoBancoDados = "" Then
@@ -38,7 +38,7 @@ Module modAutoUpdateDatabase
                             strVersaoBancoDados = indexVersao
                             SetConfig("sistema.versaoBancoDados", "String", indexVersao, "0", "Última atualização do banco de dados", 1)
 
-                            intROLLBACK = False
+                            bolRollback = False
                             strBuffer = ""
                         ElseIf strLinha = "/" And Trim(strBuffer) <> "" Then
                             Try
