@@ -490,9 +490,9 @@ Public Class frmFaturasHtml
                             GetIdNnfFromXML(R, CodChave, IdNnf)
 
                             ' Each line is the ONS code of the invoice whose number came from the
-                            ' XML, then the XML file name. GetCodigoOns gives "0000" when the
-                            ' lookup fails.
-                            File.AppendAllText(D & "\NFE.TXT", GetCodigoOns(CInt(IdNnf)) & ";" & Path.GetFileName(R) & vbNewLine)
+                            ' XML (its id_nfe under automatic numbering), then the XML file name.
+                            ' GetCodigoOns gives "0000" when the lookup fails.
+                            File.AppendAllText(D & "\NFE.TXT", GetCodigoOns(CInt(IIf(numeracaoAutomaticaNFe, GetValorCampoTabela("`id_fatura`", "`faturas`", "`id_nfe` = " & IdNnf, 0), IdNnf))) & ";" & Path.GetFileName(R) & vbNewLine)
                         End If
                     Next
                 Next
