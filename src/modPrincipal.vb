@@ -1961,7 +1961,8 @@ Module modPrincipal
 				                             vRetencaoPis)
 						vTotLiquido		 += vParcLiquido
 					Else
-						vTotLiquido += 		adoParcelas.Fields("valor_parcela").Value
+						vParcLiquido 		= 	  adoParcelas.Fields("valor_parcela").Value
+						vTotLiquido += 		vParcLiquido
 					End If
 
 					If CBool(GetConfig("boleto.criarLinkFaturas")) Then
@@ -2030,7 +2031,8 @@ Module modPrincipal
 				                               vRetencaoPis)
 							vTotLiquido		 += vParcLiquido
 						Else
-							vTotLiquido += 		adoParcelas.Fields("valor_parcela").Value
+							vParcLiquido 		= 	  adoParcelas.Fields("valor_parcela").Value
+							vTotLiquido += 		vParcLiquido
 						End If
 
 						If CBool(GetConfig("boleto.criarLinkFaturas")) Then

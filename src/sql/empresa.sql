@@ -305,11 +305,11 @@ INSERT IGNORE INTO `modelo_fatura_html` (`modelo`, `conteudo`) VALUES
 <tr><td colspan="3">Endereço de entrega: [CABECALHO.NOM_CONTATO]<br>[CABECALHO.END_CONTATO], [CABECALHO.NUMERO] [CABECALHO.COMPLEMENTO] - [CABECALHO.BAI_CONTATO] - [CABECALHO.CEP_CONTATO] - [CABECALHO.CID_CONTATO]/[CABECALHO.UF_CONTATO]</td></tr>
 </table>
 <table width="100%" border="1" cellspacing="0" cellpadding="4">
-<tr><th>Parcela</th><th>Vencimento</th><th>Valor (R$)</th></tr>
-<tr><td align="center">[ITENS.SEQ_FATURA1]</td><td align="center">[ITENS.DAT_VENCTO1]</td><td align="right">[ITENS.VLR_FATURA1]</td></tr>
-<tr><td align="center">[ITENS.SEQ_FATURA2]</td><td align="center">[ITENS.DAT_VENCTO2]</td><td align="right">[ITENS.VLR_FATURA2]</td></tr>
-<tr><td align="center">[ITENS.SEQ_FATURA3]</td><td align="center">[ITENS.DAT_VENCTO3]</td><td align="right">[ITENS.VLR_FATURA3]</td></tr>
-<tr><td colspan="2" align="right"><b>Total</b></td><td align="right"><b>[SISTEMA.TOTAL_FATURA]</b></td></tr>
+<tr><th>Parcela</th><th>Vencimento</th><th>Valor (R$)</th><th>COFINS retido (R$)</th><th>CSLL retida (R$)</th><th>IRRF retido (R$)</th><th>PIS retido (R$)</th><th>Líquido (R$)</th></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA1]</td><td align="center">[ITENS.DAT_VENCTO1]</td><td align="right">[ITENS.VLR_FATURA1]</td><td align="right">[ITENS.VLR_COFINS1]</td><td align="right">[ITENS.VLR_CSLL1]</td><td align="right">[ITENS.VLR_IRRF1]</td><td align="right">[ITENS.VLR_PIS1]</td><td align="right">[ITENS.VLR_LIQUIDO1]</td></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA2]</td><td align="center">[ITENS.DAT_VENCTO2]</td><td align="right">[ITENS.VLR_FATURA2]</td><td align="right">[ITENS.VLR_COFINS2]</td><td align="right">[ITENS.VLR_CSLL2]</td><td align="right">[ITENS.VLR_IRRF2]</td><td align="right">[ITENS.VLR_PIS2]</td><td align="right">[ITENS.VLR_LIQUIDO2]</td></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA3]</td><td align="center">[ITENS.DAT_VENCTO3]</td><td align="right">[ITENS.VLR_FATURA3]</td><td align="right">[ITENS.VLR_COFINS3]</td><td align="right">[ITENS.VLR_CSLL3]</td><td align="right">[ITENS.VLR_IRRF3]</td><td align="right">[ITENS.VLR_PIS3]</td><td align="right">[ITENS.VLR_LIQUIDO3]</td></tr>
+<tr><td colspan="7" align="right"><b>Total</b></td><td align="right"><b>[SISTEMA.TOTAL_FATURA]</b></td></tr>
 <tr><td colspan="3">Valor por extenso: [SISTEMA.VALOR_EXTENSO]</td></tr>
 <tr><td colspan="3">Histórico: [SISTEMA.MENSAGEM_HISTORICO_FATURAMENTO]</td></tr>
 <tr><td colspan="3">Dados para pagamento:<br>[SISTEMA.MENSAGEM_DADOS_PAGAMENTO]</td></tr>
@@ -330,11 +330,11 @@ INSERT IGNORE INTO `modelo_fatura_html` (`modelo`, `conteudo`) VALUES
 <tr><td align="right">[SISTEMA.VLR_RECEITA]</td><td align="right">[SISTEMA.ALIQ_PIS]</td><td align="right">[CABECALHO.VLR_PIS]</td><td align="right">[SISTEMA.ALIQ_COF]</td><td align="right">[CABECALHO.VLR_COFINS]</td></tr>
 </table>
 <table width="100%" border="1" cellspacing="0" cellpadding="4">
-<tr><th>Parcela</th><th>Vencimento</th><th>Valor (R$)</th></tr>
-<tr><td align="center">[ITENS.SEQ_FATURA1]</td><td align="center">[ITENS.DAT_VENCTO1]</td><td align="right">[ITENS.VLR_FATURA1]</td></tr>
-<tr><td align="center">[ITENS.SEQ_FATURA2]</td><td align="center">[ITENS.DAT_VENCTO2]</td><td align="right">[ITENS.VLR_FATURA2]</td></tr>
-<tr><td align="center">[ITENS.SEQ_FATURA3]</td><td align="center">[ITENS.DAT_VENCTO3]</td><td align="right">[ITENS.VLR_FATURA3]</td></tr>
-<tr><td colspan="2" align="right"><b>Total</b></td><td align="right"><b>[SISTEMA.TOTAL_FATURA]</b></td></tr>
+<tr><th>Parcela</th><th>Vencimento</th><th>Valor (R$)</th><th>COFINS retido (R$)</th><th>CSLL retida (R$)</th><th>IRRF retido (R$)</th><th>PIS retido (R$)</th><th>Líquido (R$)</th></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA1]</td><td align="center">[ITENS.DAT_VENCTO1]</td><td align="right">[ITENS.VLR_FATURA1]</td><td align="right">[ITENS.VLR_COFINS1]</td><td align="right">[ITENS.VLR_CSLL1]</td><td align="right">[ITENS.VLR_IRRF1]</td><td align="right">[ITENS.VLR_PIS1]</td><td align="right">[ITENS.VLR_LIQUIDO1]</td></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA2]</td><td align="center">[ITENS.DAT_VENCTO2]</td><td align="right">[ITENS.VLR_FATURA2]</td><td align="right">[ITENS.VLR_COFINS2]</td><td align="right">[ITENS.VLR_CSLL2]</td><td align="right">[ITENS.VLR_IRRF2]</td><td align="right">[ITENS.VLR_PIS2]</td><td align="right">[ITENS.VLR_LIQUIDO2]</td></tr>
+<tr><td align="center">[ITENS.SEQ_FATURA3]</td><td align="center">[ITENS.DAT_VENCTO3]</td><td align="right">[ITENS.VLR_FATURA3]</td><td align="right">[ITENS.VLR_COFINS3]</td><td align="right">[ITENS.VLR_CSLL3]</td><td align="right">[ITENS.VLR_IRRF3]</td><td align="right">[ITENS.VLR_PIS3]</td><td align="right">[ITENS.VLR_LIQUIDO3]</td></tr>
+<tr><td colspan="7" align="right"><b>Total</b></td><td align="right"><b>[SISTEMA.TOTAL_FATURA]</b></td></tr>
 <tr><td colspan="3">Valor por extenso: [SISTEMA.VALOR_EXTENSO]</td></tr>
 <tr><td colspan="3">Histórico: [SISTEMA.MENSAGEM_HISTORICO_FATURAMENTO]</td></tr>
 <tr><td colspan="3">Dados para pagamento:<br>[SISTEMA.MENSAGEM_DADOS_PAGAMENTO]</td></tr>

@@ -230,16 +230,53 @@ Public Class FaturasTests
 		Dim r = Ui.Aberto(Of frmRelatorio)()
 		Assert.Equal("Impressão de Boletos", Ui.Rodar(Function() r.Text))
 		Assert.Equal("123456", Ui.Rodar(Function() CType(r.crvRelatorio.Controls(0), ListView).Items(0).Text))
+
+		' Under automatic numbering the XML's nNF is the invoice's id_nfe: invoices 9, 10 and 11 have
+		' NF-e 101, 102 and 103, and NFE.TXT names each XML by its invoice's client.
+		Dim repositorio As String = Path.Combine(Path.GetTempPath(), "fatt-faturas", "nfe")
+		Directory.CreateDirectory(Path.Combine(repositorio, "2026-11"))
+		Banco.Mysql("INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`, `id_nfe`) VALUES " &
+					"(9, 1234, 1, 11, 2026, 100, 100, '2026-12-01', 'cct', 101), (10, 4321, 1, 11, 2026, 100, 100, '2026-12-01', 'cct', 102), (11, 5678, 1, 11, 2026, 100, 100, '2026-12-01', 'cct', 103);", Banco.Empresa)
+		For nfe As Integer = 101 To 103
+			File.WriteAllText(Path.Combine(repositorio, "2026-11", nfe & "-nfe.xml"), "<NFe><infNFe Id=""NFe" & nfe & """><ide><nNF>" & nfe & "</nNF></ide></infNFe></NFe>")
+		Next
+		Ui.Rodar(Sub()
+						For Each nome As String In {"sistema.nfe.ativa", "sistema.nfe.gerarNfeTxt", "sistema.nfe.numeracaoAutomatica"}
+							SetConfig(nome, "Boolean", "True", "False", "", 1)
+						Next
+						SetConfig("sistema.nfe.caminhoRepositorio", "String", repositorio, "", "", 1)
+						f.btExecutar.PerformClick()
+					End Sub)
+		Assert.Equal({"1234;101-nfe.xml", "4321;102-nfe.xml", "5678;103-nfe.xml"}, File.ReadAllLines(Path.Combine(repositorio, "2026-11", "NFE.TXT")).OrderBy(Function(l) l))
 	End Sub
 
 	<Fact>
 	Public Sub FaturaComRetencaoTotalizaOValorLiquido()
-		' Client 1234 withholds 5,85 %: COFINS 3, CSLL 1, IRRF 1,2 and PIS 0,65 % of the 500,00 parcel.
+		' Client 1234 withholds 5,85 %: COFINS 3, CSLL 1, IRRF 1,2 and PIS 0,65 % of each parcel: the
+		' 500,00 of invoice 1, and the three of invoice 2 (2.754,82, on the PIS/COFINS template).
 		FaturaComBoleto()
 		Banco.Mysql("UPDATE `clientes` SET `aliquota_retencao` = 5.85;" &
 					"INSERT INTO `configuracoes` (`nome`, `tipo`, `valor`) VALUES ('aliquota.retencao.cofins', 'Número Real', '3'), ('aliquota.retencao.csll', 'Número Real', '1')," &
-					"('aliquota.retencao.irrf', 'Número Real', '1,2'), ('aliquota.retencao.pis', 'Número Real', '0,65');", Banco.Empresa)
-		Assert.Contains("<b>470,75</b>", Ui.Rodar(Function() GetFaturaHtml(1, "")))
+					"('aliquota.retencao.irrf', 'Número Real', '1,2'), ('aliquota.retencao.pis', 'Número Real', '0,65');" &
+					"INSERT INTO `clientes` (`codigo_ons`, `razao_social`, `sigla`, `cnpj`) VALUES (5678, 'Sem Retenção S.A.', 'SRE', '11.222.333/0001-81');" &
+					"INSERT INTO `faturas` (`id_fatura`, `codigo_ons`, `id_concessao`, `mes_fatura`, `ano_fatura`, `valor_rede_basica`, `valor_total`, `data_emissao`, `tipo_fatura`, `flag_pis_cofins`) VALUES (2, 1234, 1, 11, 2026, 2754.82, 2754.82, '2026-12-01', 'avulsa', 'S');" &
+					"INSERT INTO `faturas_det` (`id_fatura`, `id_parcela`, `id_sub_parcela`, `valor_parcela`, `data_vencimento`) VALUES (2, 1, 1, 918.27, '2026-12-25'), (2, 2, 1, 918.27, '2027-01-25'), (2, 3, 1, 918.28, '2027-02-25');", Banco.Empresa)
+		' Value, COFINS, CSLL, IRRF, PIS and Líquido of one parcel.
+		Dim parcela As String = "<td align=""right"">{0}</td><td align=""right"">{1}</td><td align=""right"">{2}</td><td align=""right"">{3}</td><td align=""right"">{4}</td><td align=""right"">{5}</td></tr>"
+		Dim html As String = Ui.Rodar(Function() GetFaturaHtml(1, ""))
+		Assert.Contains(String.Format(parcela, "500,00", "15,00", "5,00", "6,00", "3,25", "470,75"), html)
+		Assert.Contains("<b>470,75</b>", html)
+		html = Ui.Rodar(Function() GetFaturaHtml(2, ""))
+		Assert.Equal(2, html.Split({String.Format(parcela, "918,27", "27,55", "9,18", "11,02", "5,97", "864,55")}, StringSplitOptions.None).Length - 1)
+		Assert.Contains(String.Format(parcela, "918,28", "27,55", "9,18", "11,02", "5,97", "864,56"), html)
+		Assert.Contains("<b>2.593,66</b>", html)
+
+		' Client 5678 withholds nothing: the taxes are 0,00 and Líquido is the parcel's value.
+		Banco.Mysql("UPDATE `faturas` SET `codigo_ons` = 5678", Banco.Empresa)
+		Assert.Contains(String.Format(parcela, "500,00", "0,00", "0,00", "0,00", "0,00", "500,00"), Ui.Rodar(Function() GetFaturaHtml(1, "")))
+		html = Ui.Rodar(Function() GetFaturaHtml(2, ""))
+		Assert.Contains(String.Format(parcela, "918,28", "0,00", "0,00", "0,00", "0,00", "918,28"), html)
+		Assert.Contains("<b>2.754,82</b>", html)
 	End Sub
 
 	<Fact>
